@@ -223,6 +223,38 @@ Friend Structure TD_DefRelat
 
 End Structure
 
+' Campo do relatório em execução (f77RelatUsuario): cópia de GRL_ESTR_DETALHE mais CodifCmp.
+Friend Structure TD_Relat
+    Dim Secao As Short
+    Dim NroCampoSecao As Short
+    Dim NroCampo As Short
+    Dim TabOrigem As String
+    Dim DenomCampo As String
+    Dim DenomCampoExpr As String
+    Dim TituloCampo As String
+    Dim TamanhoCampo As Short
+    Dim TpCampo As Short
+    Dim NatCampo As Short
+    Dim NroFuncao As Short
+    Dim MascFormat As String
+    Dim Totaliza As Short
+    Dim PagNova As Short
+    Dim ControleQuebra As Short
+    Dim CodifCmp As Short
+End Structure
+
+' Máscaras de privilégio do módulo
+Friend Structure TD_Privilegio
+    Dim GRDefRelat As String
+    Dim GRExec As String
+    Dim GRInfoAlvo As String
+End Structure
+
+Friend Structure TD_Recurso
+    Dim CodRecurso As String
+    Dim Privilegio As String
+End Structure
+
 ' Tipos de Dados -------------------------------------------------
 Friend Structure TD_CmpDeriv
     Implements ICloneable

@@ -81,13 +81,13 @@ Partial Friend Class f77EstruturaRelatorio
             ' Detail rows are deleted before the header. Both use P_grhCodRelat, which the last
             ' grid click set.
             .CodRelat = P_grhCodRelat
-            RetGerencia = .Exclui
+            .Exclui()
         End With
 
         '...........................  5  ...........................
         With Me.oEstRHd
             .CodRelat = P_grhCodRelat
-            RetGerencia = .Exclui
+            .Exclui()
         End With
 
         '...........................  6  ...........................
@@ -421,7 +421,7 @@ ErrTrat:
                     grCot.Rows = iCount + 1
                 End If
 
-                RetGerencia = .LeProximo(1)
+                .LeProximo(1)
             Loop
         End With
 
