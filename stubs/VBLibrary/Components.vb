@@ -94,10 +94,14 @@ Namespace VBLibrary
                 Return m_strip
             End Get
             Set(ByVal value As ToolStrip)
-                If m_strip IsNot Nothing Then RemoveHandler m_strip.ItemClicked, AddressOf StripItemClicked
+                If m_strip IsNot Nothing Then RemoveHandler m_strip.ItemAdded, AddressOf StripItemAdded
                 m_strip = value
                 If value IsNot Nothing Then
-                    AddHandler value.ItemClicked, AddressOf StripItemClicked
+                    ' Each item's own Click (Mono's PerformClick does not raise ItemClicked).
+                    AddHandler value.ItemAdded, AddressOf StripItemAdded
+                    For Each it As ToolStripItem In value.Items
+                        AddHandler it.Click, AddressOf ItemClick
+                    Next
                     value.Enabled = Enabled
                 End If
             End Set
@@ -113,10 +117,13 @@ Namespace VBLibrary
             Return ""
         End Function
 
-        Private Sub StripItemClicked(ByVal sender As Object, ByVal e As ToolStripItemClickedEventArgs)
-            If TypeOf e.ClickedItem Is ToolStripButton AndAlso e.ClickedItem.Enabled Then
-                RaiseEvent ButtonClick(New VB6Button(e.ClickedItem))
-            End If
+        Private Sub StripItemAdded(ByVal sender As Object, ByVal e As ToolStripItemEventArgs)
+            AddHandler e.Item.Click, AddressOf ItemClick
+        End Sub
+
+        Private Sub ItemClick(ByVal sender As Object, ByVal e As EventArgs)
+            Dim it As ToolStripItem = DirectCast(sender, ToolStripItem)
+            If TypeOf it Is ToolStripButton AndAlso it.Enabled AndAlso m_strip.Enabled Then RaiseEvent ButtonClick(New VB6Button(it))
         End Sub
 
         Protected Overrides Sub OnEnabledChanged(ByVal e As EventArgs)

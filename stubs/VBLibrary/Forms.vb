@@ -17,7 +17,6 @@ Public Module VisualBasic6_Support
     Public Sub EnsureVB6LibraryInitialization()
         If s_initialized Then Exit Sub
         s_initialized = True
-        System.Text.Encoding.GetEncoding(1252)
     End Sub
 
 End Module
@@ -68,9 +67,13 @@ Namespace VBLibrary
                         Dim pid As Integer
                         If Not Integer.TryParse(IO.Path.GetFileName(d), pid) OrElse pid = me_ Then Continue For
                         Try
+                            ' "mono [options] path/Program.exe ...": the first argument not starting with "-".
                             Dim args() As String = IO.File.ReadAllText(IO.Path.Combine(d, "cmdline")).Split(ChrW(0))
-                            For Each a As String In args
-                                If IO.Path.GetFileName(a) = exe Then Return True
+                            If Not IO.Path.GetFileName(args(0)).StartsWith("mono") Then Continue For
+                            For i As Integer = 1 To args.Length - 1
+                                If args(i).StartsWith("-") Then Continue For
+                                If IO.Path.GetFileName(args(i)) = exe Then Return True
+                                Exit For
                             Next
                         Catch
                         End Try
@@ -288,6 +291,7 @@ Namespace VBLibrary
             If Visible OrElse IsDisposed Then Exit Sub
             m_modal = True
             If MdiParent IsNot Nothing Then MdiParent = Nothing
+            Dim prev As VB6Form = s_lastActive
             Try
                 Dim owner As Form = TryCast(OwnerForm, Form)
                 If owner IsNot Nothing Then ShowDialog(owner) Else ShowDialog()
@@ -296,6 +300,8 @@ Namespace VBLibrary
             End Try
             s_loaded.Remove(Me)
             If Not IsDisposed Then Dispose()
+            ' Activation goes back to the form that was active (without relying on a window manager).
+            If prev IsNot Nothing AndAlso Not prev.IsUnloaded AndAlso prev.Visible Then RaiseActivate(prev)
         End Sub
 
         Protected Overrides Sub SetVisibleCore(ByVal value As Boolean)
@@ -350,6 +356,11 @@ Namespace VBLibrary
             End If
         End Sub
 
+        Protected Overrides Sub OnShown(ByVal e As EventArgs)
+            MyBase.OnShown(e)
+            RaiseActivate(Me)
+        End Sub
+
         Protected Overrides Sub OnActivated(ByVal e As EventArgs)
             MyBase.OnActivated(e)
             Dim target As VB6Form = Me
@@ -360,7 +371,7 @@ Namespace VBLibrary
         ''' <summary>VB6 Activate: only when activation comes from another form of the program
         ''' (or on the first show), not when a message box closes.</summary>
         Friend Shared Sub RaiseActivate(ByVal f As VB6Form)
-            If f Is s_lastActive Then Exit Sub
+            If f Is s_lastActive OrElse f.IsUnloaded Then Exit Sub
             s_lastActive = f
             If Not f.ObjectIsInitializing Then f.OnVB6Activate()
         End Sub

@@ -14,7 +14,25 @@ Namespace VBLibrary
                 vf.LoadForm()
                 If vf.IsUnloaded Then Exit Sub
             End If
-            If Not Application.MessageLoop Then Application.Run(f)
+            If Application.MessageLoop Then Exit Sub
+            ' The loop ends once the form closes. Its context has no MainForm: Mono posts the quit
+            ' message to the main form's window, which is gone when a DoEvents (in the handler that
+            ' closed it) swallowed the first one; so keep asking until the loop has ended.
+            Dim ctx As New ApplicationContext
+            Dim again As New Timer With {.Interval = 100}
+            AddHandler again.Tick, Sub() ctx.ExitThread()
+            Dim ended As EventHandler = Sub()
+                                            ctx.ExitThread()
+                                            again.Start()
+                                        End Sub
+            AddHandler f.FormClosed, Sub(s, e) ended(s, e)
+            AddHandler f.Disposed, ended
+            Try
+                If Not f.Visible Then f.Show()
+                Application.Run(ctx)
+            Finally
+                again.Dispose()
+            End Try
         End Sub
 
         ''' <summary>VB6 Unload: QueryUnload (mode 1) and Unload, honouring Cancel; then the form
@@ -225,14 +243,15 @@ Namespace VBLibrary
             InitElements(Arr, old)
         End Sub
 
+        Private Delegate Sub RefInit(Of T)(ByRef item As T)
+
+        ''' <summary>Calls the element type's InitializeUDT on arr(first..), in place.</summary>
         Private Sub InitElements(Of T)(ByVal arr As T(), ByVal first As Integer)
             Dim init As System.Reflection.MethodInfo = GetType(T).GetMethod("InitializeUDT", Type.EmptyTypes)
-            If init Is Nothing Then Exit Sub
+            If init Is Nothing OrElse Not GetType(T).IsValueType Then Exit Sub
+            Dim initElement As RefInit(Of T) = DirectCast([Delegate].CreateDelegate(GetType(RefInit(Of T)), Nothing, init), RefInit(Of T))
             For i As Integer = first To arr.Length - 1
-                Dim boxed As Object = arr(i)
-                If boxed Is Nothing Then boxed = Activator.CreateInstance(GetType(T))
-                init.Invoke(boxed, Nothing)
-                arr(i) = DirectCast(boxed, T)
+                initElement(arr(i))
             Next
         End Sub
 
