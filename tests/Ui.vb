@@ -1,5 +1,6 @@
 ' Test helper: one UI thread with a running message loop for the whole test run, as the program has
-' after Sub Main; the tests hand their steps to it and answer the dialogs the program opens.
+' after Sub Main; the tests hand their steps to it and answer the dialogs the program opens. It runs
+' in the program's culture, pt-BR, as the README's start command does with LANG=pt_BR.UTF-8.
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 Friend Module Ui
@@ -9,6 +10,8 @@ Friend Module Ui
         If mCtl IsNot Nothing Then Return
         Dim pronto As New ManualResetEvent(False)
         Dim t As New Thread(Sub()
+                                Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("pt-BR")
+                                Thread.CurrentThread.CurrentUICulture = Thread.CurrentThread.CurrentCulture
                                 mCtl = New Control()
                                 mCtl.CreateControl()
                                 Dim h = mCtl.Handle
