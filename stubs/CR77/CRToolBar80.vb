@@ -38,6 +38,7 @@ Namespace CRToolBar80
                 vBotao(i).ToolTipText = vsTitulo(i)
                 vBotao(i).TextImageRelation = TextImageRelation.ImageAboveText
                 vBotao(i).Visible = (i = 7)
+                AddHandler vBotao(i).Click, AddressOf sBotao_Click
                 tbBarra.Items.Add(vBotao(i))
             Next
             Controls.Add(tbBarra)
@@ -115,8 +116,9 @@ Namespace CRToolBar80
             End Try
         End Sub
 
-        Private Sub tbBarra_ItemClicked(ByVal sender As Object, ByVal e As ToolStripItemClickedEventArgs) Handles tbBarra.ItemClicked
-            sClica(CStr(e.ClickedItem.Tag))
+        ' The button's own Click, which PerformClick raises too (Mono raises ItemClicked only for the mouse).
+        Private Sub sBotao_Click(ByVal sender As Object, ByVal e As EventArgs)
+            If CType(sender, ToolStripItem).Enabled Then sClica(CStr(CType(sender, ToolStripItem).Tag))
         End Sub
 
     End Class

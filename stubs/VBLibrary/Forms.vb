@@ -115,6 +115,16 @@ Namespace VBLibrary
         Public Property MDIChild As Boolean
         Public Property HelpContextID As Integer
 
+        ''' <summary>A VB6 form keeps the size it is given: the designers' AutoSize (GrowAndShrink) is ignored,
+        ''' else a Form_Resize that fits a control to the form shrinks the form step by step.</summary>
+        Public Overrides Property AutoSize As Boolean
+            Get
+                Return False
+            End Get
+            Set(ByVal value As Boolean)
+            End Set
+        End Property
+
         ''' <summary>The form's tooltip provider; the designers call Me.ToolTip1.SetToolTip without declaring it.</summary>
         Public ReadOnly Property ToolTip1 As ToolTip
             Get

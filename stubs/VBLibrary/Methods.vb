@@ -15,24 +15,13 @@ Namespace VBLibrary
                 If vf.IsUnloaded Then Exit Sub
             End If
             If Application.MessageLoop Then Exit Sub
-            ' The loop ends once the form closes. Its context has no MainForm: Mono posts the quit
-            ' message to the main form's window, which is gone when a DoEvents (in the handler that
-            ' closed it) swallowed the first one; so keep asking until the loop has ended.
-            Dim ctx As New ApplicationContext
-            Dim again As New Timer With {.Interval = 100}
-            AddHandler again.Tick, Sub() ctx.ExitThread()
-            Dim ended As EventHandler = Sub()
-                                            ctx.ExitThread()
-                                            again.Start()
-                                        End Sub
-            AddHandler f.FormClosed, Sub(s, e) ended(s, e)
-            AddHandler f.Disposed, ended
-            Try
-                If Not f.Visible Then f.Show()
-                Application.Run(ctx)
-            Finally
-                again.Dispose()
-            End Try
+            ' Runs the form's messages until it is closed. Not Application.Run: under Mono, such a
+            ' loop run inside another (after a modal box MessageLoop reads False) ends both.
+            If Not f.Visible Then f.Show()
+            Do While Not f.IsDisposed
+                Application.DoEvents()
+                Threading.Thread.Sleep(10)
+            Loop
         End Sub
 
         ''' <summary>VB6 Unload: QueryUnload (mode 1) and Unload, honouring Cancel; then the form
