@@ -381,12 +381,14 @@ TrataErro:
                 .LeProximo()
             Loop
         End With
-        ' When nothing has been chosen yet, the first row's code becomes the current view. The
-        ' early exit above means at least one row was written.
+        ' When nothing has been chosen yet, the first row's code and type become the current view.
+        ' The early exit above means at least one row was written.
         If P_griCodInfAlvo = "" Then
             grCot.Row = 1
             grCot.Col = 0
             P_griCodInfAlvo = grCot.Text
+            grCot.Col = 1
+            P_griTipoBanco = If(grCot.Text = "Acc", 0, If(grCot.Text = "Ora", 1, If(grCot.Text = "Svr", 2, 9)))
         End If
 
         Me.MousePointer = VBRUN.MousePointerConstants.vbDefault
