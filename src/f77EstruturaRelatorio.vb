@@ -82,12 +82,14 @@ Partial Friend Class f77EstruturaRelatorio
             ' grid click set.
             .CodRelat = P_grhCodRelat
             .Exclui()
+            If .Retorno <> 0 Then GoTo Desfaz
         End With
 
         '...........................  5  ...........................
         With Me.oEstRHd
             .CodRelat = P_grhCodRelat
             .Exclui()
+            If .Retorno <> 0 Then GoTo Desfaz
         End With
 
         '...........................  6  ...........................
@@ -115,6 +117,10 @@ ErrTrat:
         End If
 
         Resume ErrExc
+' Each Exclui reports its own error and returns Retorno 2: the whole deletion is undone.
+Desfaz:
+        If HSIS.BDClasse <> 2 Then HSIS.BDConexao.RollbackTrans()
+        GoTo ErrExc
     End Sub
 
     Private Sub CRTBAR1_Clicado(ByVal button As VBLibrary.VB6Button) Handles CRTBAR1.Clicado

@@ -302,6 +302,9 @@ Partial Friend Class f77EstruturaRelatorioEdita
                     vtDefRel(b).ControleQuebra = .ControleQuebra
                     vtDefRel(b).PagNova = .PagNova
                     vtDefRel(b).CmpAtivo = 1
+                    ' Orders 5, 10, 15 and the listed name, as Form_Load gives them, for Salva Campo.
+                    vtDefRel(b).OrdemCampo = b * 5
+                    vtDefRel(b).DescrCampo.Value = .DenomCampoExpr
                     .LeProximo()
                 Loop
             End With
