@@ -188,8 +188,8 @@ TrataErro:
 		' These prefix checks must stay in step with the prefixes that sSalva writes.
 		If Strings.Left(GR_GRREL.P_grdMascara, 1) = ">" Then
 			txmascara.Text = Mid(GR_GRREL.P_grdMascara, 2)
-			MascAux = Mid(GR_GRREL.P_grdMascara, 2)
-			MascAuxFormat = Mid(GR_GRREL.P_grdMascFormat, 2)
+			MascAux = GR_GRREL.P_grdMascara
+			MascAuxFormat = GR_GRREL.P_grdMascFormat
 			opMasc(1).Value = True
 		ElseIf Strings.Left(GR_GRREL.P_grdMascara, 1) = "#" Then
 			txmascara.Text = GR_GRREL.P_grdMascara

@@ -108,6 +108,7 @@ Partial Friend Class f77VinculoRelatorio
 
                 'Alterou
                 GR_GRREL.P_grhAlterou = True
+                GR_GRREL.P_EstrAlterou = -1
 
                 VBLibrary.VB6Methods.Unload6(Me)
                 Exit Sub

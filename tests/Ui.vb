@@ -10,9 +10,7 @@ Friend Module Ui
         If mCtl IsNot Nothing Then Return
         Dim pronto As New ManualResetEvent(False)
         Dim t As New Thread(Sub()
-                                Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("pt-BR")
-                                Thread.CurrentThread.CurrentUICulture = Thread.CurrentThread.CurrentCulture
-                                mCtl = New Control()
+                                EmPtBR(Sub() mCtl = New Control())()
                                 mCtl.CreateControl()
                                 Dim h = mCtl.Handle
                                 pronto.Set()
@@ -27,18 +25,29 @@ Friend Module Ui
     ' Runs a step on the UI thread and waits for it.
     Friend Sub Run(ByVal passo As Action)
         Inicia()
-        mCtl.Invoke(passo)
+        mCtl.Invoke(EmPtBR(passo))
     End Sub
 
     Friend Function Run(Of T)(ByVal passo As Func(Of T)) As T
         Inicia()
-        Return CType(mCtl.Invoke(passo), T)
+        Dim r As T
+        mCtl.Invoke(EmPtBR(Sub() r = passo()))
+        Return r
     End Function
 
     ' Starts a step that opens a modal window; the test goes on while it waits.
     Friend Function Post(ByVal passo As Action) As IAsyncResult
         Inicia()
-        Return mCtl.BeginInvoke(passo)
+        Return mCtl.BeginInvoke(EmPtBR(passo))
+    End Function
+
+    ' Mono runs an invoked step in the culture of the thread that invoked it: each step sets pt-BR.
+    Private Function EmPtBR(ByVal passo As Action) As Action
+        Return Sub()
+                   Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("pt-BR")
+                   Thread.CurrentThread.CurrentUICulture = Thread.CurrentThread.CurrentCulture
+                   passo()
+               End Sub
     End Function
 
     Friend Function Forms() As List(Of Form)
