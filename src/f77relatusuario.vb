@@ -330,7 +330,7 @@ Trata_Exportar:
     If Trim$(txOpc(1).Text) <> "" Or Trim$(txOpc(2).Text) <> "" Or Trim$(txOpc(3).Text) <> "" Or Trim$(txOpc(4).Text) <> "" Then
 
         If Trim$(sWHEREFx) = "" And Trim$(sWHERE) = "" Then
-            Sql = Sql & " WHERE "
+            Sql = Sql & " WHERE 1 = 1"
         End If
 
         For iCont = 1 To 4

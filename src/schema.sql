@@ -110,6 +110,18 @@ CREATE TABLE IF NOT EXISTS FUNCIONARIO (
   funCodLotacao VARCHAR(10)
 );
 
+-- Sample tables holding the branch and lotação columns that the report run's access restriction
+-- names (mteNroFilial, pfuCodLotacao), keyed by the employee's matrícula.
+CREATE TABLE IF NOT EXISTS MATRICULA_EXTERNA (
+  mteMatricula INT NOT NULL PRIMARY KEY,
+  mteNroFilial INT
+);
+
+CREATE TABLE IF NOT EXISTS PESSOA_FUNC (
+  pfuMatricula INT NOT NULL PRIMARY KEY,
+  pfuCodLotacao VARCHAR(10)
+);
+
 INSERT IGNORE INTO RUBRICA (rubCodigoRubrica, rubDescricao) VALUES
   ('0001', 'Salário base'),
   ('0002', 'Horas extras'),
@@ -123,6 +135,12 @@ INSERT IGNORE INTO FUNCIONARIO (funMatricula, funNome, funSexo, funSalario, funD
   (104, 'Diego Rocha', 1, 2900.75, '2020-11-03', 'FIN'),
   (105, 'Elisa Prado', 0, 6100.00, '2010-05-24', 'TI'),
   (106, 'Fábio Nunes', 1, 3700.00, '2019-09-09', 'TI');
+
+INSERT IGNORE INTO MATRICULA_EXTERNA (mteMatricula, mteNroFilial) VALUES
+  (101, 1), (102, 1), (103, 1), (104, 1), (105, 2), (106, 2);
+
+INSERT IGNORE INTO PESSOA_FUNC (pfuMatricula, pfuCodLotacao) VALUES
+  (101, 'ADM'), (102, 'ADM'), (103, 'FIN'), (104, 'FIN'), (105, 'ADM'), (106, 'TI');
 
 INSERT IGNORE INTO DCN_TABELA (tabNome, tabDescricao) VALUES
   ('FUNCIONARIO', 'Funcionários'),

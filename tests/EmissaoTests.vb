@@ -1,0 +1,216 @@
+' J13 Relatórios > Emissão (f77RelatUsuario): reports on the seeded FUNCIONARIO table run to the
+' preview and to a file. Report codes TEMI_*.
+Public Class EmissaoTests
+
+    ' Break on the lotação, the detail fields and a salary total with the mask #,##0.00.
+    Private Const LOTACAO = "1:funCodLotacao:Lotação:10:10|9:funMatricula:Matrícula:10:4|9:funNome:Nome:30:10|9:funSalario:Salário:13:7:1:#,##0.00"
+    Private Const ORDEM = "FUNCIONARIO.funCodLotacao, FUNCIONARIO.funMatricula"
+
+    ' A report in generic SQL (TPSQL 9) on FUNCIONARIO; campos are "section:field:title:size:type[:total[:mask]]"
+    ' separated by |, clausulas (code, text) pairs that replace or add to FROMFX and ORDERFX.
+    Private Sub Relatorio(ByVal cod As String, ByVal campos As String, ParamArray ByVal clausulas() As String)
+        Apaga(cod)
+        Sessao.Sql("INSERT INTO GRL_ESTR_HEADER_N VALUES ('" & cod & "', 'Emissão " & cod & "', 'Salarios', 11, 0, 16, 0, '')")
+        Dim cl As New Dictionary(Of String, String) From {{"FROMFX", "FUNCIONARIO"}, {"ORDERFX", ORDEM}, {"TPSQL", "9"}}
+        For i = 0 To clausulas.Length - 1 Step 2
+            cl(clausulas(i)) = clausulas(i + 1)
+        Next
+        For Each c In cl
+            Sessao.Sql("INSERT INTO GRL_HEADER_CLAUSULA VALUES ('" & cod & "', '" & c.Key & "', 1, '" & c.Value & "')")
+        Next
+        Dim n = 0
+        For Each c In campos.Split("|"c)
+            Dim v = (c & "::").Split(":"c)
+            n += 1
+            Sessao.Sql("INSERT INTO GRL_ESTR_DETALHE VALUES ('" & cod & "', " & v(0) & ", " & n & ", " & n & ", " & If(v(0) = "9", 0, 1) &
+                       ", 'FUNCIONARIO', '" & v(1) & "', '', '" & v(2) & "', " & v(3) & ", " & v(4) & ", 1, 0, " & Val(v(5)) &
+                       ", '" & v(6) & "', '" & v(6) & "', 0)")
+        Next
+    End Sub
+
+    Private Sub Apaga(ByVal cod As String)
+        Sessao.Sql("DELETE FROM GRL_ESTR_HEADER_N WHERE grhCodRelat = '" & cod & "'")
+        Sessao.Sql("DELETE FROM GRL_HEADER_CLAUSULA WHERE grhCodRelat = '" & cod & "'")
+        Sessao.Sql("DELETE FROM GRL_ESTR_DETALHE WHERE grdCodRelat = '" & cod & "'")
+        Sessao.Sql("DELETE FROM GRL_RELATORIO WHERE grrCodRelat = '" & cod & "'")
+    End Sub
+
+    ' Relatórios > Emissão; with a module, chooses it in cbModulo.
+    Private Function Emissao(Optional ByVal modulo As String = "") As f77RelatUsuario
+        Ui.Run(Sub() Sessao.MDI.mnuRelatOpc(0).PerformClick())
+        Dim f = CType(Ui.Espera(Function(x) TypeOf x Is f77RelatUsuario), f77RelatUsuario)
+        If modulo <> "" Then Ui.Run(Sub() f.cbModulo.ListIndex = Enumerable.Range(0, f.cbModulo.ListCount).First(Function(i) f.cbModulo.List(i) = modulo))
+        Return f
+    End Function
+
+    ' The "..." pick list: returns the codes it lists and chooses cod.
+    Private Function Escolhe(ByVal f As f77RelatUsuario, ByVal cod As String) As List(Of String)
+        Dim r = Ui.Post(Sub() f.cmdPlst.PerformClick())
+        Dim pl = Ui.Espera(Function(x) x.Name = "PickList")
+        Dim codigos = Ui.Run(Function()
+                                 Dim lv = CType(pl.Controls("lvLista"), ListView)
+                                 lv.Items.Cast(Of ListViewItem)().First(Function(i) i.Text = cod).Selected = True
+                                 CType(pl.Controls("cmdOK"), Button).PerformClick()
+                                 Return lv.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text).ToList()
+                             End Function)
+        Ui.Aguarda(r)
+        Return codigos
+    End Function
+
+    Private Function Botao(ByVal f As f77RelatUsuario, ByVal chave As String) As ToolStripItem
+        Return Ui.Run(Function() f.CRTBAR1.Controls.OfType(Of ToolStrip)().First().Items(chave))
+    End Function
+
+    ' IMPRIME to the preview; returns its lines (after the stand-in's heading), blank and dashed lines
+    ' left out and runs of spaces made one.
+    Private Function Imprime(ByVal f As f77RelatUsuario) As List(Of String)
+        Dim r = Ui.Post(Sub() Botao(f, "IMPRIME").PerformClick())
+        Dim v = Ui.Espera(Function(x) x.Name = "Visualizacao" OrElse x.GetType().Name = "MessageBoxForm")
+        If v.Name <> "Visualizacao" Then Assert.Fail(Ui.Responde("OK"))
+        Ui.Aguarda(r)
+        Ui.Run(Sub() v.Close())
+        Dim linhas = CRRelMgr80.CRGerenciadorRelatorios.UltimaVisualizacao.Split({vbCrLf, vbLf}, StringSplitOptions.None)
+        Return Compacta(linhas.SkipWhile(Function(l) l <> New String("-"c, 60)))
+    End Function
+
+    Private Function Compacta(ByVal linhas As IEnumerable(Of String)) As List(Of String)
+        Return linhas.Select(Function(l) String.Join(" ", l.Split({" "c}, StringSplitOptions.RemoveEmptyEntries))).
+                      Where(Function(l) l.Trim("-"c) <> "").ToList()
+    End Function
+
+    ' IMPRIME that stops at a message box; returns its text.
+    Private Function Critica(ByVal f As f77RelatUsuario) As String
+        Dim r = Ui.Post(Sub() Botao(f, "IMPRIME").PerformClick())
+        Dim texto = Ui.Responde("OK")
+        Ui.Aguarda(r)
+        Return texto
+    End Function
+
+    ' Kinds of the laid-out lines (CP page header, CQ break header, DE detail, TQ break total, BR blank,
+    ' TG grand total) in page and line order.
+    Private Function Tipos(ByVal cod As String) As String
+        Return "" & Sessao.Valor("SELECT GROUP_CONCAT(grrTxLinha6 ORDER BY grrNroPagina, grrNroLinha SEPARATOR ' ') FROM GRL_RELATORIO WHERE grrCodEmpresa = '001' AND grrCodRelat = '" & cod & "'")
+    End Function
+
+    <Fact>
+    Public Sub Emissao_QuebraTotalEMascara_CancelaVisualizaEExporta()
+        Sessao.Abre()
+        Relatorio("TEMI_LOT", LOTACAO)
+        ' The temporary folder of the settings, where the save dialog opens: a new one, empty.
+        Dim pasta = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), "temi_" & Guid.NewGuid().ToString("N"))).FullName
+        Ui.Run(Sub() HSIS.DiretorioTemp = pasta)
+        Try
+            Dim f = Emissao()
+            Assert.Equal("TODOS", Ui.Run(Function() f.cbModulo.Text))
+            Escolhe(f, "TEMI_LOT")
+            Ui.Run(Sub() f.txTitAdicional.Text = "Teste temi")
+
+            ' CANCELA while the run goes through the rows stops it after the first: no totals, no preview.
+            Dim r = Ui.Post(Sub() Botao(f, "IMPRIME").PerformClick())
+            Ui.Aguarda(Ui.Post(Sub() Botao(f, "CANCELA").PerformClick()))
+            Ui.Aguarda(r)
+            Assert.Equal("CP CP CP CP CP CQ DE", Tipos("TEMI_LOT"))
+            Assert.DoesNotContain(Ui.Forms(), Function(x) x.Name = "Visualizacao")
+
+            Dim preview = Imprime(f)
+            Assert.Equal({"Matriz Salarios Pág.: 1", "Teste temi Data: " & Date.Today.ToString("dd/MM/yyyy", Globalization.CultureInfo.InvariantCulture),
+                          "Matrícula Nome Salário",
+                          "Lotação ADM", "101 Ana Souza 4.200,00", "102 Bruno Lima 3.150,50", "Total Lotação 7.350,50",
+                          "Lotação FIN", "103 Carla Mendes 5.800,00", "104 Diego Rocha 2.900,75", "Total Lotação 8.700,75",
+                          "Lotação TI", "105 Elisa Prado 6.100,00", "106 Fábio Nunes 3.700,00", "Total Lotação 9.800,00",
+                          "Total Geral 25.851,25"}, preview)
+            Assert.Equal("CP CP CP CP CP CQ DE DE TQ BR CQ DE DE TQ BR CQ DE DE TQ TG", Tipos("TEMI_LOT"))
+
+            ' Export: the save dialog proposes <code>.txt in the temporary folder; the file holds the column
+            ' titles and the detail lines (the break headers and totals are left out of an export).
+            Ui.Run(Sub() f.chkDestExp.Value = 1)
+            r = Ui.Post(Sub() Botao(f, "IMPRIME").PerformClick())
+            Dim d = Ui.Espera(Function(x) x.Text = "Salva arquivo como")
+            Ui.Run(Sub()
+                       Assert.Contains(d.Controls.OfType(Of ComboBox)(), Function(c) c.Text = "TEMI_LOT.txt")
+                       d.Controls.OfType(Of Button)().First(Function(c) c.Text = "Save").PerformClick()
+                   End Sub)
+            Ui.Aguarda(r)
+            Dim arquivo = IO.File.ReadAllLines(IO.Path.Combine(pasta, "TEMI_LOT.txt"), Text.Encoding.GetEncoding(1252))
+            Assert.Equal("Matrícula Nome Salário", Compacta(arquivo).First())
+            Assert.Equal(preview.Where(Function(l) Char.IsDigit(l(0))), Compacta(arquivo).Skip(1))
+            Assert.Equal(7, arquivo.Length)
+            Ui.Run(Sub() Botao(f, "SAI").PerformClick())
+        Finally
+            IO.Directory.Delete(pasta, True)
+            Apaga("TEMI_LOT")
+            Sessao.Fecha()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Emissao_CampoCodificadoDataEFiltroDeQuebra()
+        Sessao.Abre()
+        Relatorio("TEMI_SEXO", "1:funSexo:Sexo:5:3:0:>0-Fem;1-Masc|9:funMatricula:Matrícula:10:4|9:funNome:Nome:30:10|9:funDtAdmissao:Admissão:10:8|9:funSalario:Salário:13:7:1",
+                  "ORDERFX", "FUNCIONARIO.funSexo, FUNCIONARIO.funMatricula")
+        Try
+            Dim f = Emissao()
+            Escolhe(f, "TEMI_SEXO")
+            Assert.Equal("Sexo", Ui.Run(Function() f.lbTitOpc(1).Text))
+            ' The filter of the numeric break field, with no WHERE in the report.
+            Ui.Run(Sub() f.txOpc(1).Text = "1")
+            Assert.Equal({"Sexo Masc", "102 Bruno Lima 16/07/2018 3.150,50", "104 Diego Rocha 03/11/2020 2.900,75",
+                          "106 Fábio Nunes 09/09/2019 3.700,00", "Total Sexo 9.751,25", "Total Geral 9.751,25"},
+                         Imprime(f).Skip(3))
+            Ui.Run(Sub() f.txOpc(1).Text = "x")
+            Assert.Equal("Valor inválido!", Critica(f))
+            Ui.Run(Sub() Botao(f, "SAI").PerformClick())
+        Finally
+            Apaga("TEMI_SEXO")
+            Sessao.Fecha()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Emissao_SqlGenericoComEmpresa_SemLinhasDaMensagem395()
+        Sessao.Abre(empresa:="002")
+        Relatorio("TEMI_EMP", LOTACAO, "WHEREFX",
+                  "FUNCIONARIO.funSalario >= %3.150,50 AND FUNCIONARIO.funDtAdmissao > @02/03/2015 AND HSIS.CodEmpresa = $[002] AND P_EmpLotac = $[002]")
+        Try
+            Dim f = Emissao()
+            Escolhe(f, "TEMI_EMP")
+            Assert.Equal({"Filial Salarios Pág.: 1", "Lotação ADM", "102 Bruno Lima 3.150,50", "Total Lotação 3.150,50",
+                          "Lotação TI", "106 Fábio Nunes 3.700,00", "Total Lotação 3.700,00", "Total Geral 6.850,50"},
+                         Imprime(f).Where(Function(l, i) i = 0 OrElse i > 2))
+            Ui.Run(Sub() Botao(f, "SAI").PerformClick())
+
+            Sessao.EscolheEmpresa("001")
+            f = Emissao()
+            Escolhe(f, "TEMI_EMP")
+            Assert.Equal("A consulta não retornou registros.", Critica(f))
+            Ui.Run(Sub() Botao(f, "SAI").PerformClick())
+        Finally
+            Apaga("TEMI_EMP")
+            Sessao.Fecha()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Emissao_OperadorComRestricaoDeAcesso()
+        Sessao.Abre("OPERADOR", "002")
+        Relatorio("TEMI_REST", LOTACAO, "FROMFX", "FUNCIONARIO, MATRICULA_EXTERNA, PESSOA_FUNC",
+                  "WHEREFX", "MATRICULA_EXTERNA.mteMatricula = FUNCIONARIO.funMatricula AND PESSOA_FUNC.pfuMatricula = FUNCIONARIO.funMatricula")
+        Relatorio("TEMI_PRIV", LOTACAO)
+        Sessao.Sql("UPDATE GRL_ESTR_HEADER_N SET grhEscopo = 2, grhIdDono = 'SUPERVISOR' WHERE grhCodRelat = 'TEMI_PRIV'")
+        Try
+            Dim f = Emissao("Gerador de Relatórios")
+            Dim lista = Escolhe(f, "TEMI_REST")
+            Assert.DoesNotContain("TEMI_PRIV", lista)
+            ' Restriction: branch 1 and lotação ADM (PESSOA_FUNC); 105 is ADM in branch 2.
+            Assert.Equal({"Lotação ADM", "101 Ana Souza 4.200,00", "102 Bruno Lima 3.150,50", "Total Lotação 7.350,50", "Total Geral 7.350,50"},
+                         Imprime(f).Skip(3))
+            Ui.Run(Sub() f.cbModulo.ListIndex = 0)
+            Assert.Equal("Selecione um relatório.", Critica(f))
+            Ui.Run(Sub() Botao(f, "SAI").PerformClick())
+        Finally
+            Apaga("TEMI_REST")
+            Apaga("TEMI_PRIV")
+            Sessao.Fecha()
+        End Try
+    End Sub
+End Class
