@@ -1,9 +1,10 @@
 ' J11 the report editor's dialogs: each one driven from the editor opened with EDITA on a report
 ' built on FUNCIONARIO, its result saved with the report (toolbar SALVA) and read back on reopening.
 Public Class DialogosTests
-    ' A report on FUNCIONARIO with the fields Nome (text) and Sexo (number), both in the detail;
-    ' tpSql "9" makes its view generic.
+    ' Opens the main window and creates a report on FUNCIONARIO with the fields Nome (text) and Sexo
+    ' (number), both in the detail; tpSql "9" makes its view generic.
     Private Shared Sub CriaRelatorio(ByVal cod As String, Optional ByVal tpSql As String = "9")
+        Sessao.Abre()
         ApagaRelatorio(cod)
         Sessao.Sql("INSERT INTO GRL_ESTR_HEADER_N VALUES ('" & cod & "','Diálogos','Diálogos',11,2,16,0,'SUPERVISOR')")
         For Each c In {"FROMFX|FUNCIONARIO", "TABELAS|FUNCIONARIO,", "TPSQL|" & tpSql}
@@ -13,48 +14,8 @@ Public Class DialogosTests
                    "('" & cod & "',9,2,2,0,'FUNCIONARIO','funSexo','funSexo','Sexo',5,3,1,0,0,'','',0)")
     End Sub
 
-    Private Shared Sub ApagaRelatorio(ByVal cod As String)
-        For Each t In {"GRL_ESTR_HEADER_N WHERE grhCodRelat", "GRL_HEADER_CLAUSULA WHERE grhCodRelat", "GRL_ESTR_DETALHE WHERE grdCodRelat"}
-            Sessao.Sql("DELETE FROM " & t & " = '" & cod & "'")
-        Next
-    End Sub
-
     Private Shared Function Clausula(ByVal cod As String, ByVal tipo As String) As String
         Return CStr(Sessao.Valor("SELECT GROUP_CONCAT(grhTextoSegmento ORDER BY grhNroSegmento SEPARATOR '') FROM GRL_HEADER_CLAUSULA WHERE grhCodRelat = '" & cod & "' AND grhCodClausula = '" & tipo & "'") & "")
-    End Function
-
-    ' Clicks the toolbar button with this key (CRTBAR or the editor's toolbar); it must be enabled.
-    Private Shared Sub Clica(ByVal f As Form, ByVal chave As String)
-        Dim item = Botoes(f).First(Function(b) b.Name = chave OrElse CStr(b.Tag & "").Contains(vbCr & chave & vbLf))
-        Assert.True(item.Enabled, chave & " desabilitado")
-        item.PerformClick()
-    End Sub
-
-    Private Shared Function Botoes(ByVal c As Control) As IEnumerable(Of ToolStripItem)
-        Dim lista As New List(Of ToolStripItem)
-        If TypeOf c Is ToolStrip Then lista.AddRange(CType(c, ToolStrip).Items.Cast(Of ToolStripItem)())
-        For Each filho As Control In c.Controls
-            lista.AddRange(Botoes(filho))
-        Next
-        Return lista
-    End Function
-
-    Private Shared Sub DuploClique(ByVal c As Control)
-        c.GetType().GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, {EventArgs.Empty})
-    End Sub
-
-    ' Double-clicks the list item with this text.
-    Private Shared Sub Campo(ByVal lst As VBLibrary.VB6ListBox, ByVal texto As String)
-        lst.ListIndex = Enumerable.Range(0, lst.ListCount).First(Function(i) lst.List(i) = texto)
-        DuploClique(lst)
-    End Sub
-
-    ' Runs a step that shows a message box, answers it and returns its text.
-    Private Shared Function Mensagem(ByVal passo As Action, Optional ByVal botao As String = "OK") As String
-        Dim r = Ui.Post(passo)
-        Dim texto = Ui.Responde(botao)
-        Ui.Aguarda(r)
-        Return texto
     End Function
 
     ' The report's fields in order, each "nature|name|expression|function|type|mask|format", joined by ~.
@@ -66,28 +27,16 @@ Public Class DialogosTests
 
     ' Desenvolvimento > Definição de Relatório, then the report's row and EDITA; the editor is modal.
     Private Shared Function AbreEditor(ByVal cod As String) As f77EstruturaRelatorioEdita
-        If Not Ui.Forms().OfType(Of f77EstruturaRelatorio)().Any() Then Ui.Run(Sub() Sessao.MDI.mnuDesenvOpc(0).PerformClick())
-        ' The list is ready once its grid shows the report (its Load pumps messages before filling it).
-        Dim lista = CType(Ui.Espera(Function(f) TypeOf f Is f77EstruturaRelatorio AndAlso Linha(CType(f, f77EstruturaRelatorio), cod) >= 0), f77EstruturaRelatorio)
-        Ui.Run(Sub()
-                   Dim g As DataGridView = lista.grCot
-                   g.GetType().GetMethod("OnCellMouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g,
-                       {New DataGridViewCellMouseEventArgs(0, Linha(lista, cod), 1, 1, New MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0))})
-               End Sub)
-        mEdita = Ui.Post(Sub() Clica(lista, "EDITA"))
-        Return CType(Ui.Espera(Function(f) TypeOf f Is f77EstruturaRelatorioEdita), f77EstruturaRelatorioEdita)
-    End Function
-
-    Private Shared Function Linha(ByVal lista As f77EstruturaRelatorio, ByVal cod As String) As Integer
-        Dim g As DataGridView = lista.grCot
-        Dim r = g.Rows.Cast(Of DataGridViewRow)().FirstOrDefault(Function(x) CStr(x.Cells(0).Value) = cod)
-        Return If(r Is Nothing, -1, r.Index)
+        Dim lista = AbreDefinicoes(cod)
+        Ui.Aguarda(ClicaLinha(lista.grCot, cod))
+        mEdita = ClicaPost(lista, "EDITA")
+        Return Janela(Of f77EstruturaRelatorioEdita)()
     End Function
 
     ' Leaves the editor (SAI) and waits for the list's EDITA step to end.
     Private Shared Sub FechaEditor(ByVal ed As f77EstruturaRelatorioEdita)
         Conclui()
-        Ui.Run(Sub() Clica(ed, "SAI"))
+        Clica(ed, "SAI")
         Ui.Aguarda(mEdita)
         mEdita = Nothing
     End Sub
@@ -95,18 +44,35 @@ Public Class DialogosTests
     ' Saves the report (toolbar SALVA) and leaves the editor.
     Private Shared Sub SalvaEFecha(ByVal ed As f77EstruturaRelatorioEdita)
         Conclui()
-        Ui.Run(Sub() Clica(ed, "SALVA"))
+        Clica(ed, "SALVA")
         FechaEditor(ed)
     End Sub
 
     Private Shared mDialogo As IAsyncResult
 
+    ' The mask dialog of the editor's field at this position.
+    Private Shared Function Mascara(ByVal ed As f77EstruturaRelatorioEdita, ByVal campo As Integer) As f77MascaraCampo
+        Ui.Run(Sub() ed.lstCmpRelat.ListIndex = campo)
+        Return Dialogo(Of f77MascaraCampo)(Sub() ed.cmdMascara.PerformClick())
+    End Function
+
     ' Opens a dialog from the editor (the step stays on the UI thread while the modal dialog is open).
     Private Shared Function Dialogo(Of T As Form)(ByVal abre As Action) As T
         Conclui()
         mDialogo = Ui.Post(abre)
-        Return CType(Ui.Espera(Function(f) TypeOf f Is T), T)
+        Return Janela(Of T)()
     End Function
+
+    ' Reopens the editor and the dialog behind its toolbar button, checks what it shows and cancels it.
+    Private Shared Sub Reabre(Of T As Form)(ByVal cod As String, ByVal chave As String, ByVal confere As Action(Of T))
+        Dim ed = AbreEditor(cod)
+        Dim d = Dialogo(Of T)(Sub() Clica(ed, chave))
+        Ui.Run(Sub()
+                   confere(d)
+                   Clica(d, "CANCELA")
+               End Sub)
+        FechaEditor(ed)
+    End Sub
 
     ' Waits for the step that opened the last dialog, closed by now, to end.
     Private Shared Sub Conclui()
@@ -124,7 +90,7 @@ Public Class DialogosTests
         If mEdita IsNot Nothing Then Ui.Aguarda(mEdita)
         mEdita = Nothing
         Dim lista = Ui.Forms().OfType(Of f77EstruturaRelatorio)().FirstOrDefault()
-        If lista IsNot Nothing Then Ui.Run(Sub() Clica(lista, "SAI"))
+        If lista IsNot Nothing Then Clica(lista, "SAI")
         ApagaRelatorio(cod)
         Sessao.Fecha()
     End Sub
@@ -133,7 +99,6 @@ Public Class DialogosTests
     Public Sub ClausulasFixas_SalvasComORelatorio()
         Const cod = "TDLG_CF"
         Dim fx = {"FUNCIONARIO LEFT JOIN PESSOA_FUNC ON pfuMatricula = funMatricula", "FUNCIONARIO.funSalario > %3000", "FUNCIONARIO.funNome"}
-        Sessao.Abre()
         CriaRelatorio(cod)
         Try
             Dim ed = AbreEditor(cod)
@@ -147,13 +112,7 @@ Public Class DialogosTests
                    End Sub)
             SalvaEFecha(ed)
             Assert.Equal(fx, {Clausula(cod, "FROMFX"), Clausula(cod, "WHEREFX"), Clausula(cod, "ORDERFX")})
-            ed = AbreEditor(cod)
-            cf = Dialogo(Of f77ClausulasFixas)(Sub() Clica(ed, "CLFIXA"))
-            Ui.Run(Sub()
-                       Assert.Equal(fx, {cf.txRelacionamentosFx.Text, cf.txCondicaoFx.Text, cf.txClassificacaoFx.Text})
-                       Clica(cf, "CANCELA")
-                   End Sub)
-            FechaEditor(ed)
+            Reabre(Of f77ClausulasFixas)(cod, "CLFIXA", Sub(d) Assert.Equal(fx, {d.txRelacionamentosFx.Text, d.txCondicaoFx.Text, d.txClassificacaoFx.Text}))
         Finally
             Termina(cod)
         End Try
@@ -163,7 +122,6 @@ Public Class DialogosTests
     Public Sub Condicao_NotacaoGenericaSalvaComORelatorio()
         Const cod = "TDLG_CO"
         Const esperado = "FUNCIONARIO.funSalario > %3000 AND FUNCIONARIO.funSalario < #7500,5 AND FUNCIONARIO.funDtAdmissao > @01/03/2015 AND FUNCIONARIO.funNome <> $[Ana Souza]"
-        Sessao.Abre()
         CriaRelatorio(cod)
         Try
             Dim ed = AbreEditor(cod)
@@ -173,7 +131,7 @@ Public Class DialogosTests
                        For Each c In {"funSalario|>|3000", "funSalario|<|7500,5", "funDtAdmissao|>|1/3/2015", "funNome|<>|Ana Souza"}
                            Dim v = c.Split("|"c)
                            If co.txCondicao.Text <> "" Then co.cmdAND.PerformClick()
-                           Campo(co.lstCampos, v(0))
+                           DuploClique(co.lstCampos, v(0))
                            If v(1) = ">" Then co.cmdMaior.PerformClick() Else If v(1) = "<" Then co.cmdMenor.PerformClick() Else co.cmdDiferente.PerformClick()
                            co.txVarComp.Text = v(2)
                            co.cmdVarCompOK.PerformClick()
@@ -183,13 +141,7 @@ Public Class DialogosTests
                    End Sub)
             SalvaEFecha(ed)
             Assert.Equal(esperado, Clausula(cod, "WHERE"))
-            ed = AbreEditor(cod)
-            co = Dialogo(Of f77Condicao)(Sub() Clica(ed, "CLCOND"))
-            Ui.Run(Sub()
-                       Assert.Equal(esperado, co.txCondicao.Text)
-                       Clica(co, "CANCELA")
-                   End Sub)
-            FechaEditor(ed)
+            Reabre(Of f77Condicao)(cod, "CLCOND", Sub(d) Assert.Equal(esperado, d.txCondicao.Text))
         Finally
             Termina(cod)
         End Try
@@ -198,15 +150,14 @@ Public Class DialogosTests
     <Fact>
     Public Sub Condicao_ConstantesConformeOTipoDoCampo()
         Const cod = "TDLG_CO2"
-        Sessao.Abre()
         CriaRelatorio(cod, "1")
         Try
             Dim ed = AbreEditor(cod)
             Dim co = Dialogo(Of f77Condicao)(Sub() Clica(ed, "CLCOND"))
-            Assert.Equal("Não existe tabela selecionada.", Mensagem(Sub() Campo(co.lstCampos, "funSalario")))
+            Assert.Equal("Não existe tabela selecionada.", Mensagem(Sub() DuploClique(co.lstCampos, "funSalario")))
             Ui.Run(Sub()
                        co.lstTabelas.ListIndex = 0
-                       Campo(co.lstCampos, "funSalario")
+                       DuploClique(co.lstCampos, "funSalario")
                        co.cmdMaior.PerformClick()
                        co.txVarComp.Text = "abc"
                    End Sub)
@@ -215,7 +166,7 @@ Public Class DialogosTests
                        co.txVarComp.Text = "3000"
                        co.cmdVarCompOK.PerformClick()
                        co.cmdAND.PerformClick()
-                       Campo(co.lstCampos, "funDtAdmissao")
+                       DuploClique(co.lstCampos, "funDtAdmissao")
                        co.cmdMaior.PerformClick()
                        co.txVarComp.Text = "31/02/2015"
                    End Sub)
@@ -224,7 +175,7 @@ Public Class DialogosTests
                        co.txVarComp.Text = "01/03/2015"
                        co.cmdVarCompOK.PerformClick()
                        co.cmdOR.PerformClick()
-                       Campo(co.lstCampos, "funNome")
+                       DuploClique(co.lstCampos, "funNome")
                        co.cmdIgual.PerformClick()
                        co.txVarComp.Text = "O'Neil"
                        co.cmdVarCompOK.PerformClick()
@@ -241,19 +192,18 @@ Public Class DialogosTests
     Public Sub Classificacao_CamposAscDescSalvosComORelatorio()
         Const cod = "TDLG_CL"
         Const esperado = "FUNCIONARIO.funNome DESC ,FUNCIONARIO.funSalario ASC"
-        Sessao.Abre()
         CriaRelatorio(cod)
         Try
             Sessao.Sql("INSERT INTO GRL_HEADER_CLAUSULA VALUES ('" & cod & "','ORDERFX',1,'FUNCIONARIO.funCodLotacao')")
             Dim ed = AbreEditor(cod)
             Dim cl = Dialogo(Of f77Classificacao)(Sub() Clica(ed, "CLORD"))
-            Assert.Equal("Não existe tabela selecionada.", Mensagem(Sub() Campo(cl.lstCampos, "Nome")))
+            Assert.Equal("Não existe tabela selecionada.", Mensagem(Sub() DuploClique(cl.lstCampos, "Nome")))
             Ui.Run(Sub()
                        cl.lstTabelas.ListIndex = 0
-                       Campo(cl.lstCampos, "Nome")
+                       DuploClique(cl.lstCampos, "Nome")
                        cl.opClassif(1).Value = True
                        cl.cmdVarCompOK.PerformClick()
-                       Campo(cl.lstCampos, "Salário")
+                       DuploClique(cl.lstCampos, "Salário")
                        cl.opClassif(0).Value = True
                        cl.cmdVarCompOK.PerformClick()
                        Assert.Equal(esperado, cl.txClassif.Text)
@@ -264,13 +214,7 @@ Public Class DialogosTests
             Assert.Contains("classificação fixa", Mensagem(Sub() Clica(ed, "SALVA")))
             FechaEditor(ed)
             Assert.Equal(esperado, Clausula(cod, "ORDER"))
-            ed = AbreEditor(cod)
-            cl = Dialogo(Of f77Classificacao)(Sub() Clica(ed, "CLORD"))
-            Ui.Run(Sub()
-                       Assert.Equal(esperado, cl.txClassif.Text)
-                       Clica(cl, "CANCELA")
-                   End Sub)
-            FechaEditor(ed)
+            Reabre(Of f77Classificacao)(cod, "CLORD", Sub(d) Assert.Equal(esperado, d.txClassif.Text))
         Finally
             Termina(cod)
         End Try
@@ -280,14 +224,13 @@ Public Class DialogosTests
     <Fact>
     Public Sub CamposDerivados_FuncaoExpressaoETextoSalvosComoCampos()
         Const cod = "TDLG_CD"
-        Sessao.Abre()
         CriaRelatorio(cod)
         Try
             Dim ed = AbreEditor(cod)
             Dim cd = Dialogo(Of f77CamposDerivados)(Sub() ed.cmdCmpDeriv.PerformClick())
             Ui.Run(Sub()
                        cd.lstTabelas.ListIndex = 0
-                       Campo(cd.lstCampos, "Data de admissão")
+                       DuploClique(cd.lstCampos, "Data de admissão")
                        cd.lstFuncao.ListIndex = 2
                        DuploClique(cd.lstFuncao)
                        Clica(cd, "SALVA")
@@ -296,7 +239,7 @@ Public Class DialogosTests
             Ui.Run(Sub()
                        cd.opTpCmpDeriv(1).Value = True
                        cd.lstTabelas.ListIndex = 0
-                       Campo(cd.lstCampos, "Salário")
+                       DuploClique(cd.lstCampos, "Salário")
                        cd.cmdMult.PerformClick()
                        cd.txConstante.Text = "2"
                        cd.cmdConstOK.PerformClick()
@@ -325,8 +268,7 @@ Public Class DialogosTests
             SalvaEFecha(ed)
             Assert.Equal("1|funNome|funNome|0|10||~1|funSexo|funSexo|0|3||~2|FUNCIONARIO.funDtAdmissao AS Expr3|Year(FUNCIONARIO.funDtAdmissao)|3|8||~3|(FUNCIONARIO.funSalario * %2) AS Expr4|(FUNCIONARIO.funSalario * %2)|0|7||~4|Fixo|Fixo|0|10||", Campos(cod))
             ed = AbreEditor(cod)
-            Ui.Run(Sub() Assert.Equal({"Year(FUNCIONARIO.funDtAdmissao)", "(FUNCIONARIO.funSalario * %2)", "Fixo"},
-                                      Enumerable.Range(0, ed.lstCmpDeriv.ListCount).Select(Function(i) ed.lstCmpDeriv.List(i))))
+            Ui.Run(Sub() Assert.Equal({"Year(FUNCIONARIO.funDtAdmissao)", "(FUNCIONARIO.funSalario * %2)", "Fixo"}, Itens(ed.lstCmpDeriv)))
             FechaEditor(ed)
         Finally
             Termina(cod)
@@ -336,7 +278,6 @@ Public Class DialogosTests
     <Fact>
     Public Sub CamposDerivados_CriticasDeTipoEOperador()
         Const cod = "TDLG_CD2"
-        Sessao.Abre()
         CriaRelatorio(cod)
         Try
             Dim ed = AbreEditor(cod)
@@ -346,10 +287,10 @@ Public Class DialogosTests
                        Assert.True(cd.frExprComp.Visible And Not cd.frFuncao.Visible And Not cd.frTextoFixo.Visible)
                        cd.lstTabelas.ListIndex = 0
                    End Sub)
-            Assert.Equal("Somente campos numéricos podem fazer parte de uma expressão.", Mensagem(Sub() Campo(cd.lstCampos, "Nome")))
+            Assert.Equal("Somente campos numéricos podem fazer parte de uma expressão.", Mensagem(Sub() DuploClique(cd.lstCampos, "Nome")))
             Ui.Run(Sub()
                        Assert.False(cd.cmdSoma.Enabled)
-                       Campo(cd.lstCampos, "Salário")
+                       DuploClique(cd.lstCampos, "Salário")
                        Assert.True(cd.cmdSoma.Enabled)
                        cd.txConstante.Text = "2"
                    End Sub)
@@ -357,12 +298,12 @@ Public Class DialogosTests
             Ui.Run(Sub()
                        cd.opTpCmpDeriv(0).Value = True
                        Assert.True(cd.frFuncao.Visible And Not cd.frExprComp.Visible)
-                       Campo(cd.lstCampos, "Nome")
+                       DuploClique(cd.lstCampos, "Nome")
                        cd.lstFuncao.ListIndex = 0
                    End Sub)
             Assert.Contains("não é compatível", Mensagem(Sub() DuploClique(cd.lstFuncao)))
             Ui.Run(Sub()
-                       Campo(cd.lstCampos, "Nome")
+                       DuploClique(cd.lstCampos, "Nome")
                        cd.lstFuncao.ListIndex = 3
                        DuploClique(cd.lstFuncao)
                        Assert.Equal("Mid(FUNCIONARIO.funNome,1,1)", cd.txLinFuncao.Text)
@@ -379,12 +320,10 @@ Public Class DialogosTests
     <Fact>
     Public Sub MascaraCampo_CodificacaoSalvaComOCampo()
         Const cod = "TDLG_MC"
-        Sessao.Abre()
         CriaRelatorio(cod)
         Try
             Dim ed = AbreEditor(cod)
-            Ui.Run(Sub() ed.lstCmpRelat.ListIndex = 1)
-            Dim mc = Dialogo(Of f77MascaraCampo)(Sub() ed.cmdMascara.PerformClick())
+            Dim mc = Mascara(ed, 1)
             Ui.Run(Sub()
                        mc.opMasc(1).Value = True
                        Assert.Equal("Codificação de Campos", mc.LbMasc.Caption)
@@ -398,8 +337,7 @@ Public Class DialogosTests
             ' Reopened, then cancelled and reopened, the field keeps its coding.
             ed = AbreEditor(cod)
             For Each acao In {"CANCELA", "SAI"}
-                Ui.Run(Sub() ed.lstCmpRelat.ListIndex = 1)
-                mc = Dialogo(Of f77MascaraCampo)(Sub() ed.cmdMascara.PerformClick())
+                mc = Mascara(ed, 1)
                 Ui.Run(Sub()
                            Assert.True(mc.opMasc(1).Value)
                            Assert.Equal("0-Fem;1-Masc", mc.txmascara.Text)
@@ -415,12 +353,10 @@ Public Class DialogosTests
     <Fact>
     Public Sub MascaraCampo_Validacao()
         Const cod = "TDLG_MC2"
-        Sessao.Abre()
         CriaRelatorio(cod)
         Try
             Dim ed = AbreEditor(cod)
-            Ui.Run(Sub() ed.lstCmpRelat.ListIndex = 0)
-            Dim mc = Dialogo(Of f77MascaraCampo)(Sub() ed.cmdMascara.PerformClick())
+            Dim mc = Mascara(ed, 0)
             For Each c In {"0|NN-DD", "0|\NN", "1|0-Fem;1", "1|0-;1-Masc", "2|0.00"}
                 Dim v = c.Split("|"c)
                 Ui.Run(Sub()
@@ -447,7 +383,6 @@ Public Class DialogosTests
     <Fact>
     Public Sub Vinculo_PerfilEModuloSalvosComORelatorio()
         Const cod = "TDLG_VR"
-        Sessao.Abre()
         CriaRelatorio(cod)
         Try
             Dim ed = AbreEditor(cod)
@@ -483,7 +418,6 @@ Public Class DialogosTests
     <Fact>
     Public Sub Vinculo_PublicoSemModuloEPrivativoDeOutroDono()
         Const cod = "TDLG_VR2"
-        Sessao.Abre()
         CriaRelatorio(cod)
         Try
             Dim sql = "SELECT CONCAT_WS('|', grhEscopo, grhNroModulo, grhIdDono) FROM GRL_ESTR_HEADER_N WHERE grhCodRelat = '" & cod & "'"

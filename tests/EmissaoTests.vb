@@ -9,7 +9,7 @@ Public Class EmissaoTests
     ' A report in generic SQL (TPSQL 9) on FUNCIONARIO; campos are "section:field:title:size:type[:total[:mask]]"
     ' separated by |, clausulas (code, text) pairs that replace or add to FROMFX and ORDERFX.
     Private Sub Relatorio(ByVal cod As String, ByVal campos As String, ParamArray ByVal clausulas() As String)
-        Apaga(cod)
+        ApagaRelatorio(cod)
         Sessao.Sql("INSERT INTO GRL_ESTR_HEADER_N VALUES ('" & cod & "', 'Emissão " & cod & "', 'Salarios', 11, 0, 16, 0, '')")
         Dim cl As New Dictionary(Of String, String) From {{"FROMFX", "FUNCIONARIO"}, {"ORDERFX", ORDEM}, {"TPSQL", "9"}}
         For i = 0 To clausulas.Length - 1 Step 2
@@ -28,43 +28,17 @@ Public Class EmissaoTests
         Next
     End Sub
 
-    Private Sub Apaga(ByVal cod As String)
-        Sessao.Sql("DELETE FROM GRL_ESTR_HEADER_N WHERE grhCodRelat = '" & cod & "'")
-        Sessao.Sql("DELETE FROM GRL_HEADER_CLAUSULA WHERE grhCodRelat = '" & cod & "'")
-        Sessao.Sql("DELETE FROM GRL_ESTR_DETALHE WHERE grdCodRelat = '" & cod & "'")
-        Sessao.Sql("DELETE FROM GRL_RELATORIO WHERE grrCodRelat = '" & cod & "'")
-    End Sub
-
     ' Relatórios > Emissão; with a module, chooses it in cbModulo.
     Private Function Emissao(Optional ByVal modulo As String = "") As f77RelatUsuario
-        Ui.Run(Sub() Sessao.MDI.mnuRelatOpc(0).PerformClick())
-        Dim f = CType(Ui.Espera(Function(x) TypeOf x Is f77RelatUsuario), f77RelatUsuario)
+        Dim f = Janela(Of f77RelatUsuario)(Sub() Sessao.MDI.mnuRelatOpc(0).PerformClick())
         If modulo <> "" Then Ui.Run(Sub() f.cbModulo.ListIndex = Enumerable.Range(0, f.cbModulo.ListCount).First(Function(i) f.cbModulo.List(i) = modulo))
         Return f
-    End Function
-
-    ' The "..." pick list: returns the codes it lists and chooses cod.
-    Private Function Escolhe(ByVal f As f77RelatUsuario, ByVal cod As String) As List(Of String)
-        Dim r = Ui.Post(Sub() f.cmdPlst.PerformClick())
-        Dim pl = Ui.Espera(Function(x) x.Name = "PickList")
-        Dim codigos = Ui.Run(Function()
-                                 Dim lv = CType(pl.Controls("lvLista"), ListView)
-                                 lv.Items.Cast(Of ListViewItem)().First(Function(i) i.Text = cod).Selected = True
-                                 CType(pl.Controls("cmdOK"), Button).PerformClick()
-                                 Return lv.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text).ToList()
-                             End Function)
-        Ui.Aguarda(r)
-        Return codigos
-    End Function
-
-    Private Function Botao(ByVal f As f77RelatUsuario, ByVal chave As String) As ToolStripItem
-        Return Ui.Run(Function() f.CRTBAR1.Controls.OfType(Of ToolStrip)().First().Items(chave))
     End Function
 
     ' IMPRIME to the preview; returns its lines (after the stand-in's heading), blank and dashed lines
     ' left out and runs of spaces made one.
     Private Function Imprime(ByVal f As f77RelatUsuario) As List(Of String)
-        Dim r = Ui.Post(Sub() Botao(f, "IMPRIME").PerformClick())
+        Dim r = ClicaPost(f.CRTBAR1, "IMPRIME")
         Dim v = Ui.Espera(Function(x) x.Name = "Visualizacao" OrElse x.GetType().Name = "MessageBoxForm")
         If v.Name <> "Visualizacao" Then Assert.Fail(Ui.Responde("OK"))
         Ui.Aguarda(r)
@@ -80,10 +54,7 @@ Public Class EmissaoTests
 
     ' IMPRIME that stops at a message box; returns its text.
     Private Function Critica(ByVal f As f77RelatUsuario) As String
-        Dim r = Ui.Post(Sub() Botao(f, "IMPRIME").PerformClick())
-        Dim texto = Ui.Responde("OK")
-        Ui.Aguarda(r)
-        Return texto
+        Return Mensagem(Sub() Clica(f.CRTBAR1, "IMPRIME"))
     End Function
 
     ' Kinds of the laid-out lines (CP page header, CQ break header, DE detail, TQ break total, BR blank,
@@ -102,12 +73,12 @@ Public Class EmissaoTests
         Try
             Dim f = Emissao()
             Assert.Equal("TODOS", Ui.Run(Function() f.cbModulo.Text))
-            Escolhe(f, "TEMI_LOT")
+            Escolhe(Sub() f.cmdPlst.PerformClick(), "TEMI_LOT")
             Ui.Run(Sub() f.txTitAdicional.Text = "Teste temi")
 
             ' CANCELA while the run goes through the rows stops it after the first: no totals, no preview.
-            Dim r = Ui.Post(Sub() Botao(f, "IMPRIME").PerformClick())
-            Ui.Aguarda(Ui.Post(Sub() Botao(f, "CANCELA").PerformClick()))
+            Dim r = ClicaPost(f.CRTBAR1, "IMPRIME")
+            Ui.Aguarda(ClicaPost(f.CRTBAR1, "CANCELA"))
             Ui.Aguarda(r)
             Assert.Equal("CP CP CP CP CP CQ DE", Tipos("TEMI_LOT"))
             Assert.DoesNotContain(Ui.Forms(), Function(x) x.Name = "Visualizacao")
@@ -124,7 +95,7 @@ Public Class EmissaoTests
             ' Export: the save dialog proposes <code>.txt in the temporary folder; the file holds the column
             ' titles and the detail lines (the break headers and totals are left out of an export).
             Ui.Run(Sub() f.chkDestExp.Value = 1)
-            r = Ui.Post(Sub() Botao(f, "IMPRIME").PerformClick())
+            r = ClicaPost(f.CRTBAR1, "IMPRIME")
             Dim d = Ui.Espera(Function(x) x.Text = "Salva arquivo como")
             Ui.Run(Sub()
                        Assert.Contains(d.Controls.OfType(Of ComboBox)(), Function(c) c.Text = "TEMI_LOT.txt")
@@ -135,10 +106,10 @@ Public Class EmissaoTests
             Assert.Equal("Matrícula Nome Salário", Compacta(arquivo).First())
             Assert.Equal(preview.Where(Function(l) Char.IsDigit(l(0))), Compacta(arquivo).Skip(1))
             Assert.Equal(7, arquivo.Length)
-            Ui.Run(Sub() Botao(f, "SAI").PerformClick())
+            Clica(f.CRTBAR1, "SAI")
         Finally
             IO.Directory.Delete(pasta, True)
-            Apaga("TEMI_LOT")
+            ApagaRelatorio("TEMI_LOT")
             Sessao.Fecha()
         End Try
     End Sub
@@ -150,7 +121,7 @@ Public Class EmissaoTests
                   "ORDERFX", "FUNCIONARIO.funSexo, FUNCIONARIO.funMatricula")
         Try
             Dim f = Emissao()
-            Escolhe(f, "TEMI_SEXO")
+            Escolhe(Sub() f.cmdPlst.PerformClick(), "TEMI_SEXO")
             Assert.Equal("Sexo", Ui.Run(Function() f.lbTitOpc(1).Text))
             ' The filter of the numeric break field, with no WHERE in the report.
             Ui.Run(Sub() f.txOpc(1).Text = "1")
@@ -159,9 +130,9 @@ Public Class EmissaoTests
                          Imprime(f).Skip(3))
             Ui.Run(Sub() f.txOpc(1).Text = "x")
             Assert.Equal("Valor inválido!", Critica(f))
-            Ui.Run(Sub() Botao(f, "SAI").PerformClick())
+            Clica(f.CRTBAR1, "SAI")
         Finally
-            Apaga("TEMI_SEXO")
+            ApagaRelatorio("TEMI_SEXO")
             Sessao.Fecha()
         End Try
     End Sub
@@ -173,19 +144,19 @@ Public Class EmissaoTests
                   "FUNCIONARIO.funSalario >= %3.150,50 AND FUNCIONARIO.funDtAdmissao > @02/03/2015 AND HSIS.CodEmpresa = $[002] AND P_EmpLotac = $[002]")
         Try
             Dim f = Emissao()
-            Escolhe(f, "TEMI_EMP")
+            Escolhe(Sub() f.cmdPlst.PerformClick(), "TEMI_EMP")
             Assert.Equal({"Filial Salarios Pág.: 1", "Lotação ADM", "102 Bruno Lima 3.150,50", "Total Lotação 3.150,50",
                           "Lotação TI", "106 Fábio Nunes 3.700,00", "Total Lotação 3.700,00", "Total Geral 6.850,50"},
                          Imprime(f).Where(Function(l, i) i = 0 OrElse i > 2))
-            Ui.Run(Sub() Botao(f, "SAI").PerformClick())
+            Clica(f.CRTBAR1, "SAI")
 
             Sessao.EscolheEmpresa("001")
             f = Emissao()
-            Escolhe(f, "TEMI_EMP")
+            Escolhe(Sub() f.cmdPlst.PerformClick(), "TEMI_EMP")
             Assert.Equal("A consulta não retornou registros.", Critica(f))
-            Ui.Run(Sub() Botao(f, "SAI").PerformClick())
+            Clica(f.CRTBAR1, "SAI")
         Finally
-            Apaga("TEMI_EMP")
+            ApagaRelatorio("TEMI_EMP")
             Sessao.Fecha()
         End Try
     End Sub
@@ -199,17 +170,17 @@ Public Class EmissaoTests
         Sessao.Sql("UPDATE GRL_ESTR_HEADER_N SET grhEscopo = 2, grhIdDono = 'SUPERVISOR' WHERE grhCodRelat = 'TEMI_PRIV'")
         Try
             Dim f = Emissao("Gerador de Relatórios")
-            Dim lista = Escolhe(f, "TEMI_REST")
+            Dim lista = Escolhe(Sub() f.cmdPlst.PerformClick(), "TEMI_REST")
             Assert.DoesNotContain("TEMI_PRIV", lista)
             ' Restriction: branch 1 and lotação ADM (PESSOA_FUNC); 105 is ADM in branch 2.
             Assert.Equal({"Lotação ADM", "101 Ana Souza 4.200,00", "102 Bruno Lima 3.150,50", "Total Lotação 7.350,50", "Total Geral 7.350,50"},
                          Imprime(f).Skip(3))
             Ui.Run(Sub() f.cbModulo.ListIndex = 0)
             Assert.Equal("Selecione um relatório.", Critica(f))
-            Ui.Run(Sub() Botao(f, "SAI").PerformClick())
+            Clica(f.CRTBAR1, "SAI")
         Finally
-            Apaga("TEMI_REST")
-            Apaga("TEMI_PRIV")
+            ApagaRelatorio("TEMI_REST")
+            ApagaRelatorio("TEMI_PRIV")
             Sessao.Fecha()
         End Try
     End Sub

@@ -6,8 +6,7 @@ Public Class EstruturaTests
 
     <Fact>
     Public Sub Lista_SupervisorVeTodasEmOrdemDeCodigoOuDenominacao()
-        Sessao.Abre()
-        Limpa()
+        Inicia()
         Relatorio("ZTE_A", "Zeta pública", 0, 1, "SUPERVISOR")
         Relatorio("ZTE_B", "Alfa do perfil", 1, 1, "OPER")
         Relatorio("ZTE_C", "Meio privativa", 2, 16, "OUTRO")
@@ -24,8 +23,7 @@ Public Class EstruturaTests
 
     <Fact>
     Public Sub Lista_OperadorVePublicasAsDoPerfilNoModuloEAsSuas()
-        Sessao.Abre()
-        Limpa()
+        Inicia()
         Relatorio("ZTE_A", "Pública", 0, 1, "SUPERVISOR")
         Relatorio("ZTE_B", "Perfil OPER, módulo 1", 1, 1, "OPER")
         Relatorio("ZTE_D", "Perfil OPER, módulo 2", 1, 2, "OPER")
@@ -41,32 +39,25 @@ Public Class EstruturaTests
                End Sub)
         Assert.Equal({"ZTE_A", "ZTE_B", "ZTE_F"}, Codigos(f))
         ' The operator's profile may include and print report definitions, not delete them.
-        ClicaLinha(f, "ZTE_B")
-        Dim r = Clica(f, "EXCLUI")
-        Assert.Equal(Msg(100), Ui.Responde("OK"))
-        Ui.Aguarda(r)
+        ClicaLinha(f.grCot, "ZTE_B")
+        Assert.Equal(Msg(100), Mensagem(Sub() Clica(f, "EXCLUI")))
         Assert.Equal(1, Conta("GRL_ESTR_HEADER_N WHERE grhCodRelat = 'ZTE_B'"))
         Fim(f)
     End Sub
 
     <Fact>
     Public Sub Lista_ExcluiPerguntaEApagaCabecalhoClausulasECampos()
-        Sessao.Abre()
-        Limpa()
+        Inicia()
         Relatorio("ZTE_X", "A excluir", 0, 16, "SUPERVISOR")
         Relatorio("ZTE_Y", "A manter", 0, 16, "SUPERVISOR")
         Dim f = AbreLista()
-        ClicaLinha(f, "ZTE_X")
-        Dim r = Clica(f, "EXCLUI")
-        Assert.Equal(Msg(12), Ui.Responde("No"))
-        Ui.Aguarda(r)
+        ClicaLinha(f.grCot, "ZTE_X")
+        Assert.Equal(Msg(12), Mensagem(Sub() Clica(f, "EXCLUI"), "No"))
         Assert.Equal({6, 6}, Linhas("ZTE_X"))
         ' No refreshes the list and the bar: the row is chosen again.
         Assert.False(Ui.Run(Function() f.Controls.Find("tbBarra", True).OfType(Of ToolStrip)().First().Items("EXCLUI").Enabled))
-        ClicaLinha(f, "ZTE_X")
-        r = Clica(f, "EXCLUI")
-        Ui.Responde("Yes")
-        Ui.Aguarda(r)
+        ClicaLinha(f.grCot, "ZTE_X")
+        Mensagem(Sub() Clica(f, "EXCLUI"), "Yes")
         Assert.Equal({0, 0}, Linhas("ZTE_X"))
         Assert.Equal({6, 6}, Linhas("ZTE_Y"))
         Assert.Equal({"ZTE_Y"}, Codigos(f))
@@ -75,15 +66,14 @@ Public Class EstruturaTests
 
     <Fact>
     Public Sub Lista_ExclusaoQueFalhaNosCamposDesfazTudo()
-        Sessao.Abre()
-        Limpa()
+        Inicia()
         Relatorio("ZTE_X", "Campos travados", 0, 16, "SUPERVISOR")
         Sessao.Sql("CREATE TRIGGER ZTE_TRAVA BEFORE DELETE ON GRL_ESTR_DETALHE FOR EACH ROW " &
                    "IF OLD.grdCodRelat = 'ZTE_X' THEN SIGNAL SQLSTATE '45000' SET MESSAGE_TEXT = 'campos travados'; END IF")
         Dim f = AbreLista()
         Try
-            ClicaLinha(f, "ZTE_X")
-            Dim r = Clica(f, "EXCLUI")
+            ClicaLinha(f.grCot, "ZTE_X")
+            Dim r = ClicaPost(f, "EXCLUI")
             Ui.Responde("Yes")
             Assert.Contains("campos travados", Ui.Responde("Abort"))
             Ui.Aguarda(r)
@@ -100,15 +90,12 @@ Public Class EstruturaTests
 
     <Fact>
     Public Sub Editor_NovoRelatorioSobreVisaoGenericaSalvaReabreEAltera()
-        Sessao.Abre()
-        Limpa()
+        Inicia()
         Visao()
         Dim f = AbreLista()
         Dim e = AbreEditor(f)
         Cabecalho(e, "ZTE_N", "Novo", "Funcionários por lotação")
-        Dim r = Ui.Post(Sub() e.mnuArqIAlvoGen.PerformClick())
-        Escolhe("ZTE_V")
-        Ui.Aguarda(r)
+        Escolhe(Sub() e.mnuArqIAlvoGen.PerformClick(), "ZTE_V")
         Ui.Run(Sub() Assert.Equal("Funcionários", e.lstTabelas.Text))
         For Each c In {"funCodLotacao", "Nome", "Salário"}
             DuploClique(e.lstCampos, c)
@@ -122,14 +109,13 @@ Public Class EstruturaTests
                    e.opTamFonte(1).Value = True
                    Assert.Equal("142", e.txLargForm.Text)
                End Sub)
-        Ui.Aguarda(ClicaEd(e, "SALVA"))
+        Clica(e.ToolBar.ToolStrip, "SALVA")
         Assert.Equal("Novo|Funcionários por lotação|24|2|16|0|SUPERVISOR", CStr(Sessao.Valor("SELECT CONCAT_WS('|', grhDenominacao, grhTituloRelat, grhTipoRelat, " &
                      "grhEscopo, grhNroModulo, grhNivelAcesso, grhIdDono) FROM GRL_ESTR_HEADER_N WHERE grhCodRelat = 'ZTE_N'")))
         Assert.Equal({"FROMFX=FUNCIONARIO", "ORDERFX=FUNCIONARIO.funNome", "TABELAS=FUNCIONARIO,", "TPSQL=9"}, Clausulas("ZTE_N"))
         Dim esperados = {"1 1 funCodLotacao Lotação 10 1 1 0", "9 1 funNome Nome 30 0 0 0", "9 2 funSalario Salário 13 0 0 1"}
         Assert.Equal(esperados, Campos("ZTE_N"))
-        Ui.Aguarda(ClicaEd(e, "SAI"))
-        EsperaFechar()
+        FechaEditor(e)
         Assert.Contains("ZTE_N", Codigos(f))
 
         ' Reopened with a double-click on its row, it shows what was saved.
@@ -144,25 +130,21 @@ Public Class EstruturaTests
                    Assert.Equal({1, 1}, {e.ckControleQuebra.Value, e.ckPagNova.Value})
                End Sub)
         Ui.Aguarda(DefineCampo(e, "Nome", "Nome completo", "35", "10"))
-        Ui.Aguarda(ClicaEd(e, "SALVA"))
+        Clica(e.ToolBar.ToolStrip, "SALVA")
         esperados(1) = "9 1 funNome Nome completo 35 0 0 0"
         Assert.Equal(esperados, Campos("ZTE_N"))
-        Ui.Aguarda(ClicaEd(e, "SAI"))
-        EsperaFechar()
+        FechaEditor(e)
         Fim(f)
     End Sub
 
     <Fact>
     Public Sub Editor_ImportaCopiaDeOutroRelatorioComNovoCodigo()
-        Sessao.Abre()
-        Limpa()
+        Inicia()
         Relatorio("ZTE_S", "Origem", 0, 16, "SUPERVISOR", tipo:=13)
         Dim f = AbreLista()
         Dim e = AbreEditor(f)
         Cabecalho(e, "ZTE_I", "Cópia", "Cópia da origem")
-        Dim r = Ui.Post(Sub() e.mnuArqImport.PerformClick())
-        Escolhe("ZTE_S")
-        Ui.Aguarda(r)
+        Escolhe(Sub() e.mnuArqImport.PerformClick(), "ZTE_S")
         Assert.Equal("Cópia|Cópia da origem|13|0", CStr(Sessao.Valor("SELECT CONCAT_WS('|', grhDenominacao, grhTituloRelat, grhTipoRelat, grhEscopo) " &
                      "FROM GRL_ESTR_HEADER_N WHERE grhCodRelat = 'ZTE_I'")))
         Assert.Equal(Clausulas("ZTE_S"), Clausulas("ZTE_I"))
@@ -179,70 +161,56 @@ Public Class EstruturaTests
         ' The copy is then adjusted and saved like any report.
         Ui.Aguarda(DefineCampo(e, "funNome", "Nome do funcionário", "30", "10"))
         Ui.Run(Sub() Assert.Equal(nomes, Itens(e.lstCmpRelat)))
-        Ui.Aguarda(ClicaEd(e, "SALVA"))
+        Clica(e.ToolBar.ToolStrip, "SALVA")
         esperados(1) = "9 1 funNome Nome do funcionário 30 0 0 0"
         Assert.Equal(esperados, Campos("ZTE_I"))
-        Ui.Aguarda(ClicaEd(e, "SAI"))
-        EsperaFechar()
+        FechaEditor(e)
         Fim(f)
     End Sub
 
     <Fact>
     Public Sub Editor_SairComAlteracaoPerguntaSeSalva()
-        Sessao.Abre()
-        Limpa()
+        Inicia()
         Relatorio("ZTE_S", "Alterada", 0, 16, "SUPERVISOR")
         Dim f = AbreLista()
         Dim e = AbreEditor(f, "ZTE_S")
         Ui.Aguarda(DefineCampo(e, "Nome", "Nome alterado", "30", "10"))
-        Dim r = ClicaEd(e, "SAI")
-        Assert.Equal("Deseja salvar o relatório ?", Ui.Responde("No"))
-        Ui.Aguarda(r)
+        Assert.Equal("Deseja salvar o relatório ?", Mensagem(Sub() Clica(e.ToolBar.ToolStrip, "SAI"), "No"))
         EsperaFechar()
         Assert.Equal("9 1 funNome Nome 30 0 0 0", Campos("ZTE_S")(1))
 
         e = AbreEditor(f, "ZTE_S")
         Ui.Aguarda(DefineCampo(e, "Nome", "Nome alterado", "30", "10"))
-        r = ClicaEd(e, "SAI")
-        Ui.Responde("Yes")
-        Ui.Aguarda(r)
+        Mensagem(Sub() Clica(e.ToolBar.ToolStrip, "SAI"), "Yes")
         Assert.Equal("9 1 funNome Nome alterado 30 0 0 0", Campos("ZTE_S")(1))
         Assert.True(Ui.Run(Function() e.Visible))
-        Ui.Aguarda(ClicaEd(e, "SAI"))
-        EsperaFechar()
+        FechaEditor(e)
         Fim(f)
     End Sub
 
     <Fact>
     Public Sub Editor_CriticasDaDefinicao()
-        Sessao.Abre()
-        Limpa()
+        Inicia()
         Visao()
         Dim f = AbreLista()
         Dim e = AbreEditor(f)
         ' Informação Alvo Genérica asks for the code, the denomination and the title first.
         For Each passo In {Tuple.Create("", "", "", 13), Tuple.Create("ZTE_K", "", "", 14), Tuple.Create("ZTE_K", "Críticas", "", 14)}
             Cabecalho(e, passo.Item1, passo.Item2, passo.Item3)
-            Dim r0 = Ui.Post(Sub() e.mnuArqIAlvoGen.PerformClick())
-            Assert.Equal(Msg(passo.Item4), Ui.Responde("OK"))
-            Ui.Aguarda(r0)
+            Assert.Equal(Msg(passo.Item4), Mensagem(Sub() e.mnuArqIAlvoGen.PerformClick()))
         Next
         Cabecalho(e, "ZTE_K", "Críticas", "Relatório com críticas")
-        Dim r = Ui.Post(Sub() e.mnuArqIAlvoGen.PerformClick())
-        Escolhe("ZTE_V")
-        Ui.Aguarda(r)
+        Escolhe(Sub() e.mnuArqIAlvoGen.PerformClick(), "ZTE_V")
         Assert.Equal(Msg(382), Salva(e))
         DuploClique(e.lstCampos, "funCodLotacao")
-        r = DefineCampo(e, "funCodLotacao", "Lotação do funcionário", "10", "5", quebra:=True)
+        Dim r = DefineCampo(e, "funCodLotacao", "Lotação do funcionário", "10", "5", quebra:=True)
         Assert.Equal(Msg(397), Ui.Responde("OK"))
         Ui.Aguarda(r)
         Ui.Aguarda(DefineCampo(e, "funCodLotacao", "Lotação", "10", "5", quebra:=True))
         Assert.Equal(Msg(398), Salva(e))
         Ui.Aguarda(DefineCampo(e, "funCodLotacao", "Lotação", "10", "5", quebra:=True, controle:=True))
         Assert.Equal(Msg(370), Salva(e))
-        r = ClicaEd(e, "SAI")
-        Ui.Responde("No")
-        Ui.Aguarda(r)
+        Mensagem(Sub() Clica(e.ToolBar.ToolStrip, "SAI"), "No")
         EsperaFechar()
         Assert.Equal(0, Conta("GRL_ESTR_HEADER_N WHERE grhCodRelat = 'ZTE_K'"))
         Fim(f)
@@ -252,41 +220,39 @@ Public Class EstruturaTests
 
     <Fact>
     Public Sub Imprime_TodasOuACorrente()
-        Sessao.Abre()
-        Limpa()
+        Inicia()
         Relatorio("ZTE_P1", "Primeira", 0, 16, "SUPERVISOR")
         Relatorio("ZTE_P2", "Segunda", 2, 16, "OUTRO")
         Dim f = AbreLista()
-        ClicaLinha(f, "ZTE_P2")
-        Ui.Aguarda(Clica(f, "IMPRIME"))
-        Dim p = CType(Ui.Espera(Function(x) TypeOf x Is f77EstruturaRelatorioImprime), f77EstruturaRelatorioImprime)
-        Dim texto = Imprime(p)
+        ClicaLinha(f.grCot, "ZTE_P2")
+        Clica(f, "IMPRIME")
+        Dim p = Janela(Of f77EstruturaRelatorioImprime)()
+        Dim texto = Previa(p)
         Assert.Contains("ZTE_P1 | Primeira", texto)
         Assert.Contains("ZTE_P2 | Segunda", texto)
         Ui.Run(Sub() p.optOpc(1).Value = True)
-        texto = Imprime(p)
+        texto = Previa(p)
         Assert.DoesNotContain("ZTE_P1", texto)
         Assert.Contains("ZTE_P2 | Segunda", texto)
-        Ui.Aguarda(Clica(p, "SAI"))
+        Clica(p, "SAI")
         Fim(f)
     End Sub
 
     <Fact>
     Public Sub Imprime_OperadorRecebeSoAsQuePodeVer()
-        Sessao.Abre()
-        Limpa()
+        Inicia()
         Relatorio("ZTE_P1", "Pública", 0, 1, "SUPERVISOR")
         Relatorio("ZTE_P2", "Perfil, nível 2", 1, 1, "OPER", nivel:=2)
         Relatorio("ZTE_P3", "Perfil, nível 1", 1, 1, "OPER", nivel:=1)
         Relatorio("ZTE_P4", "Privativa do operador", 2, 16, "OPERADOR")
         Relatorio("ZTE_P5", "Privativa de outro", 2, 16, "OUTRO")
         Dim f = AbreLista("OPERADOR")
-        Ui.Aguarda(Clica(f, "IMPRIME"))
-        Dim p = CType(Ui.Espera(Function(x) TypeOf x Is f77EstruturaRelatorioImprime), f77EstruturaRelatorioImprime)
-        Dim texto = Imprime(p)
+        Clica(f, "IMPRIME")
+        Dim p = Janela(Of f77EstruturaRelatorioImprime)()
+        Dim texto = Previa(p)
         Assert.Equal({"ZTE_P1", "ZTE_P2", "ZTE_P4"}, texto.Split({vbCr, vbLf}, StringSplitOptions.RemoveEmptyEntries).
                      Where(Function(l) l.StartsWith("ZTE_")).Select(Function(l) l.Split(" "c)(0)))
-        Ui.Aguarda(Clica(p, "SAI"))
+        Clica(p, "SAI")
         Fim(f)
     End Sub
 
@@ -295,13 +261,12 @@ Public Class EstruturaTests
     ' Opens Desenvolvimento > Definição de Relatório from the main window.
     Private Function AbreLista(Optional ByVal usuario As String = "SUPERVISOR") As f77EstruturaRelatorio
         If usuario <> HSIS.UsrNome Then Sessao.Abre(usuario)
-        Ui.Run(Sub() Sessao.MDI.mnuDesenvOpc(0).PerformClick())
-        Return CType(Ui.Espera(Function(x) TypeOf x Is f77EstruturaRelatorio), f77EstruturaRelatorio)
+        Return AbreDefinicoes()
     End Function
 
     ' Leaves the list with its SAI button, removes this file's rows and closes the main window.
     Private Sub Fim(ByVal f As Form)
-        Ui.Aguarda(Clica(f, "SAI"))
+        Clica(f, "SAI")
         Limpa()
         Sessao.Fecha()
     End Sub
@@ -319,32 +284,10 @@ Public Class EstruturaTests
         Return Grade(f).Select(Function(x) x.Split(" "c)(0)).ToList()
     End Function
 
-    ' A click (or double-click) on the grid row of the report.
-    Private Function ClicaLinha(ByVal f As f77EstruturaRelatorio, ByVal codigo As String, Optional ByVal duplo As Boolean = False) As IAsyncResult
-        Dim g As DataGridView = f.grCot
-        Dim r = Ui.Run(Function() g.Rows.Cast(Of DataGridViewRow)().First(Function(x) CStr(x.Cells(0).Value & "") = codigo).Index)
-        Dim m = GetType(DataGridView).GetMethod(If(duplo, "OnCellMouseDoubleClick", "OnCellMouseClick"), Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-        Return Ui.Post(Sub() m.Invoke(g, {New DataGridViewCellMouseEventArgs(0, r, 2, 2, New MouseEventArgs(MouseButtons.Left, If(duplo, 2, 1), 2, 2, 0))}))
-    End Function
-
-    ' Clicks the button of the screen's standard toolbar (CRTBAR) by its key.
-    Private Function Clica(ByVal f As Form, ByVal chave As String) As IAsyncResult
-        Return Ui.Post(Sub() f.Controls.Find("tbBarra", True).OfType(Of ToolStrip)().First().Items(chave).PerformClick())
-    End Function
-
-    ' IMPRIME on the print screen; returns the preview's text and closes the preview.
-    Private Function Imprime(ByVal p As Form) As String
-        Ui.Aguarda(Clica(p, "IMPRIME"))
-        Dim v = Ui.Espera(Function(x) x.Name = "Visualizacao")
-        Dim texto = Ui.Run(Function() v.Controls("txVisualizacao").Text)
-        Ui.Run(Sub() v.Close())
-        Return texto
-    End Function
-
     ' INCLUI, or a double-click on the report's row (EDITA), opens the modal editor.
     Private Function AbreEditor(ByVal f As f77EstruturaRelatorio, Optional ByVal codigo As String = Nothing) As f77EstruturaRelatorioEdita
-        mEditor = If(codigo Is Nothing, Clica(f, "INCLUI"), ClicaLinha(f, codigo, duplo:=True))
-        Dim e = CType(Ui.Espera(Function(x) TypeOf x Is f77EstruturaRelatorioEdita), f77EstruturaRelatorioEdita)
+        mEditor = If(codigo Is Nothing, ClicaPost(f, "INCLUI"), ClicaLinha(f.grCot, codigo, duplo:=True))
+        Dim e = Janela(Of f77EstruturaRelatorioEdita)()
         ' An existing report shows its first field once the editor is activated.
         If codigo IsNot Nothing Then Ui.Espera(Function(x) x Is e AndAlso e.txTitCampo.Text <> "")
         Return e
@@ -355,17 +298,15 @@ Public Class EstruturaTests
         Ui.Aguarda(mEditor)
     End Sub
 
-    ' Clicks the button of the editor's toolbar by its key.
-    Private Function ClicaEd(ByVal e As f77EstruturaRelatorioEdita, ByVal chave As String) As IAsyncResult
-        Return Ui.Post(Sub() e.ToolBar.ToolStrip.Items.Cast(Of ToolStripItem)().First(Function(i) CStr(i.Tag).Contains(ChrW(13) & chave & ChrW(10))).PerformClick())
-    End Function
+    ' Leaves the editor with its SAI button.
+    Private Sub FechaEditor(ByVal e As f77EstruturaRelatorioEdita)
+        Clica(e.ToolBar.ToolStrip, "SAI")
+        EsperaFechar()
+    End Sub
 
     ' SALVA that is refused: returns the message shown.
     Private Function Salva(ByVal e As f77EstruturaRelatorioEdita) As String
-        Dim r = ClicaEd(e, "SALVA")
-        Dim texto = Ui.Responde("OK")
-        Ui.Aguarda(r)
-        Return texto
+        Return Mensagem(Sub() Clica(e.ToolBar.ToolStrip, "SALVA"))
     End Function
 
     Private Sub Cabecalho(ByVal e As f77EstruturaRelatorioEdita, ByVal cod As String, ByVal denom As String, ByVal titulo As String)
@@ -375,27 +316,6 @@ Public Class EstruturaTests
                    e.txTitRelat.Text = titulo
                End Sub)
     End Sub
-
-    ' Chooses a row of the pick list and clicks OK.
-    Private Sub Escolhe(ByVal codigo As String)
-        Dim pl = Ui.Espera(Function(x) x.Name = "PickList")
-        Ui.Run(Sub()
-                   CType(pl.Controls("lvLista"), ListView).Items.Cast(Of ListViewItem)().First(Function(i) i.Text = codigo).Selected = True
-                   CType(pl.Controls("cmdOK"), Button).PerformClick()
-               End Sub)
-    End Sub
-
-    Private Sub DuploClique(ByVal l As VBLibrary.VB6ListBox, ByVal texto As String)
-        Ui.Run(Sub()
-                   l.ListIndex = Itens(l).IndexOf(texto)
-                   GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(l, {EventArgs.Empty})
-               End Sub)
-    End Sub
-
-    ' The list's items as seen (the fields' fixed-length names are padded with blanks).
-    Private Function Itens(ByVal l As VBLibrary.VB6ListBox) As List(Of String)
-        Return l.Items.Cast(Of String)().Select(Function(x) x.TrimEnd()).ToList()
-    End Function
 
     ' Chooses the field in the report's field list, fills its definition and clicks Salva Campo.
     Private Function DefineCampo(ByVal e As f77EstruturaRelatorioEdita, ByVal campo As String, ByVal titulo As String, ByVal tamanho As String, ByVal ordem As String,
@@ -468,6 +388,11 @@ Public Class EstruturaTests
     Private Function Msg(ByVal codigo As Integer) As String
         Return CStr(Sessao.Valor("SELECT msgTexto FROM SEG_MENSAGEM WHERE msgCodigo = " & codigo))
     End Function
+
+    Private Sub Inicia()
+        Sessao.Abre()
+        Limpa()
+    End Sub
 
     Private Sub Limpa()
         Sessao.Sql("DELETE FROM GRL_ESTR_DETALHE WHERE grdCodRelat LIKE 'ZTE%'")

@@ -11,8 +11,7 @@ Public Class InfAlvoTests
         For Each l In linhas
             Sessao.Sql("INSERT INTO GRL_INFOR_ALVO_N (griCodInfAlvo, griTipoBanco, griDenominacao, griFROM, griWHERE, griORDER, griComentario, griRelTabelas, griPropSentenca) VALUES (" & l & ")")
         Next
-        Ui.Run(Sub() Sessao.MDI.mnuCadOpc(0).PerformClick())
-        Return DirectCast(Ui.Espera(Function(f) TypeOf f Is f77InfAlvo), f77InfAlvo)
+        Return AbreInfAlvo()
     End Function
 
     Private Shared Sub FechaTudo()
@@ -23,23 +22,10 @@ Public Class InfAlvoTests
         Sessao.Fecha()
     End Sub
 
-    Private Shared Function Botao(ByVal barra As CRToolBar80.CRTBAR, ByVal chave As String) As ToolStripItem
-        Return barra.Controls.OfType(Of ToolStrip)().First().Items(chave)
-    End Function
-
     ' The bar as CR_SetBarra digits: 0 hidden, 1 enabled, 2 shown disabled.
     Private Shared Function Barra(ByVal b As CRToolBar80.CRTBAR) As String
         Return Ui.Run(Function() String.Concat({"INCLUI", "EDITA", "EXCLUI", "SALVA", "CANCELA", "NAOUSADO", "IMPRIME"}.Select(
             Function(k) If(Not Botao(b, k).Available, "0", If(Botao(b, k).Enabled, "1", "2")))))
-    End Function
-
-    Private Shared Sub Clica(ByVal b As CRToolBar80.CRTBAR, ByVal chave As String)
-        Ui.Run(Sub() Botao(b, chave).PerformClick())
-    End Sub
-
-    ' For a button that opens a modal window or a message box.
-    Private Shared Function ClicaPost(ByVal b As CRToolBar80.CRTBAR, ByVal chave As String) As IAsyncResult
-        Return Ui.Post(Sub() Botao(b, chave).PerformClick())
     End Function
 
     ' Grid rows with a code, as "code|Sql|denominação".
@@ -47,19 +33,6 @@ Public Class InfAlvoTests
         Return Ui.Run(Function() DirectCast(t.grCot, DataGridView).Rows.Cast(Of DataGridViewRow)().
             Where(Function(r) Trim(CStr(r.Cells(0).Value)) <> "").
             Select(Function(r) CStr(r.Cells(0).Value & "|" & r.Cells(1).Value & "|" & r.Cells(2).Value)).ToList())
-    End Function
-
-    ' A mouse click (or double click) on the grid row "code|Sql".
-    Private Shared Function ClicaLinha(ByVal t As f77InfAlvo, ByVal chave As String, Optional ByVal duplo As Boolean = False) As IAsyncResult
-        Return Ui.Post(Sub()
-                           Dim i = Grade(t).FindIndex(Function(l) l.StartsWith(chave & "|"))
-                           Dim m = GetType(DataGridView).GetMethod(If(duplo, "OnCellMouseDoubleClick", "OnCellMouseClick"), Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-                           m.Invoke(t.grCot, {New DataGridViewCellMouseEventArgs(0, i, 1, 1, New MouseEventArgs(MouseButtons.Left, If(duplo, 2, 1), 1, 1, 0))})
-                       End Sub)
-    End Function
-
-    Private Shared Function Itens(ByVal l As VBLibrary.VB6ListBox) As String()
-        Return Ui.Run(Function() Enumerable.Range(0, l.ListCount).Select(Function(i) l.List(i)).ToArray())
     End Function
 
     Private Shared Function Linha(ByVal codigo As String, ByVal tipo As Integer) As String
@@ -77,7 +50,7 @@ Public Class InfAlvoTests
             Assert.Contains("TIA1|Gen|Visão teste", Grade(t))
             Assert.Equal("1222201", Barra(t.CRTBAR1))
 
-            Ui.Aguarda(ClicaLinha(t, "TIA1"))
+            Ui.Aguarda(ClicaLinha(t.grCot, "TIA1"))
             Assert.Equal({"Funcionários", "Rubricas"}, Itens(t.lstTabelas))
             ' Fields by description, by name where the dictionary has none.
             Assert.Equal({"Matrícula", "Nome"}, Itens(t.lstCampos).Take(2))
@@ -87,9 +60,7 @@ Public Class InfAlvoTests
             Ui.Run(Sub() t.lstTabelas.ListIndex = 1)
             Assert.Equal({"Código da rubrica", "Descrição"}, Itens(t.lstCampos))
 
-            Dim r = ClicaPost(t.CRTBAR1, "EXCLUI")
-            Assert.Contains("exclusão", Ui.Responde("Yes"))
-            Ui.Aguarda(r)
+            Assert.Contains("exclusão", Mensagem(Sub() Clica(t.CRTBAR1, "EXCLUI"), "Yes"))
             Assert.Null(Linha("TIA1", 9))
             Assert.DoesNotContain(Grade(t), Function(l) l.StartsWith("TIA1|"))
             Assert.Equal("1222201", Barra(t.CRTBAR1))
@@ -108,27 +79,23 @@ Public Class InfAlvoTests
         Try
             Assert.Contains("TIA2|Acc|Acc", Grade(t))
             Assert.Contains("TIA2|Gen|Gen", Grade(t))
-            Ui.Aguarda(ClicaLinha(t, "TIA2|Acc"))
+            Ui.Aguarda(ClicaLinha(t.grCot, "TIA2|Acc"))
             Assert.Equal({"Rubricas"}, Itens(t.lstTabelas))
             Ui.Run(Sub() t.opDenom(1).Value = True)
             Assert.Equal({"RUBRICA"}, Itens(t.lstTabelas))
             Assert.Equal({"rubCodigoRubrica", "rubDescricao"}, Itens(t.lstCampos))
-            Ui.Aguarda(ClicaLinha(t, "TIA2|Gen"))
+            Ui.Aguarda(ClicaLinha(t.grCot, "TIA2|Gen"))
             Assert.Equal({"FUNCIONARIO"}, Itens(t.lstTabelas))
             Assert.Equal("funMatricula", Itens(t.lstCampos)(0))
 
-            Dim r = ClicaPost(t.CRTBAR1, "EXCLUI")
-            Ui.Responde("No")
-            Ui.Aguarda(r)
+            Mensagem(Sub() Clica(t.CRTBAR1, "EXCLUI"), "No")
             Assert.NotNull(Linha("TIA2", 9))
-            r = ClicaPost(t.CRTBAR1, "EXCLUI")
-            Ui.Responde("Yes")
-            Ui.Aguarda(r)
+            Mensagem(Sub() Clica(t.CRTBAR1, "EXCLUI"), "Yes")
             Assert.Null(Linha("TIA2", 9))
             Assert.NotNull(Linha("TIA2", 0))
 
             Sessao.Sql("INSERT INTO GRL_INFOR_ALVO_N (griCodInfAlvo, griTipoBanco, griDenominacao) VALUES ('TIA3', 2, 'Nova')")
-            Ui.Aguarda(ClicaLinha(t, "TIA2|Acc"))
+            Ui.Aguarda(ClicaLinha(t.grCot, "TIA2|Acc"))
             Clica(t.CRTBAR1, "CANCELA")
             Assert.Contains("TIA3|Svr|Nova", Grade(t))
             Assert.Equal("1222201", Barra(t.CRTBAR1))
@@ -142,7 +109,7 @@ Public Class InfAlvoTests
         Dim t = AbreLista()
         Try
             Dim r = ClicaPost(t.CRTBAR1, "INCLUI")
-            Dim e = DirectCast(Ui.Espera(Function(f) TypeOf f Is f77InfAlvoEdita), f77InfAlvoEdita)
+            Dim e = Janela(Of f77InfAlvoEdita)()
             Ui.Run(Sub()
                        e.txCodInfAlvo.Text = "TIA4"
                        e.txDenominacao.Text = "Func. e rubricas"
@@ -168,8 +135,8 @@ Public Class InfAlvoTests
             Ui.Aguarda(r)
             Assert.Contains("TIA4|Gen|Func. e rubricas", Grade(t))
 
-            r = ClicaLinha(t, "TIA4", duplo:=True)
-            e = DirectCast(Ui.Espera(Function(f) TypeOf f Is f77InfAlvoEdita), f77InfAlvoEdita)
+            r = ClicaLinha(t.grCot, "TIA4", duplo:=True)
+            e = Janela(Of f77InfAlvoEdita)()
             Ui.Run(Sub()
                        Assert.False(e.txCodInfAlvo.Enabled)
                        Assert.Equal("TIA4", e.txCodInfAlvo.Text)
@@ -197,17 +164,14 @@ Public Class InfAlvoTests
         Dim t = AbreLista()
         Try
             Dim r = ClicaPost(t.CRTBAR1, "INCLUI")
-            Dim e = DirectCast(Ui.Espera(Function(f) TypeOf f Is f77InfAlvoEdita), f77InfAlvoEdita)
+            Dim e = Janela(Of f77InfAlvoEdita)()
             Dim salva = Function(codigo As String, denom As String, from As String)
                             Ui.Run(Sub()
                                        e.txCodInfAlvo.Text = codigo
                                        e.txDenominacao.Text = denom
                                        e.txFrom.Text = from
                                    End Sub)
-                            Dim s = ClicaPost(e.CRTBAR1, "SALVA")
-                            Dim texto = Ui.Responde("OK")
-                            Ui.Aguarda(s)
-                            Return texto
+                            Return Mensagem(Sub() Clica(e.CRTBAR1, "SALVA"))
                         End Function
             Assert.Equal("O código deve ser informado.", salva("", "Denom", ""))
             Assert.Contains("não pode começar com ""I""", salva("iTIA5", "Denom", ""))
@@ -233,10 +197,10 @@ Public Class InfAlvoTests
     Public Sub EditorInfAlvo_EditaVisaoDoSistemaAvisaEMantemPropriedade()
         Dim t = AbreLista("'TIA6', 9, 'Do sistema', 'FUNCIONARIO', '', '', '', 'FUNCIONARIO,', 1")
         Try
-            Ui.Aguarda(ClicaLinha(t, "TIA6"))
+            Ui.Aguarda(ClicaLinha(t.grCot, "TIA6"))
             Dim r = ClicaPost(t.CRTBAR1, "EDITA")
             Assert.Contains("fornecida com o sistema", Ui.Responde("OK"))
-            Dim e = DirectCast(Ui.Espera(Function(f) TypeOf f Is f77InfAlvoEdita), f77InfAlvoEdita)
+            Dim e = Janela(Of f77InfAlvoEdita)()
             Assert.Equal({"Funcionários"}, Itens(e.lstTabSel))
             Ui.Run(Sub() e.txComentario.Text = "Alterado")
             Clica(e.CRTBAR1, "SALVA")
@@ -250,12 +214,8 @@ Public Class InfAlvoTests
 
     Private Shared Function Imprime(ByVal p As f77InfAlvoImprime, ByVal opcao As Integer) As String()
         Ui.Run(Sub() p.optOpc(opcao).Value = True)
-        Clica(p.CRTBAR1, "IMPRIME")
-        Dim v = Ui.Espera(Function(f) f.Name = "Visualizacao")
-        Dim texto = Ui.Run(Function() v.Controls("txVisualizacao").Text)
-        Ui.Run(Sub() v.Close())
         ' The rows follow the dashes and the column names.
-        Return texto.Replace(vbCr, "").Split(ChrW(10)).SkipWhile(Function(l) Not l.StartsWith("---")).Skip(2).Where(Function(l) l <> "").ToArray()
+        Return Previa(p.CRTBAR1).Replace(vbCr, "").Split(ChrW(10)).SkipWhile(Function(l) Not l.StartsWith("---")).Skip(2).Where(Function(l) l <> "").ToArray()
     End Function
 
     <Fact>
@@ -263,9 +223,9 @@ Public Class InfAlvoTests
         Dim t = AbreLista("'TIA7', 9, 'Primeira', '', '', '', '', '', 2",
                           "'TIA8', 9, 'Segunda', '', '', '', '', '', 2")
         Try
-            Ui.Aguarda(ClicaLinha(t, "TIA8"))
+            Ui.Aguarda(ClicaLinha(t.grCot, "TIA8"))
             Clica(t.CRTBAR1, "IMPRIME")
-            Dim p = DirectCast(Ui.Espera(Function(f) TypeOf f Is f77InfAlvoImprime), f77InfAlvoImprime)
+            Dim p = Janela(Of f77InfAlvoImprime)()
             Dim todos = Imprime(p, 0)
             Assert.Contains(todos, Function(l) l.StartsWith("TIA7 | 9 | Primeira"))
             Assert.Contains(todos, Function(l) l.StartsWith("TIA8 | 9 | Segunda"))
@@ -284,7 +244,7 @@ Public Class InfAlvoTests
         Try
             Assert.StartsWith("000TIA|", Grade(t)(0))
             Clica(t.CRTBAR1, "IMPRIME")
-            Dim p = DirectCast(Ui.Espera(Function(f) TypeOf f Is f77InfAlvoImprime), f77InfAlvoImprime)
+            Dim p = Janela(Of f77InfAlvoImprime)()
             Assert.True(Ui.Run(Function() p.optOpc(1).Enabled))
             Assert.StartsWith("000TIA | 2 | Primeira da lista", Assert.Single(Imprime(p, 1)))
         Finally

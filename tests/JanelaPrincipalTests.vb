@@ -2,11 +2,15 @@
 ' recorder and J18 idle and time-of-day lock, driven from the main window.
 Public Class JanelaPrincipalTests
 
-    Private Shared Function Botao(ByVal chave As String) As ToolStripItem
-        Return Ui.Run(Function() Sessao.MDI.Toolbar.ToolStrip.Items.Cast(Of ToolStripItem)().First(Function(i) CStr(i.Tag).Contains(Chr(13) & chave & Chr(10))))
-    End Function
+    ' The main window's toolbar (My.Forms is per thread: read on the UI thread).
+    Private Shared ReadOnly Property Barra As ToolStrip
+        Get
+            Return Ui.Run(Function() Sessao.MDI.Toolbar.ToolStrip)
+        End Get
+    End Property
 
-    Private Shared Sub Clica(ByVal f As Form, ByVal texto As String)
+    ' Clicks the button with this caption on the window.
+    Private Shared Sub ClicaBotao(ByVal f As Form, ByVal texto As String)
         Ui.Run(Sub()
                    Dim fila As New Queue(Of Control)(f.Controls.Cast(Of Control)())
                    Do
@@ -22,10 +26,13 @@ Public Class JanelaPrincipalTests
                End Sub)
     End Sub
 
-    Private Shared Function InfAlvo() As Form
-        Ui.Run(Sub() Sessao.MDI.mnuCadOpc(0).PerformClick())
-        Return Ui.Espera(Function(f) TypeOf f Is f77InfAlvo)
-    End Function
+    ' Waits up to 20 seconds for the condition.
+    Private Shared Sub EsperaQue(ByVal condicao As Func(Of Boolean))
+        Dim fim = DateTime.Now.AddSeconds(20)
+        Do Until condicao() OrElse DateTime.Now > fim
+            Thread.Sleep(100)
+        Loop
+    End Sub
 
     <Fact>
     Public Sub Empresa_EscolhaGravadaFechaPainelERecusaComTelaAberta()
@@ -43,7 +50,7 @@ Public Class JanelaPrincipalTests
                        Assert.True(Sessao.MDI.picSelEmp.Visible)
                        Sessao.MDI.cmdFecha.PerformClick()
                        Assert.False(Sessao.MDI.picSelEmp.Visible)
-                       Botao("EMPRESA").PerformClick()
+                       Clica(Barra, "EMPRESA")
                        Assert.True(Sessao.MDI.picSelEmp.Visible)
                    End Sub)
             Sessao.EscolheEmpresa("001")
@@ -52,10 +59,8 @@ Public Class JanelaPrincipalTests
                        Assert.False(Sessao.MDI.picSelEmp.Visible)
                    End Sub)
 
-            Dim tela = InfAlvo()
-            Dim r = Ui.Post(Sub() Sessao.MDI.mnuArqOpc(0).PerformClick())
-            Assert.Equal("Feche todas as telas para selecionar Empresa!", Ui.Responde("OK"))
-            Ui.Aguarda(r)
+            Dim tela = AbreInfAlvo()
+            Assert.Equal("Feche todas as telas para selecionar Empresa!", Mensagem(Sub() Sessao.MDI.mnuArqOpc(0).PerformClick()))
             Assert.False(Ui.Run(Function() Sessao.MDI.picSelEmp.Visible))
             Sessao.Fecha()
             Assert.True(tela.IsDisposed)
@@ -100,12 +105,12 @@ Public Class JanelaPrincipalTests
             Assert.True(Ui.Run(Function() Sessao.MDI.mnuArqOpc(2).Checked))
             Ui.Run(Sub() Sessao.MDI.mnuArqOpc(2).PerformClick())
             Assert.False(Ui.Run(Function() Sessao.MDI.mnuArqOpc(2).Checked))
-            Dim tela = InfAlvo()
+            Dim tela = AbreInfAlvo()
             Assert.Equal(ToolStripItemDisplayStyle.Image, estilo(tela))
             Ui.Run(Sub() VBLibrary.VB6Methods.Unload6(tela))
             Ui.Run(Sub() Sessao.MDI.mnuArqOpc(2).PerformClick())
             Assert.True(Ui.Run(Function() Sessao.MDI.mnuArqOpc(2).Checked))
-            Assert.Equal(ToolStripItemDisplayStyle.ImageAndText, estilo(InfAlvo()))
+            Assert.Equal(ToolStripItemDisplayStyle.ImageAndText, estilo(AbreInfAlvo()))
         Finally
             HSIS.MostraTituloTBar = True
             Sessao.Fecha()
@@ -115,16 +120,12 @@ Public Class JanelaPrincipalTests
     <Fact>
     Public Sub Sair_PerguntaNaoMantemSimFechaTelasEConexao()
         Sessao.Abre()
-        For Each saida As Action In {Sub() Sessao.MDI.mnuArqOpc(4).PerformClick(), Sub() Botao("SAI").PerformClick(), Sub() Sessao.MDI.Close()}
-            Dim r = Ui.Post(saida)
-            Assert.Equal("Confirma o encerramento do Gerador de Relatórios?", Ui.Responde("No"))
-            Ui.Aguarda(r)
+        For Each saida As Action In {Sub() Sessao.MDI.mnuArqOpc(4).PerformClick(), Sub() Clica(Barra, "SAI"), Sub() Sessao.MDI.Close()}
+            Assert.Equal("Confirma o encerramento do Gerador de Relatórios?", Mensagem(saida, "No"))
             Assert.True(Ui.Run(Function() Sessao.MDI.Visible AndAlso HSIS.BDConexao IsNot Nothing))
         Next
-        Dim tela = InfAlvo()
-        Dim fim = Ui.Post(Sub() Botao("SAI").PerformClick())
-        Ui.Responde("Yes")
-        Ui.Aguarda(fim)
+        Dim tela = AbreInfAlvo()
+        Mensagem(Sub() Clica(Barra, "SAI"), "Yes")
         Assert.True(tela.IsDisposed)
         Assert.True(ZalveLin.My.MyProject.Forms.m_MDIGerRelat Is Nothing OrElse ZalveLin.My.MyProject.Forms.m_MDIGerRelat.IsDisposed)
         Assert.Null(HSIS.BDConexao)
@@ -139,7 +140,7 @@ Public Class JanelaPrincipalTests
         Assert.StartsWith("Arquivo de ajuda: ", Ui.Run(Function() ajuda.Controls("txAjuda").Text))
         Ui.Run(Sub()
                    ajuda.Close()
-                   Botao("AJUDA").PerformClick()
+                   Clica(Barra, "AJUDA")
                End Sub)
         Dim outra = Ui.Espera(Function(f) f.Name = "Ajuda")
         Ui.Run(Sub() outra.Close())
@@ -155,7 +156,7 @@ Public Class JanelaPrincipalTests
         Assert.Contains("Usuário: SUPERVISOR", texto)
         Assert.Contains("Empresa: 002 - Filial", texto)
         Assert.Contains("Fonte de dados: zalvelin", texto)
-        Clica(sobre, "OK")
+        ClicaBotao(sobre, "OK")
         Ui.Aguarda(r)
         Assert.True(sobre.IsDisposed OrElse Not sobre.Visible)
         Sessao.Fecha()
@@ -183,14 +184,11 @@ Public Class JanelaPrincipalTests
         Dim antes = Calculadoras()
         Dim novas As New List(Of Integer)
         Try
-            Ui.Run(Sub() Botao("CALC").PerformClick())
-            Dim fim = DateTime.Now.AddSeconds(20)
-            Do Until CR_f76Executando("Calculadora") OrElse DateTime.Now > fim
-                Thread.Sleep(100)
-            Loop
+            Clica(Barra, "CALC")
+            EsperaQue(Function() CR_f76Executando("Calculadora"))
             novas = Calculadoras().Except(antes).ToList()
             Assert.Single(novas)
-            Ui.Run(Sub() Botao("CALC").PerformClick())
+            Clica(Barra, "CALC")
             novas = Calculadoras().Except(antes).ToList()
             Assert.Single(novas)
         Finally
@@ -211,13 +209,13 @@ Public Class JanelaPrincipalTests
         Try
             Sessao.Sql("UPDATE SEG_MODULO_OPCAO SET opcValor = '0' WHERE modNroModulo = 9 AND opcNroOpcao = 26")
             Sessao.Abre()
-            Ui.Run(Sub() Botao("GRAVATELA").PerformClick())
+            Clica(Barra, "GRAVATELA")
             Dim gravador = Ui.Espera(Function(f) f.Text = "Gravador de Tela")
             Ui.Run(Sub() gravador.Close())
             Sessao.Sql("UPDATE SEG_MODULO_OPCAO SET opcValor = '1' WHERE modNroModulo = 9 AND opcNroOpcao = 26")
             Sessao.Abre()
-            Assert.False(Ui.Run(Function() Botao("GRAVATELA").Visible))
-            Assert.True(Ui.Run(Function() Botao("CALC").Visible))
+            Assert.False(Ui.Run(Function() Botao(Barra, "GRAVATELA").Visible))
+            Assert.True(Ui.Run(Function() Botao(Barra, "CALC").Visible))
         Finally
             Sessao.Sql("UPDATE SEG_MODULO_OPCAO SET opcValor = '" & valor & "' WHERE modNroModulo = 9 AND opcNroOpcao = 26")
             Sessao.Fecha()
@@ -231,23 +229,26 @@ Public Class JanelaPrincipalTests
     ' for the unlock (File > Sair on again).
     Private Shared Sub Desbloqueia(ByVal prompt As Form)
         Ui.Run(Sub() UltimaEntrada.SetValue(Nothing, Environment.TickCount))
-        Clica(prompt, "OK")
-        Dim fim = DateTime.Now.AddSeconds(20)
-        Do Until Ui.Run(Function() Sessao.MDI.mnuArqOpc(4).Enabled) OrElse DateTime.Now > fim
-            Thread.Sleep(100)
-        Loop
+        ClicaBotao(prompt, "OK")
+        EsperaQue(Function() Ui.Run(Function() Sessao.MDI.mnuArqOpc(4).Enabled))
     End Sub
 
     Private Shared Function Auditoria(ByVal desde As Object, ByVal texto As String) As Object
         Return Sessao.Valor("SELECT COUNT(*) FROM SEG_AUDITORIA WHERE audUserID = 'OPERADOR' AND audSequencia > " & desde & " AND audMensagem = '" & texto & "'")
     End Function
 
+    Private Const SemRestricao = "UPDATE SEG_USUARIO SET usrRestricaoHorario = 0, usrHoraInicio = '07:00:00', usrHoraFim = '19:00:00' WHERE usrCodigo = 'OPERADOR'"
+
+    Private Shared Sub ApagaAuditoria(ByVal desde As Object)
+        Sessao.Sql("DELETE FROM SEG_AUDITORIA WHERE audUserID = 'OPERADOR' AND audSequencia > " & desde & " AND audMensagem LIKE 'Módulo%'")
+    End Sub
+
     <Fact>
     Public Sub Bloqueio_InatividadeBloqueiaELoginDesbloqueia()
         Sessao.Abre("OPERADOR", "001")
         Dim desde = Sessao.Valor("SELECT COALESCE(MAX(audSequencia), 0) FROM SEG_AUDITORIA")
         Try
-            Dim tela = InfAlvo()
+            Dim tela = AbreInfAlvo()
             ' The idle clock reports the last input eleven minutes ago (over the user's limit of
             ' ten) until the lock asks for the user; the new window's pointer events reset it.
             Dim prompt As Form = Nothing
@@ -272,7 +273,7 @@ Public Class JanelaPrincipalTests
                    End Sub)
             Assert.Equal(1, CInt(Auditoria(desde, "Módulo desbloqueado")))
         Finally
-            Sessao.Sql("DELETE FROM SEG_AUDITORIA WHERE audUserID = 'OPERADOR' AND audSequencia > " & desde & " AND audMensagem LIKE 'Módulo%'")
+            ApagaAuditoria(desde)
             Sessao.Fecha()
         End Try
     End Sub
@@ -287,14 +288,14 @@ Public Class JanelaPrincipalTests
         Try
             Sessao.Abre("OPERADOR", "")
             Dim prompt = Ui.Espera(Function(f) f.Text = "Desbloqueio")
-            Assert.False(Ui.Run(Function() Sessao.MDI.mnuArqOpc(0).Enabled OrElse Botao("EMPRESA").Enabled))
+            Assert.False(Ui.Run(Function() Sessao.MDI.mnuArqOpc(0).Enabled OrElse Botao(Barra, "EMPRESA").Enabled))
             Assert.Equal(1, CInt(Auditoria(desde, "Módulo bloqueado por entrada em horário restrito")))
-            Sessao.Sql("UPDATE SEG_USUARIO SET usrRestricaoHorario = 0, usrHoraInicio = '07:00:00', usrHoraFim = '19:00:00' WHERE usrCodigo = 'OPERADOR'")
+            Sessao.Sql(SemRestricao)
             Desbloqueia(prompt)
             Assert.True(Ui.Run(Function() Sessao.MDI.mnuArqOpc(0).Enabled))
         Finally
-            Sessao.Sql("UPDATE SEG_USUARIO SET usrRestricaoHorario = 0, usrHoraInicio = '07:00:00', usrHoraFim = '19:00:00' WHERE usrCodigo = 'OPERADOR'")
-            Sessao.Sql("DELETE FROM SEG_AUDITORIA WHERE audUserID = 'OPERADOR' AND audSequencia > " & desde & " AND audMensagem LIKE 'Módulo%'")
+            Sessao.Sql(SemRestricao)
+            ApagaAuditoria(desde)
             Sessao.Fecha()
         End Try
     End Sub

@@ -59,4 +59,11 @@ Friend Module Sessao
         If rs.EOF Then Return Nothing
         Return rs.Fields(0).Value
     End Function
+
+    ' Deletes a report definition (header, clauses, fields) and its laid-out lines.
+    Friend Sub ApagaRelatorio(ByVal cod As String)
+        For Each t In {"GRL_ESTR_HEADER_N WHERE grhCodRelat", "GRL_HEADER_CLAUSULA WHERE grhCodRelat", "GRL_ESTR_DETALHE WHERE grdCodRelat", "GRL_RELATORIO WHERE grrCodRelat"}
+            Sql("DELETE FROM " & t & " = '" & cod & "'")
+        Next
+    End Sub
 End Module
