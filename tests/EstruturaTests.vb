@@ -12,6 +12,7 @@ Public Class EstruturaTests
         Relatorio("ZTE_C", "Meio privativa", 2, 16, "OUTRO")
         Dim f = AbreLista()
         Assert.Equal({"ZTE_A Zeta pública Público", "ZTE_B Alfa do perfil Perfil", "ZTE_C Meio privativa Privativo"}, Grade(f))
+        Assert.True(Pintada(f.grCot, "ZTE_B", 1), "texto da linha não aparece")
         Ui.Run(Sub()
                    Assert.Equal("TODOS", f.cbModulo.Text)
                    Assert.False(f.cbModulo.Enabled)

@@ -48,6 +48,7 @@ Public Class InfAlvoTests
         Dim t = AbreLista("'TIA1', 9, 'Visão teste', '', '', '', '', 'FUNCIONARIO,RUBRICA,', 2")
         Try
             Assert.Contains("TIA1|Gen|Visão teste", Grade(t))
+            Assert.True(Pintada(t.grCot, "TIA1", 2), "texto da linha não aparece")
             Assert.Equal("1222201", Barra(t.CRTBAR1))
 
             Ui.Aguarda(ClicaLinha(t.grCot, "TIA1"))

@@ -66,6 +66,20 @@ Friend Module Tela
                       End Function)
     End Function
 
+    ' Whether the cell of that row and column shows text on screen: its painted area holds more than
+    ' the background and the grid line colours.
+    Friend Function Pintada(ByVal g As DataGridView, ByVal chave As String, ByVal coluna As Integer) As Boolean
+        Dim i = Linha(g, chave)
+        Return Ui.Run(Function()
+                          Dim r = g.GetCellDisplayRectangle(coluna, i, False)
+                          Using b As New Drawing.Bitmap(g.Width, g.Height)
+                              g.DrawToBitmap(b, New Drawing.Rectangle(0, 0, g.Width, g.Height))
+                              Return (From x In Enumerable.Range(r.Left, r.Width) From y In Enumerable.Range(r.Top, r.Height)
+                                      Select b.GetPixel(x, y)).Distinct().Count() > 3
+                          End Using
+                      End Function)
+    End Function
+
     ' A mouse click (or double click) on that row, as a step of its own: a double click may open a modal window.
     Friend Function ClicaLinha(ByVal g As DataGridView, ByVal chave As String, Optional ByVal duplo As Boolean = False) As IAsyncResult
         Dim i = Linha(g, chave)

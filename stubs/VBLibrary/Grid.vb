@@ -46,7 +46,6 @@ Namespace VBLibrary
             MyBase.SelectionMode = DataGridViewSelectionMode.FullRowSelect
             ColumnHeadersHeightSizeMode = DataGridViewColumnHeadersHeightSizeMode.DisableResizing
             ColumnHeadersDefaultCellStyle.WrapMode = DataGridViewTriState.False
-            RowTemplate.Height = 16
         End Sub
 
         ' ------------------------------------------------ designer settings (mostly stored)
