@@ -157,4 +157,4 @@ INSERT IGNORE INTO DCN_CAMPO (cmpTabNome, cmpNroCampo, cmpNome, cmpdescricao, cm
   ('RUBRICA', 2, 'rubDescricao', 'Descrição', 10, 40);
 
 INSERT IGNORE INTO GRL_INFOR_ALVO_N (griCodInfAlvo, griTipoBanco, griDenominacao, griFROM, griWHERE, griORDER, griComentario, griRelTabelas, griPropSentenca) VALUES
-  ('FUNC', 1, 'Funcionários', 'FUNCIONARIO', '', 'FUNCIONARIO.funNome', 'Exemplo', 'FUNCIONARIO,', 2);
+  ('FUNC', 9, 'Funcionários', 'FUNCIONARIO', '', 'FUNCIONARIO.funNome', 'Exemplo', 'FUNCIONARIO,', 2);

@@ -92,11 +92,10 @@ Public Class EstruturaTests
     <Fact>
     Public Sub Editor_NovoRelatorioSobreVisaoGenericaSalvaReabreEAltera()
         Inicia()
-        Visao()
         Dim f = AbreLista()
         Dim e = AbreEditor(f)
         Cabecalho(e, "ZTE_N", "Novo", "Funcionários por lotação")
-        Escolhe(Sub() e.mnuArqIAlvoGen.PerformClick(), "ZTE_V")
+        Escolhe(Sub() e.mnuArqIAlvoGen.PerformClick(), "FUNC")
         Ui.Run(Sub() Assert.Equal("Funcionários", e.lstTabelas.Text))
         For Each c In {"funCodLotacao", "Nome", "Salário"}
             DuploClique(e.lstCampos, c)
@@ -192,7 +191,6 @@ Public Class EstruturaTests
     <Fact>
     Public Sub Editor_CriticasDaDefinicao()
         Inicia()
-        Visao()
         Dim f = AbreLista()
         Dim e = AbreEditor(f)
         ' Informação Alvo Genérica asks for the code, the denomination and the title first.
@@ -201,7 +199,7 @@ Public Class EstruturaTests
             Assert.Equal(Msg(passo.Item4), Mensagem(Sub() e.mnuArqIAlvoGen.PerformClick()))
         Next
         Cabecalho(e, "ZTE_K", "Críticas", "Relatório com críticas")
-        Escolhe(Sub() e.mnuArqIAlvoGen.PerformClick(), "ZTE_V")
+        Escolhe(Sub() e.mnuArqIAlvoGen.PerformClick(), "FUNC")
         Assert.Equal(Msg(382), Salva(e))
         DuploClique(e.lstCampos, "funCodLotacao")
         Dim r = DefineCampo(e, "funCodLotacao", "Lotação do funcionário", "10", "5", quebra:=True)
@@ -334,12 +332,6 @@ Public Class EstruturaTests
                End Sub)
         Return Ui.Post(Sub() e.cmdDefCmdOK.PerformClick())
     End Function
-
-    ' A generic view (griTipoBanco 9) on FUNCIONARIO for the pick list.
-    Private Sub Visao()
-        Sessao.Sql("INSERT INTO GRL_INFOR_ALVO_N (griCodInfAlvo, griTipoBanco, griDenominacao, griFROM, griWHERE, griORDER, griComentario, griRelTabelas, griPropSentenca) " &
-                   "VALUES ('ZTE_V', 9, 'ZTE funcionários', 'FUNCIONARIO', '', 'FUNCIONARIO.funNome', '', 'FUNCIONARIO,', 2)")
-    End Sub
 
     Private Function Clausulas(ByVal cod As String) As List(Of String)
         Return Lista($"SELECT CONCAT(grhCodClausula, '=', grhTextoSegmento) FROM GRL_HEADER_CLAUSULA WHERE grhCodRelat = '{cod}' ORDER BY 1")
