@@ -103,7 +103,11 @@ Public Class DialogosTests
         Try
             Dim ed = AbreEditor(cod)
             Dim cf = Dialogo(Of f77ClausulasFixas)(Sub() Clica(ed, "CLFIXA"))
+            ' Entering Relacionamentos shows the hint (600) once, not again when its box is closed.
+            Assert.Contains("cláusula FROM", Mensagem(Sub() cf.txRelacionamentosFx.Focus()))
+            Assert.Throws(Of TimeoutException)(Sub() Ui.Espera(Function(x) x.GetType().Name = "MessageBoxForm", 2))
             Ui.Run(Sub()
+                       Assert.True(cf.txRelacionamentosFx.Focused)
                        Assert.Equal("FUNCIONARIO", cf.txRelacionamentosFx.Text)
                        cf.txRelacionamentosFx.Text = fx(0)
                        cf.txCondicaoFx.Text = fx(1)

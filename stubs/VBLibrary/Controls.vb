@@ -103,7 +103,16 @@ Namespace VBLibrary
         ''' <summary>Raised on every change of Text, by the user or by code.</summary>
         Public Event Change()
 
+        ''' <summary>VB6 GotFocus: raised when the focus moves to the box from another control (Enter), not
+        ''' when its window gets the focus back, as after a message box.</summary>
+        Public Shadows Event GotFocus()
+
         Public Property HelpContextID As Integer
+
+        Protected Overrides Sub OnEnter(ByVal e As EventArgs)
+            MyBase.OnEnter(e)
+            RaiseEvent GotFocus()
+        End Sub
 
         Public Sub SetFocus()
             Focus()
