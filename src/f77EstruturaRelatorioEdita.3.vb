@@ -238,7 +238,7 @@ Partial Friend Class f77EstruturaRelatorioEdita
             oEstRDt.MontaSet()
 
             ' Rows go into 1..NroRegs, and index 0 is left unused.
-            ReDim vtDefRel(oEstRDt.NroRegs)
+            VBLibrary.VB6ArrayMethods.Redim6(vtDefRel, 0, oEstRDt.NroRegs)
 
             lstCmpRelat.Clear()
 
@@ -310,7 +310,7 @@ Partial Friend Class f77EstruturaRelatorioEdita
                     ' lstCmpDeriv_DblClick. The same expression loaded twice is listed twice.
                     If .NatCampo <> 1 Then
                         nroCmpDeriv = nroCmpDeriv + 1
-                        ReDim Preserve vtCmpDeriv(nroCmpDeriv)
+                        VBLibrary.VB6ArrayMethods.RedimPreserve6(vtCmpDeriv, 0, nroCmpDeriv)
 
                         vtCmpDeriv(nroCmpDeriv).TpCmpDeriv = CShort(.NatCampo - 1)
                         vtCmpDeriv(nroCmpDeriv).CmpBase.Value = vtDefRel(iReg).DenomCampo.Value
@@ -370,7 +370,7 @@ Partial Friend Class f77EstruturaRelatorioEdita
             P_grhNivel = CR77LibLogin.HSIS.UsrNivel
 
             ' vtDefRel is not resized here. With nroCmpRelat at 0, the first added field's
-            ' ReDim Preserve creates slots 0..1.
+            ' RedimPreserve6 creates slots 0..1.
             lstTabelas.Clear()
             lstCampos.Clear()
 
@@ -433,7 +433,7 @@ Form_Load_Error:
         lstCmpRelat.AddItem((lstCampos.Text))
 
         nroCmpRelat = nroCmpRelat + 1
-        ReDim Preserve vtDefRel(nroCmpRelat)
+        VBLibrary.VB6ArrayMethods.RedimPreserve6(vtDefRel, 0, nroCmpRelat)
 
         vtDefRel(nroCmpRelat).Secao = 9
         vtDefRel(nroCmpRelat).TabOrigem.Value = vtTabelas(lstTabelas.ListIndex + 1)
@@ -475,7 +475,7 @@ Form_Load_Error:
         lstCmpRelat.AddItem((lstCmpDeriv.Text))
 
         nroCmpRelat = nroCmpRelat + 1
-        ReDim Preserve vtDefRel(nroCmpRelat)
+        VBLibrary.VB6ArrayMethods.RedimPreserve6(vtDefRel, 0, nroCmpRelat)
 
         vtDefRel(nroCmpRelat).Secao = 9
         vtDefRel(nroCmpRelat).TabOrigem.Value = ""
@@ -574,7 +574,7 @@ Form_Load_Error:
 
         ' Must be sized and filled before RemoveItem, because its loop bound is the count
         ' before removal.
-        ReDim vtDefRelAux(lstCmpRelat.ListCount)
+        VBLibrary.VB6ArrayMethods.Redim6(vtDefRelAux, 0, lstCmpRelat.ListCount)
 
         For i = 1 To lstCmpRelat.ListCount
             ' PRQ - FAD 100335
@@ -605,8 +605,8 @@ Form_Load_Error:
         ' be added again.
         lstCmpRelat.RemoveItem(lstCmpRelat.ListIndex)
 
-        ' A plain ReDim clears every slot; the loop below refills them from the copy.
-        ReDim vtDefRel(lstCmpRelat.ListCount)
+        ' Redim6 clears every slot; the loop below refills them from the copy.
+        VBLibrary.VB6ArrayMethods.Redim6(vtDefRel, 0, lstCmpRelat.ListCount)
 
         nroCmpRelat = CShort(lstCmpRelat.ListCount)
 

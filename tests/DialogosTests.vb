@@ -48,6 +48,12 @@ Public Class DialogosTests
         FechaEditor(ed)
     End Sub
 
+    Private Shared Sub SalvaDuasVezes(ByVal ed As f77EstruturaRelatorioEdita)
+        Ui.Aguarda(ClicaPost(ed, "SALVA"))
+        Ui.Aguarda(ClicaPost(ed, "SALVA"))
+        FechaEditor(ed)
+    End Sub
+
     Private Shared mDialogo As IAsyncResult
 
     ' The mask dialog of the editor's field at this position.
@@ -269,11 +275,15 @@ Public Class DialogosTests
                            ed.cmdDefCmdOK.PerformClick()
                        Next
                    End Sub)
-            SalvaEFecha(ed)
-            Assert.Equal("1|funNome|funNome|0|10||~1|funSexo|funSexo|0|3||~2|FUNCIONARIO.funDtAdmissao AS Expr3|Year(FUNCIONARIO.funDtAdmissao)|3|8||~3|(FUNCIONARIO.funSalario * %2) AS Expr4|(FUNCIONARIO.funSalario * %2)|0|7||~4|Fixo|Fixo|0|10||", Campos(cod))
+            ' Saved twice in a row, and twice again after reopening (a save that fails stays on its error box).
+            Conclui()
+            SalvaDuasVezes(ed)
+            Const esperado = "1|funNome|funNome|0|10||~1|funSexo|funSexo|0|3||~2|FUNCIONARIO.funDtAdmissao AS Expr3|Year(FUNCIONARIO.funDtAdmissao)|3|8||~3|(FUNCIONARIO.funSalario * %2) AS Expr4|(FUNCIONARIO.funSalario * %2)|0|7||~4|Fixo|Fixo|0|10||"
+            Assert.Equal(esperado, Campos(cod))
             ed = AbreEditor(cod)
             Ui.Run(Sub() Assert.Equal({"Year(FUNCIONARIO.funDtAdmissao)", "(FUNCIONARIO.funSalario * %2)", "Fixo"}, Itens(ed.lstCmpDeriv)))
-            FechaEditor(ed)
+            SalvaDuasVezes(ed)
+            Assert.Equal(esperado, Campos(cod))
         Finally
             Termina(cod)
         End Try
