@@ -327,11 +327,12 @@ Trata_Exportar:
         End If
     End If
 
-    If Trim$(txOpc(1).Text) <> "" Or Trim$(txOpc(2).Text) <> "" Or Trim$(txOpc(3).Text) <> "" Or Trim$(txOpc(4).Text) <> "" Then
+    ' The break filters and the access restriction below are appended with AND.
+    If Trim$(sWHEREFx) = "" And Trim$(sWHERE) = "" Then
+        Sql = Sql & " WHERE 1 = 1"
+    End If
 
-        If Trim$(sWHEREFx) = "" And Trim$(sWHERE) = "" Then
-            Sql = Sql & " WHERE 1 = 1"
-        End If
+    If Trim$(txOpc(1).Text) <> "" Or Trim$(txOpc(2).Text) <> "" Or Trim$(txOpc(3).Text) <> "" Or Trim$(txOpc(4).Text) <> "" Then
 
         For iCont = 1 To 4
 

@@ -168,19 +168,31 @@ Public Class EmissaoTests
                   "WHEREFX", "MATRICULA_EXTERNA.mteMatricula = FUNCIONARIO.funMatricula AND PESSOA_FUNC.pfuMatricula = FUNCIONARIO.funMatricula")
         Relatorio("TEMI_PRIV", LOTACAO)
         Sessao.Sql("UPDATE GRL_ESTR_HEADER_N SET grhEscopo = 2, grhIdDono = 'SUPERVISOR' WHERE grhCodRelat = 'TEMI_PRIV'")
+        ' The same tables joined in the FROM (LEFT JOIN: the restriction alone must filter), with no WHERE at all.
+        Relatorio("TEMI_JOIN", LOTACAO, "FROMFX", "FUNCIONARIO LEFT JOIN MATRICULA_EXTERNA ON mteMatricula = funMatricula LEFT JOIN PESSOA_FUNC ON pfuMatricula = funMatricula")
         Try
             Dim f = Emissao("Gerador de Relatórios")
             Dim lista = Escolhe(Sub() f.cmdPlst.PerformClick(), "TEMI_REST")
             Assert.DoesNotContain("TEMI_PRIV", lista)
             ' Restriction: branch 1 and lotação ADM (PESSOA_FUNC); 105 is ADM in branch 2.
-            Assert.Equal({"Lotação ADM", "101 Ana Souza 4.200,00", "102 Bruno Lima 3.150,50", "Total Lotação 7.350,50", "Total Geral 7.350,50"},
-                         Imprime(f).Skip(3))
+            Dim restrito = {"Lotação ADM", "101 Ana Souza 4.200,00", "102 Bruno Lima 3.150,50", "Total Lotação 7.350,50", "Total Geral 7.350,50"}
+            Assert.Equal(restrito, Imprime(f).Skip(3))
+            Escolhe(Sub() f.cmdPlst.PerformClick(), "TEMI_JOIN")
+            Assert.Equal(restrito, Imprime(f).Skip(3))
             Ui.Run(Sub() f.cbModulo.ListIndex = 0)
             Assert.Equal("Selecione um relatório.", Critica(f))
+            Clica(f.CRTBAR1, "SAI")
+
+            ' SUPERVISOR has no restriction: the report with no WHERE lists everyone.
+            Sessao.Abre(empresa:="002")
+            f = Emissao()
+            Escolhe(Sub() f.cmdPlst.PerformClick(), "TEMI_JOIN")
+            Assert.Contains("Total Geral 25.851,25", Imprime(f))
             Clica(f.CRTBAR1, "SAI")
         Finally
             ApagaRelatorio("TEMI_REST")
             ApagaRelatorio("TEMI_PRIV")
+            ApagaRelatorio("TEMI_JOIN")
             Sessao.Fecha()
         End Try
     End Sub
