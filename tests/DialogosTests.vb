@@ -48,7 +48,9 @@ Public Class DialogosTests
         FechaEditor(ed)
     End Sub
 
+    ' Saves the report twice (each SALVA posted, so a save stopped by an error box fails the wait) and leaves.
     Private Shared Sub SalvaDuasVezes(ByVal ed As f77EstruturaRelatorioEdita)
+        Conclui()
         Ui.Aguarda(ClicaPost(ed, "SALVA"))
         Ui.Aguarda(ClicaPost(ed, "SALVA"))
         FechaEditor(ed)
@@ -275,8 +277,7 @@ Public Class DialogosTests
                            ed.cmdDefCmdOK.PerformClick()
                        Next
                    End Sub)
-            ' Saved twice in a row, and twice again after reopening (a save that fails stays on its error box).
-            Conclui()
+            ' Saved twice in a row, and twice again after reopening.
             SalvaDuasVezes(ed)
             Const esperado = "1|funNome|funNome|0|10||~1|funSexo|funSexo|0|3||~2|FUNCIONARIO.funDtAdmissao AS Expr3|Year(FUNCIONARIO.funDtAdmissao)|3|8||~3|(FUNCIONARIO.funSalario * %2) AS Expr4|(FUNCIONARIO.funSalario * %2)|0|7||~4|Fixo|Fixo|0|10||"
             Assert.Equal(esperado, Campos(cod))
