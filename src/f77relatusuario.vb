@@ -2322,6 +2322,10 @@ Dim j, iPtVg, iLen, iPos, iCont As Int16
     txOpc(2).Visible = False
     txOpc(3).Visible = False
     txOpc(4).Visible = False
+    txOpc(1).Text = ""
+    txOpc(2).Text = ""
+    txOpc(3).Text = ""
+    txOpc(4).Text = ""
 
     opOpc(1).Value = False
     opOpc(2).Value = False

@@ -119,6 +119,7 @@ Public Class EmissaoTests
         Sessao.Abre()
         Relatorio("TEMI_SEXO", "1:funSexo:Sexo:5:3:0:>0-Fem;1-Masc|9:funMatricula:Matrícula:10:4|9:funNome:Nome:30:10|9:funDtAdmissao:Admissão:10:8|9:funSalario:Salário:13:7:1",
                   "ORDERFX", "FUNCIONARIO.funSexo, FUNCIONARIO.funMatricula")
+        Relatorio("TEMI_DET", "9:funMatricula:Matrícula:10:4|9:funNome:Nome:30:10|9:funSalario:Salário:13:7:1:#,##0.00")
         Try
             Dim f = Emissao()
             Escolhe(Sub() f.cmdPlst.PerformClick(), "TEMI_SEXO")
@@ -128,11 +129,19 @@ Public Class EmissaoTests
             Assert.Equal({"Sexo Masc", "102 Bruno Lima 16/07/2018 3.150,50", "104 Diego Rocha 03/11/2020 2.900,75",
                           "106 Fábio Nunes 09/09/2019 3.700,00", "Total Sexo 9.751,25", "Total Geral 9.751,25"},
                          Imprime(f).Skip(3))
+            ' Another report, with no break: the filter typed for the first is not carried to it.
+            Escolhe(Sub() f.cmdPlst.PerformClick(), "TEMI_DET")
+            Dim todos = Imprime(f).Skip(3)
+            Assert.Equal(7, todos.Count())
+            Assert.Equal("Total Geral 25.851,25", todos.Last())
+            Escolhe(Sub() f.cmdPlst.PerformClick(), "TEMI_SEXO")
+            Assert.Equal("", Ui.Run(Function() f.txOpc(1).Text))
             Ui.Run(Sub() f.txOpc(1).Text = "x")
             Assert.Equal("Valor inválido!", Critica(f))
             Clica(f.CRTBAR1, "SAI")
         Finally
             ApagaRelatorio("TEMI_SEXO")
+            ApagaRelatorio("TEMI_DET")
             Sessao.Fecha()
         End Try
     End Sub
