@@ -119,7 +119,8 @@ Public Class EmissaoTests
         Sessao.Abre()
         Relatorio("TEMI_SEXO", "1:funSexo:Sexo:5:3:0:>0-Fem;1-Masc|9:funMatricula:Matrícula:10:4|9:funNome:Nome:30:10|9:funDtAdmissao:Admissão:10:8|9:funSalario:Salário:13:7:1",
                   "ORDERFX", "FUNCIONARIO.funSexo, FUNCIONARIO.funMatricula")
-        Relatorio("TEMI_DET", "9:funMatricula:Matrícula:10:4|9:funNome:Nome:30:10|9:funSalario:Salário:13:7:1:#,##0.00")
+        ' The LOTACAO fields without the break.
+        Relatorio("TEMI_DET", LOTACAO.Split({"|"c}, 2)(1))
         Try
             Dim f = Emissao()
             Escolhe(Sub() f.cmdPlst.PerformClick(), "TEMI_SEXO")
