@@ -308,7 +308,7 @@ Inicio_Err:
     Private Sub Timer1_Timer() Handles Timer1.Timer
 
         Dim oLastInput As LASTINPUTINFO
-        Dim I_Orange As Short
+        Dim I_Orange As Integer
 
         ' GetLastInputInfo requires cbSize to be set before the call.
         oLastInput.cbSize = VBLibrary.VB6Methods.Len6(oLastInput)
@@ -334,6 +334,8 @@ Inicio_Err:
                         Else
                             Exit Sub
                         End If
+                    Else
+                        Exit Sub
                     End If
                 Else
                     oAudit.CR_Registra("Módulo bloqueado por entrada em horário restrito")

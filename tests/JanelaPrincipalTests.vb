@@ -237,7 +237,7 @@ Public Class JanelaPrincipalTests
         Return Sessao.Valor("SELECT COUNT(*) FROM SEG_AUDITORIA WHERE audUserID = 'OPERADOR' AND audSequencia > " & desde & " AND audMensagem = '" & texto & "'")
     End Function
 
-    Private Const SemRestricao = "UPDATE SEG_USUARIO SET usrRestricaoHorario = 0, usrHoraInicio = '07:00:00', usrHoraFim = '19:00:00' WHERE usrCodigo = 'OPERADOR'"
+    Private Const SemRestricao = "UPDATE SEG_USUARIO SET usrRestricaoHorario = 0, usrTempoInatividade = 10, usrHoraInicio = '07:00:00', usrHoraFim = '19:00:00' WHERE usrCodigo = 'OPERADOR'"
 
     Private Shared Sub ApagaAuditoria(ByVal desde As Object)
         Sessao.Sql("DELETE FROM SEG_AUDITORIA WHERE audUserID = 'OPERADOR' AND audSequencia > " & desde & " AND audMensagem LIKE 'Módulo%'")
@@ -249,12 +249,13 @@ Public Class JanelaPrincipalTests
         Dim desde = Sessao.Valor("SELECT COALESCE(MAX(audSequencia), 0) FROM SEG_AUDITORIA")
         Try
             Dim tela = AbreInfAlvo()
-            ' The idle clock reports the last input eleven minutes ago (over the user's limit of
-            ' ten) until the lock asks for the user; the new window's pointer events reset it.
+            ' The idle clock reports the last input ten hours ago (over the user's limit of ten
+            ' minutes, and more seconds than a Short holds) until the lock asks for the user; the
+            ' new window's pointer events reset it.
             Dim prompt As Form = Nothing
             Dim fim = DateTime.Now.AddSeconds(20)
             Do While prompt Is Nothing AndAlso DateTime.Now < fim
-                Ui.Run(Sub() UltimaEntrada.SetValue(Nothing, Environment.TickCount - 11 * 60000))
+                Ui.Run(Sub() UltimaEntrada.SetValue(Nothing, Environment.TickCount - 10 * 3600000))
                 Thread.Sleep(100)
                 prompt = Ui.Forms().FirstOrDefault(Function(f) f.Text = "Desbloqueio")
             Loop
@@ -282,10 +283,15 @@ Public Class JanelaPrincipalTests
     Public Sub Bloqueio_HorarioRestritoBloqueiaComSeuTexto()
         Sessao.Abre(empresa:="")
         Dim desde = Sessao.Valor("SELECT COALESCE(MAX(audSequencia), 0) FROM SEG_AUDITORIA")
-        Dim agora = DateTime.Now.TimeOfDay
-        Sessao.Sql("UPDATE SEG_USUARIO SET usrRestricaoHorario = 1, usrHoraInicio = '" & New DateTime(agora.Add(TimeSpan.FromHours(1)).Ticks Mod TimeSpan.TicksPerDay).ToString("HH:mm:ss") &
-                   "', usrHoraFim = '" & New DateTime(agora.Add(TimeSpan.FromHours(2)).Ticks Mod TimeSpan.TicksPerDay).ToString("HH:mm:ss") & "' WHERE usrCodigo = 'OPERADOR'")
+        ' Within the permitted hours and with no idle limit, the module is not locked.
+        Sessao.Sql("UPDATE SEG_USUARIO SET usrRestricaoHorario = 1, usrTempoInatividade = 0, usrHoraInicio = '00:00:00', usrHoraFim = '23:59:59' WHERE usrCodigo = 'OPERADOR'")
         Try
+            Sessao.Abre("OPERADOR", "")
+            Assert.Throws(Of TimeoutException)(Sub() Ui.Espera(Function(f) f.Text = "Desbloqueio", 3))
+            Assert.True(Ui.Run(Function() Sessao.MDI.mnuArqOpc(0).Enabled))
+            Dim agora = DateTime.Now.TimeOfDay
+            Sessao.Sql("UPDATE SEG_USUARIO SET usrHoraInicio = '" & New DateTime(agora.Add(TimeSpan.FromHours(1)).Ticks Mod TimeSpan.TicksPerDay).ToString("HH:mm:ss") &
+                       "', usrHoraFim = '" & New DateTime(agora.Add(TimeSpan.FromHours(2)).Ticks Mod TimeSpan.TicksPerDay).ToString("HH:mm:ss") & "' WHERE usrCodigo = 'OPERADOR'")
             Sessao.Abre("OPERADOR", "")
             Dim prompt = Ui.Espera(Function(f) f.Text = "Desbloqueio")
             Assert.False(Ui.Run(Function() Sessao.MDI.mnuArqOpc(0).Enabled OrElse Botao(Barra, "EMPRESA").Enabled))
