@@ -85,13 +85,14 @@ Friend Class f77CamposDerivados
             GR_GRREL.P_cpdTpCmpDeriv = 3 'texto fixo
         End If
 
-        ' On each validation exit, the type code and P_cpdCancela are already written.
-        ' CRTBAR1_Clicado unloads the form after this returns either way.
+        ' Each validation exit marks P_cpdCancela: CRTBAR1_Clicado then keeps the form open, and
+        ' closing it adds no field.
         If GR_GRREL.P_cpdTpCmpDeriv = 1 Then
             ' Se selecionada a opção Função, carrega função escolhida para a string
             If Trim$(Me.txLinFuncao.Text) = "" Then
                 newErrorCode = 24
                 CR77Lib.oErr.CR_Msg(newErrorCode, 64, "Crítica")
+                GR_GRREL.P_cpdCancela = True
                 Exit Sub
             End If
 
@@ -108,6 +109,7 @@ Friend Class f77CamposDerivados
             If Trim$(txExprComp.Text) = "" Then
                 newErrorCode = 24
                 CR77Lib.oErr.CR_Msg(newErrorCode, 64, "Crítica")
+                GR_GRREL.P_cpdCancela = True
                 Exit Sub
             End If
 
@@ -122,6 +124,7 @@ Friend Class f77CamposDerivados
             If txTextoFixo.Text = "" Then
                 newErrorCode = 24
                 CR77Lib.oErr.CR_Msg(newErrorCode, 64, "Crítica")
+                GR_GRREL.P_cpdCancela = True
                 Exit Sub
 
             End If
@@ -155,7 +158,7 @@ Friend Class f77CamposDerivados
 
             Case "SALVA"
                 sSalva()
-                VBLibrary.VB6Methods.Unload6(Me)
+                If GR_GRREL.P_cpdCancela = 0 Then VBLibrary.VB6Methods.Unload6(Me)
                 Exit Sub
 
             Case "CANCELA"
@@ -398,12 +401,11 @@ TrataErro:
         nAux1 = 1
         nArrLen = 0
 
-        ' P_grhRelTabelas is read as a comma-separated list where every name, the last one
-        ' included, is followed by a comma. For example, "FUNC,DEPTO," gives vtTabelas(1) = "FUNC"
-        ' and vtTabelas(2) = "DEPTO". A name with no trailing comma makes InStr return 0 and Mid
-        ' get a negative length, which lands in TrataErro.
+        ' P_grhRelTabelas is read as a comma-separated list where every name is followed by a
+        ' comma. For example, "FUNC,DEPTO," gives vtTabelas(1) = "FUNC" and vtTabelas(2) = "DEPTO".
+        ' A last name with no trailing comma ends at the comma appended to the search.
         Do While nAux1 <= nTamanho
-            nAux2 = InStr(nAux1, GR_GRREL.P_grhRelTabelas, ",")
+            nAux2 = InStr(nAux1, GR_GRREL.P_grhRelTabelas & ",", ",")
             sAux1 = Mid(GR_GRREL.P_grhRelTabelas, nAux1, nAux2 - nAux1)
 
             If GR_GRREL.P_grhOpDenom = 1 Then

@@ -25,7 +25,7 @@ Partial Class f77MascaraCampo
 
 	''' <summary>
 	''' Checks txmascara against the selected option and writes it to GR_GRREL. Invalid input shows
-	''' message 24 and returns focus to the box.
+	''' message 24, returns focus to the box and keeps the values GR_GRREL held.
 	''' </summary>
 	Private Sub sSalva()
 		Dim b As String = Trim(txmascara.Text)
@@ -33,6 +33,8 @@ Partial Class f77MascaraCampo
 		Dim d As Short = CShort(VBLibrary.VB6Methods.Len6(b))
 		Dim e As String = ""
 		Dim f As Short
+		Dim sMascAnt As String = GR_GRREL.P_grdMascara
+		Dim sFormatAnt As String = GR_GRREL.P_grdMascFormat
 
 		If opMasc(0).Value Then
 			GR_GRREL.P_grdMascFormat = ""
@@ -77,14 +79,14 @@ Partial Class f77MascaraCampo
 							If Mid(b, c - 1, 1) = "\" Then
 								CR77Lib.oErr.CR_Msg(24, 64, "Crítica")
 								txmascara.SetFocus()
-								Exit Sub
+								GoTo Recusa
 							Else
 								GR_GRREL.P_grdMascFormat &= "\"
 							End If
 						Else
 							CR77Lib.oErr.CR_Msg(24, 64, "Crítica")
 							txmascara.SetFocus()
-							Exit Sub
+							GoTo Recusa
 						End If
 					Case " "
 						If c > 1 Then
@@ -93,12 +95,12 @@ Partial Class f77MascaraCampo
 							Else
 								CR77Lib.oErr.CR_Msg(24, 64, "Crítica")
 								txmascara.SetFocus()
-								Exit Sub
+								GoTo Recusa
 							End If
 						Else
 							CR77Lib.oErr.CR_Msg(24, 64, "Crítica")
 							txmascara.SetFocus()
-							Exit Sub
+							GoTo Recusa
 						End If
 					' Only the first character may be an unescaped literal.
 					Case Else
@@ -108,7 +110,7 @@ Partial Class f77MascaraCampo
 							Else
 								CR77Lib.oErr.CR_Msg(24, 64, "Crítica")
 								txmascara.SetFocus()
-								Exit Sub
+								GoTo Recusa
 							End If
 						Else
 							GR_GRREL.P_grdMascFormat &= Mid(b, c, 1)
@@ -133,12 +135,12 @@ Partial Class f77MascaraCampo
 					If f = 0 Then
 						CR77Lib.oErr.CR_Msg(24, 64, "Crítica")
 						txmascara.SetFocus()
-						Exit Sub
+						GoTo Recusa
 					End If
 					If Strings.Left(e, f - 1) = "" Or Mid(e, f + 1) = "" Then
 						CR77Lib.oErr.CR_Msg(24, 64, "Crítica")
 						txmascara.SetFocus()
-						Exit Sub
+						GoTo Recusa
 					End If
 					e = ""
 				End If
@@ -154,6 +156,11 @@ Partial Class f77MascaraCampo
 			GR_GRREL.P_grdMascara = Trim(txmascara.Text)
 		End If
 		CRTBAR1.CR_BotaoAtivo(CRToolBar80.crEnumTBBotoes.crTBSalva)
+		Exit Sub
+Recusa:
+		' A refused mask leaves the mask and format that were stored before it.
+		GR_GRREL.P_grdMascFormat = sFormatAnt
+		GR_GRREL.P_grdMascara = sMascAnt
 	End Sub
 
 	Private Sub CRTBAR1_Clicado(ByVal button As VBLibrary.VB6Button) Handles CRTBAR1.Clicado
