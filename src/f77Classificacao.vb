@@ -158,9 +158,9 @@ TrataErro:
         i = 1
         iTabela = 0
         Do While i <= iTam
-            ' Every name must be followed by a comma, e.g. "CLI,PED," gives CLI then PED; a last
-            ' name without one makes Mid fail and jumps to TrataErro.
-            iPos = InStr(i, P_grhRelTabelas, ",")
+            ' Every name is followed by a comma, e.g. "CLI,PED," gives CLI then PED; a last name
+            ' without one ends at the comma appended to the search.
+            iPos = InStr(i, P_grhRelTabelas & ",", ",")
             sTAB = Mid(P_grhRelTabelas, i, iPos - i)
 
             ' The list may show descriptions, but vtTabelas always keeps the raw table name, so

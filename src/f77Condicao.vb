@@ -190,9 +190,9 @@ TrataErro:
 		iIndTab = 1
 		iQtdTabelas2 = 0
 		Do While iIndTab <= iLenTabF
-			' Each table name must be followed by a comma, the last one too, e.g. "A,B," yields A
-			' and B.
-			iPosVir = InStr(iIndTab, GR_GRREL.P_grhRelTabelas, ",")
+			' Each table name is followed by a comma, e.g. "A,B," yields A and B; a last name
+			' without one ends at the comma appended to the search.
+			iPosVir = InStr(iIndTab, GR_GRREL.P_grhRelTabelas & ",", ",")
 			sNomTabela = Mid(GR_GRREL.P_grhRelTabelas, iIndTab, iPosVir - iIndTab)
 			' Descriptions are only shown; vtTabelas keeps the real names, so the clause always
 			' uses table names.

@@ -568,10 +568,10 @@ Desfaz_Transacao:
     iNPos = 1
     iNVetDim = 0
 
-    ' P_grhRelTabelas must end every name, the last one included, with a comma. For example,
-    ' "CLI,PED," gives CLI and PED.
+    ' P_grhRelTabelas ends every name with a comma. For example, "CLI,PED," gives CLI and PED;
+    ' a last name without one ends at the comma appended to the search.
     Do While iNPos <= iQtdCaracteres
-      iPosAux = InStr(iNPos, P_grhRelTabelas, ",")
+      iPosAux = InStr(iNPos, P_grhRelTabelas & ",", ",")
       lStNomeTabela = Mid(P_grhRelTabelas, iNPos, iPosAux - iNPos)
 
       ' The list may show a description, but vtTabelas always keeps the raw name, so both stay

@@ -257,10 +257,10 @@ erro_Clicado:
             lngFrom = 1
             Dim j As Short
             j = 0
-            ' Each name must end with a comma. Otherwise InStr returns 0 and Mid gets a negative
-            ' length.
+            ' Each name ends with a comma; a last name without one ends at the comma appended to
+            ' the search.
             Do Until lngFrom > lngLen
-                lngTo = InStr(lngFrom, P_griRelTabelas, ",")
+                lngTo = InStr(lngFrom, P_griRelTabelas & ",", ",")
                 strNomeTab = Mid(P_griRelTabelas, lngFrom, lngTo - lngFrom)
                 If (P_griOpDenom = 1) Then
                     strDescrTab = CR77Lib.oModObj.CR_f76GetDescrTabelaDic(strNomeTab)

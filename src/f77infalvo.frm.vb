@@ -267,9 +267,10 @@ Trata:
         TabLoop = 1
 
         Do While TabLoop <= tamanho
-            ' Each table name must be followed by a comma, the last one included, since the name's
-            ' length is measured up to the next comma. "CLI,PED," yields CLI and PED.
-            InStrAux = InStr(TabLoop, P_griRelTabelas, ",")
+            ' Each table name is followed by a comma, since the name's length is measured up to
+            ' the next comma. "CLI,PED," yields CLI and PED; a last name without one ends at the
+            ' comma appended to the search.
+            InStrAux = InStr(TabLoop, P_griRelTabelas & ",", ",")
             NomeTab = Mid(P_griRelTabelas, TabLoop, InStrAux - TabLoop)
             ' A value of 1 shows each table's description from the dictionary; any other value
             ' shows the raw name.

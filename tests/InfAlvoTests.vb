@@ -73,10 +73,11 @@ Public Class InfAlvoTests
     End Sub
 
     ' The key is code + type; Código shows names; EXCLUI answered No keeps the row; CANCELA reloads.
+    ' Gen's list of tables has no comma after its last name.
     <Fact>
     Public Sub ListaInfAlvo_ChavePorTipoNomesNaoExcluiSemSimECancelaRele()
         Dim t = AbreLista("'TIA2', 0, 'Acc', '', '', '', '', 'RUBRICA,', 2",
-                          "'TIA2', 9, 'Gen', '', '', '', '', 'FUNCIONARIO,', 2")
+                          "'TIA2', 9, 'Gen', '', '', '', '', 'FUNCIONARIO', 2")
         Try
             Assert.Contains("TIA2|Acc|Acc", Grade(t))
             Assert.Contains("TIA2|Gen|Gen", Grade(t))
