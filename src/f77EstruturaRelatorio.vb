@@ -387,6 +387,7 @@ ErrTrat:
 
             ' No matching header: the grid stays cleared and the toolbar gets state "1220202".
             If .Retorno <> 0 Then
+                grCot.Redraw = True
                 Me.MousePointer = VBRUN.MousePointerConstants.vbDefault
 
                 Call CRTBAR1.CR_SetBarra("1220202")

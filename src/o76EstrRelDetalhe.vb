@@ -567,10 +567,10 @@ L_Salva_Sai:
 
 L_Salva_Erro:
 
-        ' A result of 4 from the error handler jumps back to L_Salva_Grava. The statement is built
-        ' again from the current mvarInclusao and run once more.
+        ' A result of 4 from the error handler runs the failing statement once more, so a failed
+        ' existence query is repeated before the write.
         If CR77Lib.oErr.CR_TrataErros(Err.Number, Err.Description, 0, "Método: Salva") = 4 Then
-            Resume L_Salva_Grava
+            Resume
         End If
 
         mvarRetorno = CR_MODULE_C.eRetorno.Erro

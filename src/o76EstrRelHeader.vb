@@ -401,9 +401,9 @@ Salva_Exit:
 
 Salva_Err:
 
-    ' Retry goes back to the write without repeating the existence check.
+    ' Retry runs the failing statement again, so a failed existence check is repeated.
     If CR77Lib.oErr.CR_TrataErros(Err.Number, Err.Description, 0, "Método: Salva") = vbRetry Then
-      Resume Salva_Grava
+      Resume
     End If
     mvarRetorno = 2
     Resume Salva_Falha

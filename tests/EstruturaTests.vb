@@ -62,6 +62,11 @@ Public Class EstruturaTests
         Assert.Equal({0, 0}, Linhas("ZTE_X"))
         Assert.Equal({6, 6}, Linhas("ZTE_Y"))
         Assert.Equal({"ZTE_Y"}, Codigos(f))
+        ' With the last one deleted the list is empty, and the grid draws again.
+        ClicaLinha(f.grCot, "ZTE_Y")
+        Mensagem(Sub() Clica(f, "EXCLUI"), "Yes")
+        Assert.Empty(Codigos(f))
+        Assert.True(Ui.Run(Function() f.grCot.Redraw))
         Fim(f)
     End Sub
 
@@ -213,6 +218,31 @@ Public Class EstruturaTests
         EsperaFechar()
         Assert.Equal(0, Conta("GRL_ESTR_HEADER_N WHERE grhCodRelat = 'ZTE_K'"))
         Fim(f)
+    End Sub
+
+    ' The save of a new header whose existence check fails once: Retry runs the check again, so the
+    ' header is inserted, with its clauses.
+    <Fact>
+    Public Sub Cabecalho_RepetirAposFalhaDaConsultaInclui()
+        Inicia()
+        Dim hd = Ui.Run(Function() New o76EstrRelHeader With {.BD = HSIS.BDConexao, .TipoBanco = HSIS.BDClasse, .CodRelat = "ZTE_R",
+                                                            .Denominacao = "Repetido", .TituloRelat = "Repetido", .TipoRelat = 11,
+                                                            .FROMFx = "FUNCIONARIO", .RelTabelas = "FUNCIONARIO,", .TipoSql = "9", .IdDono = "SUPERVISOR"})
+        Sessao.Sql("RENAME TABLE GRL_ESTR_HEADER_N TO ZTE_HEADER_FORA")
+        Try
+            Dim r = Ui.Post(Sub() hd.Salva(1))
+            Ui.Espera(Function(x) x.GetType().Name = "MessageBoxForm")
+            Sessao.Sql("RENAME TABLE ZTE_HEADER_FORA TO GRL_ESTR_HEADER_N")
+            Ui.Responde("Retry")
+            Ui.Aguarda(r)
+        Finally
+            Sessao.Sql("RENAME TABLE IF EXISTS ZTE_HEADER_FORA TO GRL_ESTR_HEADER_N")
+        End Try
+        Assert.Equal(0, Ui.Run(Function() hd.Retorno))
+        Assert.Equal(1, Conta("GRL_ESTR_HEADER_N WHERE grhCodRelat = 'ZTE_R'"))
+        Assert.Equal(3, Conta("GRL_HEADER_CLAUSULA WHERE grhCodRelat = 'ZTE_R'"))
+        Limpa()
+        Sessao.Fecha()
     End Sub
 
     ' ---------------------------------------------------------------- J12 print
