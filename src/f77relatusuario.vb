@@ -349,7 +349,7 @@ Trata_Exportar:
                     If Not Decimal.TryParse(Trim$(txOpc(iCont).Text), System.Globalization.NumberStyles.AllowLeadingSign Or System.Globalization.NumberStyles.AllowDecimalPoint, System.Globalization.CultureInfo.InvariantCulture, dVlrOpc) Then
                         VBLibrary.VB6Methods.MsgBox6("Valor inválido!", MsgBoxStyle.Critical, "Crítica")
                         Me.MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbDefault
-                        Exit Sub
+                        GoTo Trata_Sair
                     End If
 
                     If sTipoSql = "9" Then
@@ -374,7 +374,7 @@ Trata_Exportar:
                     If Not VBLibrary.VB6Methods.IsDate6(Trim(txOpc(iCont).Text)) Then
                         CR77Lib.oErr.CR_Msg(22, 64, "Crítica")
                         Me.MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbDefault
-                        Exit Sub
+                        GoTo Trata_Sair
                     End If
 
                     vParam = VBLibrary.VB6Methods.Format6(Trim(txOpc(iCont).Text), "dd/mm/yyyy", 0, 0)
@@ -456,7 +456,7 @@ Trata_Exportar:
     If dset.EOF Then
         CR77Lib.oErr.CR_Msg(395, 64, "Crítica")
         Me.MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbDefault
-        Exit Sub
+        GoTo Trata_Sair
     End If
 
     Dim iTravaTotal As Int16 = 0
@@ -503,7 +503,7 @@ Trata_Exportar:
 
                     If vtRelat(vtRfQbr(iCont)).NroFuncao = 4 Then
 
-                        Select Case vtRelat(iCont).TpCampo
+                        Select Case vtRelat(vtRfQbr(iCont)).TpCampo
 
                             Case 5, 6, 7:
                                 vtQbr(iCont) = fCmpParcial(CR77Lib.oLib.CR_fFormataValor(dset.Fields(vtRelat(vtRfQbr(iCont)).NroCampo - 1).Value), vtRelat(vtRfQbr(iCont)).DenomCampoExpr)
@@ -515,7 +515,7 @@ Trata_Exportar:
 
                     Else
 
-                        Select Case vtRelat(iCont).TpCampo
+                        Select Case vtRelat(vtRfQbr(iCont)).TpCampo
 
                             Case 5, 6, 7:
                                 vtQbr(iCont) = CR77Lib.oLib.CR_fFormataValor(dset.Fields(vtRelat(vtRfQbr(iCont)).NroCampo - 1).Value)
@@ -541,7 +541,7 @@ Trata_Exportar:
                             End If
                         Next iCont1
 
-                        If vtRelat(iCont).PagNova = 1 Then
+                        If vtRelat(vtRfQbr(iCont)).PagNova = 1 Then
 
                             iRet = fCabecPag()
 

@@ -317,7 +317,10 @@ Public Class DialogosTests
                        cd.lstFuncao.ListIndex = 0
                    End Sub)
             Assert.Contains("não é compatível", Mensagem(Sub() DuploClique(cd.lstFuncao)))
+            ' SALVA with no function is refused and the dialog stays open.
+            Assert.Equal("Valor inválido ou não informado.", Mensagem(Sub() Clica(cd, "SALVA")))
             Ui.Run(Sub()
+                       Assert.True(cd.Visible)
                        DuploClique(cd.lstCampos, "Nome")
                        cd.lstFuncao.ListIndex = 3
                        DuploClique(cd.lstFuncao)
@@ -326,6 +329,31 @@ Public Class DialogosTests
                    End Sub)
             Conclui()
             Assert.Equal(0, Ui.Run(Function() ed.lstCmpDeriv.ListCount))
+            FechaEditor(ed)
+        Finally
+            Termina(cod)
+        End Try
+    End Sub
+
+    ' A report whose list of tables has no comma after its last name: the editor and the dialogs
+    ' that list the tables show it.
+    <Fact>
+    Public Sub Tabelas_UltimaSemVirgulaNoEditorENosDialogos()
+        Const cod = "TDLG_TB"
+        CriaRelatorio(cod)
+        Sessao.Sql("UPDATE GRL_HEADER_CLAUSULA SET grhTextoSegmento = 'FUNCIONARIO' WHERE grhCodRelat = '" & cod & "' AND grhCodClausula = 'TABELAS'")
+        Try
+            Dim ed = AbreEditor(cod)
+            Assert.Equal({"Funcionários"}, Itens(ed.lstTabelas))
+            Dim cl = Dialogo(Of f77Classificacao)(Sub() Clica(ed, "CLORD"))
+            Assert.Equal({"Funcionários"}, Itens(cl.lstTabelas))
+            Clica(cl, "CANCELA")
+            Dim co = Dialogo(Of f77Condicao)(Sub() Clica(ed, "CLCOND"))
+            Assert.Equal({"Funcionários"}, Itens(co.lstTabelas))
+            Clica(co, "CANCELA")
+            Dim cd = Dialogo(Of f77CamposDerivados)(Sub() ed.cmdCmpDeriv.PerformClick())
+            Assert.Equal({"Funcionários"}, Itens(cd.lstTabelas))
+            Clica(cd, "CANCELA")
             FechaEditor(ed)
         Finally
             Termina(cod)
@@ -380,9 +408,16 @@ Public Class DialogosTests
                        End Sub)
                 Assert.Equal("Valor inválido ou não informado.", Mensagem(Sub() Clica(mc, "SALVA")))
             Next
+            ' Leaving after refused masks keeps the field's mask as it was.
             Ui.Run(Sub()
                        Assert.StartsWith("Formatação", mc.LbMasc.Caption)
-                       mc.opMasc(0).Value = True
+                       Clica(mc, "SAI")
+                       ed.cmdDefCmdOK.PerformClick()
+                   End Sub)
+            mc = Mascara(ed, 0)
+            Ui.Run(Sub()
+                       Assert.True(mc.opMasc(0).Value)
+                       Assert.Equal("", mc.txmascara.Text)
                        mc.txmascara.Text = "NNN\-DD"
                        Clica(mc, "SALVA")
                        Clica(mc, "SAI")

@@ -147,11 +147,35 @@ Public Class EmissaoTests
         End Try
     End Sub
 
+    ' A second break whose field is not the second of the report: its values are read with the
+    ' break field's own type, so an employee with no sexo (NULL, a number read as 0) joins group 0.
+    <Fact>
+    Public Sub Emissao_SegundaQuebraLidaComOTipoDoSeuCampo()
+        Sessao.Abre()
+        Relatorio("TEMI_QBR2", "1:funCodLotacao:Lotação:10:10|1:funNome:Primeiro:30:10|2:funSexo:Sexo:5:5|9:funMatricula:Matrícula:10:4|9:funNome:Nome:30:10",
+                  "ORDERFX", "FUNCIONARIO.funCodLotacao, FUNCIONARIO.funSexo DESC, FUNCIONARIO.funMatricula")
+        ' The lotação's header also shows the first name, in the same section.
+        Sessao.Sql("UPDATE GRL_ESTR_DETALHE SET grdControleQuebra = 0 WHERE grdCodRelat = 'TEMI_QBR2' AND grdNroCampo = 2")
+        Sessao.Sql("INSERT INTO FUNCIONARIO VALUES (199, 'Zeca Nulo', NULL, 1000.00, '2021-01-01', 'ADM')")
+        Try
+            Dim f = Emissao()
+            Escolhe(Sub() f.cmdPlst.PerformClick(), "TEMI_QBR2")
+            Assert.Equal({"Lotação ADM Primeiro Bruno Lima", "Sexo 1,00", "102 Bruno Lima", "Sexo 0,00", "101 Ana Souza", "199 Zeca Nulo",
+                          "Lotação FIN Primeiro Diego Rocha"}, Imprime(f).Skip(3).Take(7))
+            Clica(f.CRTBAR1, "SAI")
+        Finally
+            Sessao.Sql("DELETE FROM FUNCIONARIO WHERE funMatricula = 199")
+            ApagaRelatorio("TEMI_QBR2")
+            Sessao.Fecha()
+        End Try
+    End Sub
+
     <Fact>
     Public Sub Emissao_SqlGenericoComEmpresa_SemLinhasDaMensagem395()
         Sessao.Abre(empresa:="002")
         Relatorio("TEMI_EMP", LOTACAO, "WHEREFX",
                   "FUNCIONARIO.funSalario >= %3.150,50 AND FUNCIONARIO.funDtAdmissao > @02/03/2015 AND HSIS.CodEmpresa = $[002] AND P_EmpLotac = $[002]")
+        Dim pasta = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), "temi_" & Guid.NewGuid().ToString("N"))).FullName
         Try
             Dim f = Emissao()
             Escolhe(Sub() f.cmdPlst.PerformClick(), "TEMI_EMP")
@@ -164,8 +188,23 @@ Public Class EmissaoTests
             f = Emissao()
             Escolhe(Sub() f.cmdPlst.PerformClick(), "TEMI_EMP")
             Assert.Equal("A consulta não retornou registros.", Critica(f))
+            ' Exported, the same message, twice: the file opened for the first is closed again.
+            Ui.Run(Sub()
+                       HSIS.DiretorioTemp = pasta
+                       f.chkDestExp.Value = 1
+                   End Sub)
+            For i = 1 To 2
+                Dim r = ClicaPost(f.CRTBAR1, "IMPRIME")
+                Dim d = Ui.Espera(Function(x) x.Text = "Salva arquivo como")
+                Dim s = Ui.Post(Sub() d.Controls.OfType(Of Button)().First(Function(c) c.Text = "Save").PerformClick())
+                If i = 2 Then Assert.Contains("already exists", Ui.Responde("OK"))
+                Ui.Aguarda(s)
+                Assert.Equal("A consulta não retornou registros.", Ui.Responde("OK"))
+                Ui.Aguarda(r)
+            Next
             Clica(f.CRTBAR1, "SAI")
         Finally
+            IO.Directory.Delete(pasta, True)
             ApagaRelatorio("TEMI_EMP")
             Sessao.Fecha()
         End Try
