@@ -193,6 +193,9 @@ TrataErro:
         oEstRDt.TipoBanco = CR77LibLogin.HSIS.BDClasse
         oEstRDt.opDenom = GR_GRREL.P_grhOpDenom 'Opção de denominação a ser utilizada
 
+        ' Until a SALVA is accepted, leaving the form (SAI or its close box) adds no field.
+        GR_GRREL.P_cpdCancela = True
+
         'Limpa campo Expressão Composta
         Me.txLinFuncao.Text = " "
         ' A single space still trims to empty, so the operator buttons start disabled.

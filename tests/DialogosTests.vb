@@ -327,6 +327,9 @@ Public Class DialogosTests
                        Assert.Equal("Mid(FUNCIONARIO.funNome,1,1)", cd.txLinFuncao.Text)
                        Clica(cd, "CANCELA")
                    End Sub)
+            ' Nor does SAI before any SALVA add a field.
+            cd = Dialogo(Of f77CamposDerivados)(Sub() ed.cmdCmpDeriv.PerformClick())
+            Clica(cd, "SAI")
             Conclui()
             Assert.Equal(0, Ui.Run(Function() ed.lstCmpDeriv.ListCount))
             FechaEditor(ed)
