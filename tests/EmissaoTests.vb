@@ -28,6 +28,13 @@ Public Class EmissaoTests
         Next
     End Sub
 
+    ' The temporary folder of the settings, where the save dialog opens: a new one, empty.
+    Private Function PastaTemporaria() As String
+        Dim pasta = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), "temi_" & Guid.NewGuid().ToString("N"))).FullName
+        Ui.Run(Sub() HSIS.DiretorioTemp = pasta)
+        Return pasta
+    End Function
+
     ' Relatórios > Emissão; with a module, chooses it in cbModulo.
     Private Function Emissao(Optional ByVal modulo As String = "") As f77RelatUsuario
         Dim f = Janela(Of f77RelatUsuario)(Sub() Sessao.MDI.mnuRelatOpc(0).PerformClick())
@@ -67,9 +74,7 @@ Public Class EmissaoTests
     Public Sub Emissao_QuebraTotalEMascara_CancelaVisualizaEExporta()
         Sessao.Abre()
         Relatorio("TEMI_LOT", LOTACAO)
-        ' The temporary folder of the settings, where the save dialog opens: a new one, empty.
-        Dim pasta = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), "temi_" & Guid.NewGuid().ToString("N"))).FullName
-        Ui.Run(Sub() HSIS.DiretorioTemp = pasta)
+        Dim pasta = PastaTemporaria()
         Try
             Dim f = Emissao()
             Assert.Equal("TODOS", Ui.Run(Function() f.cbModulo.Text))
@@ -175,7 +180,7 @@ Public Class EmissaoTests
         Sessao.Abre(empresa:="002")
         Relatorio("TEMI_EMP", LOTACAO, "WHEREFX",
                   "FUNCIONARIO.funSalario >= %3.150,50 AND FUNCIONARIO.funDtAdmissao > @02/03/2015 AND HSIS.CodEmpresa = $[002] AND P_EmpLotac = $[002]")
-        Dim pasta = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), "temi_" & Guid.NewGuid().ToString("N"))).FullName
+        Dim pasta = PastaTemporaria()
         Try
             Dim f = Emissao()
             Escolhe(Sub() f.cmdPlst.PerformClick(), "TEMI_EMP")
@@ -189,10 +194,7 @@ Public Class EmissaoTests
             Escolhe(Sub() f.cmdPlst.PerformClick(), "TEMI_EMP")
             Assert.Equal("A consulta não retornou registros.", Critica(f))
             ' Exported, the same message, twice: the file opened for the first is closed again.
-            Ui.Run(Sub()
-                       HSIS.DiretorioTemp = pasta
-                       f.chkDestExp.Value = 1
-                   End Sub)
+            Ui.Run(Sub() f.chkDestExp.Value = 1)
             For i = 1 To 2
                 Dim r = ClicaPost(f.CRTBAR1, "IMPRIME")
                 Dim d = Ui.Espera(Function(x) x.Text = "Salva arquivo como")
