@@ -44,7 +44,7 @@ Friend Class MDIGerRelat
     End Sub
 
     Private Sub cbEmpresa_Click() Handles cbEmpresa.Click
-        MousePointer = 11
+        MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbHourglass
         stBar.Panels(2).Text = ""
         cbEmpresa.ListIndex = cbEmpresa.SelectedIndex
         ' Each item must contain a hyphen. For example, "001 - Matriz" gives the code "001" and
@@ -83,7 +83,7 @@ Friend Class MDIGerRelat
             picSelEmp.Visible = False
         End If
 
-        MousePointer = 0
+        MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbDefault
 
     End Sub
 
@@ -101,7 +101,7 @@ Friend Class MDIGerRelat
         CR_s76SetMDI(Me)
 
         'exibição da toolbar
-        mnuArqOpc(2).Checked = CBool(HSIS.MostraTituloTBar)
+        mnuArqOpc(2).Checked = HSIS.MostraTituloTBar
 
         Me.WindowState = FormWindowState.Maximized
 
@@ -137,7 +137,7 @@ Friend Class MDIGerRelat
             End If
 
 
-            MousePointer = 0
+            MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbDefault
 
             Me.Show()
 
@@ -150,7 +150,7 @@ Inicio_Err:
         oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical + vbOKOnly, "Carga da MDI", 0)
 
 Inicio_Exit:
-        MousePointer = 0
+        MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbDefault
         VBLibrary.VB6Methods.Unload6(Me)
 
     End Sub
@@ -163,7 +163,7 @@ Inicio_Exit:
         ' Every cleanup step runs even if an earlier step fails.
         On Error Resume Next
 
-        MousePointer = 11
+        MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbHourglass
 
         CR_s77FechaCustomizacoes()
 
@@ -174,7 +174,7 @@ Inicio_Exit:
         'Fim do Programa
         FMDI = Nothing
 
-        MousePointer = 0
+        MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbDefault
 
         Err.Number = 0
 
@@ -230,7 +230,7 @@ Inicio_Exit:
 
         On Error GoTo Inicio_Err
 
-        MousePointer = 11
+        MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbHourglass
 
         picSelEmp.Visible = False
 
@@ -245,7 +245,7 @@ Inicio_Exit:
 
 Inicio_Exit:
 
-        MousePointer = 0
+        MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbDefault
 
         Exit Sub
 
@@ -260,7 +260,7 @@ Inicio_Err:
 
         On Error GoTo Inicio_Err
 
-        MousePointer = 11
+        MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbHourglass
 
         picSelEmp.Visible = False
 
@@ -271,7 +271,7 @@ Inicio_Err:
 
 Inicio_Exit:
 
-        MousePointer = 0
+        MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbDefault
 
         Exit Sub
 
@@ -285,7 +285,7 @@ Inicio_Err:
 
         On Error GoTo Inicio_Err
 
-        MousePointer = 11
+        MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbHourglass
         picSelEmp.Visible = False
 
         If Index = 0 Then
@@ -295,7 +295,7 @@ Inicio_Err:
 
 Inicio_Exit:
 
-        MousePointer = 0
+        MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbDefault
 
         Exit Sub
 
@@ -308,19 +308,19 @@ Inicio_Err:
     Private Sub Timer1_Timer() Handles Timer1.Timer
 
         Dim oLastInput As LASTINPUTINFO
-        Dim I_Orange As Integer
+        Dim I_TempoInatividade As Integer
 
         ' GetLastInputInfo requires cbSize to be set before the call.
         oLastInput.cbSize = VBLibrary.VB6Methods.Len6(oLastInput)
         Call GetLastInputInfo(oLastInput)
         ' Seconds since the last keyboard or mouse input anywhere in the session, rounded to a
         ' whole number. For example, 125400 ms of idle time gives 125.
-        I_Orange = FormatNumber((GetTickCount() - oLastInput.dwTime) / 1000, 0)
+        I_TempoInatividade = FormatNumber((GetTickCount() - oLastInput.dwTime) / 1000, 0)
 
         If (I_ModBloqInatRestAcesso = False) Then
             ' Holds the idle time from before the lock. It is the baseline for the login check
             ' below.
-            I_TempoAnterior = I_Orange
+            I_TempoAnterior = I_TempoInatividade
             ' Users at level 0 skip the time-of-day restriction and are checked only for
             ' inactivity.
             If I_RestricaoHorario = 1 And HSIS.UsrNivel <> 0 Then
@@ -329,7 +329,7 @@ Inicio_Err:
                     If (I_TempoMaxInatividade > 0) Then
                         ' I_TempoMaxInatividade is in minutes. For example, 10 locks the module
                         ' after 600 idle seconds. A value of 0 turns off the inactivity lock.
-                        If I_Orange >= (I_TempoMaxInatividade * 60) Then
+                        If I_TempoInatividade >= (I_TempoMaxInatividade * 60) Then
                             oAudit.CR_Registra("Módulo bloqueado por limite do tempo de inatividade")
                         Else
                             Exit Sub
@@ -342,7 +342,7 @@ Inicio_Err:
                 End If
             Else
                 If (I_TempoMaxInatividade > 0) Then
-                    If I_Orange >= (I_TempoMaxInatividade * 60) Then
+                    If I_TempoInatividade >= (I_TempoMaxInatividade * 60) Then
                         oAudit.CR_Registra("Módulo bloqueado por limite do tempo de inatividade")
                     Else
                         Exit Sub
@@ -379,7 +379,7 @@ Inicio_Err:
 
         ' While a generation process is active, the login prompt waits until the idle time drops
         ' below the baseline, meaning the user has provided new input.
-        If I_ProcGeracaoAtivo > 0 And I_Orange >= I_TempoAnterior Then
+        If I_ProcGeracaoAtivo > 0 And I_TempoInatividade >= I_TempoAnterior Then
             Exit Sub
         End If
 
@@ -418,7 +418,7 @@ Inicio_Err:
 
                 I_ModBloqInatRestAcesso = False
                 FMDI.Timer1.Interval = 1000
-                I_TempoAnterior = I_Orange
+                I_TempoAnterior = I_TempoInatividade
                 oAudit.CR_Registra("Módulo desbloqueado")
             End If
         End If
@@ -443,14 +443,14 @@ Inicio_Err:
 
             Case "CALC"                         'Calculadora
 
-                MousePointer = 11
+                MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbHourglass
 
                 ' A second calculator does not start if one is already running.
                 If Not (CR_f76Executando("Calculadora")) Then
                     Call Shell("calc.exe", 1)
                 End If
 
-                MousePointer = 0
+                MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbDefault
 
             Case "AJUDA"                        'Ajuda
 

@@ -43,8 +43,8 @@ Partial Friend Class f77InfAlvo
 
             Case "EXCLUI"
                 If Not CR_f76ChecaUsrPriv(lsUsrPrivInd, CRSegMgr80.crEnumPrivilegios.crPrivEXC, 0) Then GoTo Sai
-                ' Only a return value of 6 from the message box goes ahead with the delete.
-                If oErr.CR_Msg(12, 292, "Confirma Exclusão") <> 6 Then GoTo Sai
+                ' Only a Yes from the message box goes ahead with the delete.
+                If oErr.CR_Msg(12, 292, "Confirma Exclusão") <> MsgBoxResult.Yes Then GoTo Sai
                 Me.MousePointer = VBRUN.MousePointerConstants.vbHourglass
                 With oInfAlv
                     .TipoBanco = HSIS.BDClasse
@@ -75,7 +75,7 @@ Sai:
 ' All errors are shown to the user, and the handler then leaves through Sai so the pointer is
 ' reset.
 Trata:
-        Call oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Operação", False)
+        Call oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Operação", False)
         Resume Sai
     End Sub
 
@@ -209,7 +209,7 @@ Trata:
                 .Col = 2
                 P_griDenominacao = .Text
                 P_ModoOperacao = 0
-                CRTBAR1.CR_ClicaBotao(4)
+                CRTBAR1.CR_ClicaBotao(CRToolBar80.crEnumTBBotoes.crTBEdita)
             End If
         End With
     End Sub
@@ -296,7 +296,7 @@ Trata:
         If Trim(NomeTab) <> "" Then
             oInfAlv.opDenom = P_griOpDenom
             lstCampos.SuspendLayout()
-            oInfAlv.sCarregaCampos(lstCampos, CStr(NomeTab))
+            oInfAlv.sCarregaCampos(lstCampos, NomeTab)
             lstCampos.ResumeLayout()
         End If
 
@@ -304,11 +304,8 @@ Sai:
         Exit Sub
 
 TrataErro:
-        Dim RetErro As Short
-        RetErro = oErr.CR_TrataErros(Err.Number, ErrorToString(), 0, "Carga das Tabelas")
-        ' A result of 5 resumes at the statement after the error; anything else leaves through
-        ' Sai.
-        If RetErro = 5 Then
+        ' Ignore resumes at the statement after the error; anything else leaves through Sai.
+        If oErr.CR_TrataErros(Err.Number, ErrorToString(), 0, "Carga das Tabelas") = vbIgnore Then
             Resume Next
         End If
         Resume Sai
@@ -318,7 +315,7 @@ TrataErro:
     Private Sub sMostraGrid()
 
         Dim LinhaGrid As Short
-        Dim MadrGrid As Short
+        Dim MaxLinhaGrid As Short
 
         On Error GoTo Trata_Erro
 
@@ -345,9 +342,9 @@ TrataErro:
             End If
 
             LinhaGrid = 1
-            ' MadrGrid is the last row index available. The grid gains one row each time the data
+            ' MaxLinhaGrid is the last row index available. The grid gains one row each time the data
             ' goes past it.
-            MadrGrid = grCot.Rows - 1
+            MaxLinhaGrid = grCot.Rows - 1
             ' LeProximo sets Retorno to non-zero once no records are left.
             Do While .Retorno = 0
                 grCot.Row = LinhaGrid
@@ -375,9 +372,9 @@ TrataErro:
                 grCot.ColAlignment(2) = 0
                 grCot.Text = .Denominacao
                 LinhaGrid = LinhaGrid + 1
-                If LinhaGrid > MadrGrid Then
-                    MadrGrid = LinhaGrid
-                    grCot.Rows = MadrGrid + 1
+                If LinhaGrid > MaxLinhaGrid Then
+                    MaxLinhaGrid = LinhaGrid
+                    grCot.Rows = MaxLinhaGrid + 1
                 End If
                 .LeProximo()
             Loop
@@ -396,9 +393,7 @@ TrataErro:
         Exit Sub
 
 Trata_Erro:
-        Dim RetErro As Short
-        RetErro = oErr.CR_TrataErros(Err.Number, ErrorToString(), 0, "Exibição da Tela")
-        If RetErro = 5 Then
+        If oErr.CR_TrataErros(Err.Number, ErrorToString(), 0, "Exibição da Tela") = vbIgnore Then
             Resume Next
         End If
         Me.MousePointer = VBRUN.MousePointerConstants.vbDefault

@@ -107,26 +107,26 @@ Friend Class f77InfAlvoEdita
 				Exit Sub
 			Case "SALVA"
 				If Trim(Me.txCodInfAlvo.Text) = "" Then
-					Call CR77Lib.oErr.CR_Msg(13, 64, "Crítica")
+					Call CR77Lib.oErr.CR_Msg(13, MsgBoxStyle.OkOnly + MsgBoxStyle.Information, "Crítica")
 					txCodInfAlvo.SetFocus()
 					Exit Sub
 				End If
 				If P_ModoOperacao <> 0 Then
 					' On inclusion, codes starting with "I" or "i" are refused.
 					If UCase(Strings.Left(txCodInfAlvo.Text, 1)) = "I" Then
-						Call CR77Lib.oErr.CR_Msg(372, 64, "Crítica")
+						Call CR77Lib.oErr.CR_Msg(372, MsgBoxStyle.OkOnly + MsgBoxStyle.Information, "Crítica")
 						txCodInfAlvo.SetFocus()
 						Exit Sub
 					End If
 				End If
 				If Trim(Me.txDenominacao.Text) = "" Then
-					Call CR77Lib.oErr.CR_Msg(14, 64, "Crítica")
+					Call CR77Lib.oErr.CR_Msg(14, MsgBoxStyle.OkOnly + MsgBoxStyle.Information, "Crítica")
 					txDenominacao.SetFocus()
 					Exit Sub
 				End If
 				' A relationship text needs at least one selected table.
 				If (Trim(Me.txFrom.Text) <> "") And (Trim(Me.lstTabSel.List(0)) = "") Then
-					Call CR77Lib.oErr.CR_Msg(299, 64, "Crítica")
+					Call CR77Lib.oErr.CR_Msg(299, MsgBoxStyle.OkOnly + MsgBoxStyle.Information, "Crítica")
 					Exit Sub
 				End If
 				
@@ -180,8 +180,7 @@ saida:
 		Exit Sub
 		
 erro_Clicado: 
-		Dim iResposta As Short
-		iResposta = CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Operação", 0)
+		CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Operação", 0)
 		Resume saida
 		
 	End Sub
@@ -189,7 +188,7 @@ erro_Clicado:
 	Private Sub Form_Activate() Handles MyBase.Activate
 
         If (P_ModoOperacao = 0) AndAlso (oInfAlv.PropSentenca = 1) Then
-            Call CR77Lib.oErr.CR_Msg(298, 64, "Crítica")
+            Call CR77Lib.oErr.CR_Msg(298, MsgBoxStyle.OkOnly + MsgBoxStyle.Information, "Crítica")
         End If
 
     End Sub
@@ -297,9 +296,9 @@ Form_Load_erro:
         SIS_erro = CR77Lib.oErr.CR_TrataErros(Err.Number, ErrorToString(), 0, "Carga das Tabelas")
 
         Select Case SIS_erro
-            ' Result 4 leaves the load; result 5 resumes at the statement after the error.
-            Case 4 'Retorno
-            Case 5 'Resume
+            ' Retry leaves the load; Ignore resumes at the statement after the error.
+            Case vbRetry 'Retorno
+            Case vbIgnore 'Resume
                 Resume Next
         End Select
 

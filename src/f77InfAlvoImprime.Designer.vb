@@ -1,4 +1,3 @@
-' Designer part of f77InfAlvoImprime (own form missing from the first commit), modelled on f77EstruturaRelatorioImprime.
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class f77InfAlvoImprime
     Inherits VBLibrary.VB6Form

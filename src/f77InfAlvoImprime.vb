@@ -1,5 +1,5 @@
-' Own form missing from the first commit: prints the Informações Alvo (all, or the one chosen in
-' f77InfAlvo), opened modeless from f77InfAlvo IMPRIME. Modelled on f77EstruturaRelatorioImprime.
+' Prints the Informações Alvo (all, or the one chosen in f77InfAlvo), opened modeless from
+' f77InfAlvo IMPRIME.
 Partial Friend Class f77InfAlvoImprime
     Inherits VBLibrary.VB6Form
 

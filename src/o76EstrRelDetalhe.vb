@@ -70,11 +70,11 @@ Friend Class o76EstrRelDetalhe
         Dim orsPesq As ADODB.Recordset
         Dim mvarSQL As String = ""
 
-        ' Without a connection it shows a message and sets Retorno to 2, and the list and arrays
+        ' Without a connection it shows a message and sets Retorno to Erro, and the list and arrays
         ' are left untouched.
         If mvarCn Is Nothing Then
             VB6Methods.MsgBox6("oInforAlvo:Banco de Dados não informado!", MsgBoxStyle.Critical, "Método: Carga dos Campos")
-            mvarRetorno = 2
+            mvarRetorno = CR_MODULE_C.eRetorno.Erro
             Exit Sub
         End If
 
@@ -190,23 +190,23 @@ L_sCarregaCampos_Erro:
 		
 		mvarSQL = mvarSQL & " WHERE grdCodRelat ='" & Replace(mgrdCodRelat, "'", "''") & "'"
 		
-		Dim rsInsert As ADODB.Recordset
-		rsInsert = mvarCn.Execute(mvarSQL, Options:=0)
+		Dim rsConta As ADODB.Recordset
+		rsConta = mvarCn.Execute(mvarSQL, Options:=0)
 		
-		If rsInsert.EOF Then
+		If rsConta.EOF Then
 			fCalcNroRegs = 0
 		Else
-			fCalcNroRegs = rsInsert.Fields("c").Value
+			fCalcNroRegs = rsConta.Fields("c").Value
 		End If
 		
 L_fCalcNroRegs_Sai: 
 		
 		On Error Resume Next
 		
-		If Not rsInsert Is Nothing Then
-			rsInsert.Close()
+		If Not rsConta Is Nothing Then
+			rsConta.Close()
 		End If
-		rsInsert = Nothing
+		rsConta = Nothing
 		
 		Exit Function
 		
@@ -364,7 +364,7 @@ L_fCalcNroRegs_Erro:
         End Set
     End Property
     ''' <summary>
-    ''' Codes from CR_MODULE_C.eRetorno, plus the plain values 1, 2, 15 and 45 set directly in this
+    ''' Codes from CR_MODULE_C.eRetorno, plus the plain values 15 and 45 set directly in this
     ''' class.
     ''' </summary>
     Public ReadOnly Property Retorno() As Short
@@ -393,7 +393,7 @@ L_fCalcNroRegs_Erro:
 
         If mvarCn Is Nothing Then
             VB6Methods.MsgBox6("oEstrRelDetalhe:Banco de Dados não informado!", MsgBoxStyle.Critical, "Método: MontaSet")
-            mvarRetorno = 2
+            mvarRetorno = CR_MODULE_C.eRetorno.Erro
             Exit Sub
         End If
 
@@ -459,16 +459,16 @@ Err_MontaSet:
         mvarSQL = mvarSQL & " AND grdNroSecao = " & mgrdNroSecao
         mvarSQL = mvarSQL & " AND grdNroCampo = " & mgrdNroCampo
 
-        Dim rsInsert As ADODB.Recordset
+        Dim rsPesq As ADODB.Recordset
 
-        rsInsert = mvarCn.Execute(mvarSQL, Options:=0)
+        rsPesq = mvarCn.Execute(mvarSQL, Options:=0)
 
         ' The row key is CodRelat plus NroSecao plus NroCampo. Inclusion of a key that already
         ' exists ends with Retorno 15. Alteration of a key that is missing ends with Retorno 45.
         ' In both cases nothing is written.
-        If rsInsert.EOF Then
+        If rsPesq.EOF Then
             If pModo = CR_MODULE_C.eModo.Inclusao Then
-                mvarInclusao = 1
+                mvarInclusao = CR_MODULE_C.eModo.Inclusao
             Else
                 mvarRetorno = 45
                 GoTo L_Salva_Sai
@@ -478,7 +478,7 @@ Err_MontaSet:
                 mvarRetorno = 15
                 GoTo L_Salva_Sai
             Else
-                mvarInclusao = 0
+                mvarInclusao = CR_MODULE_C.eModo.Alteracao
             End If
         End If
 
@@ -558,18 +558,18 @@ L_Salva_Sai:
 
         On Error Resume Next
 
-        If Not rsInsert Is Nothing Then
-            rsInsert.Close()
+        If Not rsPesq Is Nothing Then
+            rsPesq.Close()
         End If
-        rsInsert = Nothing
+        rsPesq = Nothing
 
         Exit Sub
 
 L_Salva_Erro:
 
-        ' A result of 4 from the error handler runs the failing statement once more, so a failed
+        ' Retry in the error handler runs the failing statement once more, so a failed
         ' existence query is repeated before the write.
-        If CR77Lib.oErr.CR_TrataErros(Err.Number, Err.Description, 0, "Método: Salva") = 4 Then
+        If CR77Lib.oErr.CR_TrataErros(Err.Number, Err.Description, 0, "Método: Salva") = vbRetry Then
             Resume
         End If
 
@@ -589,7 +589,7 @@ L_Salva_Erro:
         On Error GoTo L_sMoveDados_Erro
 
         If mvarDset Is Nothing Then
-            mvarRetorno = 1
+            mvarRetorno = CR_MODULE_C.eRetorno.SemMais
             Exit Sub
         End If
 
@@ -690,11 +690,7 @@ L_Salva_Erro:
 
 L_sMoveDados_Erro:
 
-        Dim mvarErr As Short
-
-        mvarErr = CR77Lib.oErr.CR_TrataErros(Err.Number, Err.Description, 0, "Método: MoveDados")
-
-        If mvarErr = 5 Then
+        If CR77Lib.oErr.CR_TrataErros(Err.Number, Err.Description, 0, "Método: MoveDados") = vbIgnore Then
             Resume Next
         End If
 
@@ -738,9 +734,9 @@ L_Exclui_Erro:
 
         On Error Resume Next
 
-        ' Without a prior MontaSet there is no recordset to read, and Retorno is set to 1.
+        ' Without a prior MontaSet there is no recordset to read, and Retorno is set to SemMais.
         If mvarDset Is Nothing Then
-            mvarRetorno = 1
+            mvarRetorno = CR_MODULE_C.eRetorno.SemMais
             Exit Sub
         End If
 

@@ -146,7 +146,7 @@ Friend Class o76ImagemRelatorio
 	''' 0 means success, 1 means no row (an empty result or the end of the rows), and 2 means an
 	''' error.
 	''' </summary>
-	Public Readonly Property Retorno() As Short
+	Public ReadOnly Property Retorno() As Short
 		Get
 			Retorno = mvarRetorno
 		End Get
@@ -213,67 +213,67 @@ Trata_Erro:
 		End If
 		
 		' A NULL column loads as an empty string, or as 0 for the numbers.
-		If IsDbNull(mvarDset("grrCodEmpresa").Value) Then
+		If IsDBNull(mvarDset("grrCodEmpresa").Value) Then
 			mgrrCodEmpresa = ""
 		Else
 			mgrrCodEmpresa = mvarDset("grrCodEmpresa").Value
 		End If
 
-		If IsDbNull(mvarDset("grrCodRelat").Value) Then
+		If IsDBNull(mvarDset("grrCodRelat").Value) Then
 			mgrrCodRelat = ""
 		Else
 			mgrrCodRelat = mvarDset("grrCodRelat").Value
 		End If
 
-		If IsDbNull(mvarDset("grrNroPagina").Value) Then
+		If IsDBNull(mvarDset("grrNroPagina").Value) Then
 			mgrrNroPagina = 0
 		Else
 			mgrrNroPagina = mvarDset("grrNroPagina").Value
 		End If
 
-		If IsDbNull(mvarDset("grrNroLinha").Value) Then
+		If IsDBNull(mvarDset("grrNroLinha").Value) Then
 			mgrrNroLinha = 0
 		Else
 			mgrrNroLinha = mvarDset("grrNroLinha").Value
 		End If
 
-		If IsDbNull(mvarDset("grrTxLinha").Value) Then
+		If IsDBNull(mvarDset("grrTxLinha").Value) Then
 			mgrrTxLinha = ""
 		Else
 			mgrrTxLinha = mvarDset("grrTxLinha").Value
 		End If
 
-		If IsDbNull(mvarDset("grrTxLinha1").Value) Then
+		If IsDBNull(mvarDset("grrTxLinha1").Value) Then
 			mgrrTxLinha1 = ""
 		Else
 			mgrrTxLinha1 = mvarDset("grrTxLinha1").Value
 		End If
 
-		If IsDbNull(mvarDset("grrTxLinha2").Value) Then
+		If IsDBNull(mvarDset("grrTxLinha2").Value) Then
 			mgrrTxLinha2 = ""
 		Else
 			mgrrTxLinha2 = mvarDset("grrTxLinha2").Value
 		End If
 
-		If IsDbNull(mvarDset("grrTxLinha3").Value) Then
+		If IsDBNull(mvarDset("grrTxLinha3").Value) Then
 			mgrrTxLinha3 = ""
 		Else
 			mgrrTxLinha3 = mvarDset("grrTxLinha3").Value
 		End If
 
-		If IsDbNull(mvarDset("grrTxLinha4").Value) Then
+		If IsDBNull(mvarDset("grrTxLinha4").Value) Then
 			mgrrTxLinha4 = ""
 		Else
 			mgrrTxLinha4 = mvarDset("grrTxLinha4").Value
 		End If
 
-		If IsDbNull(mvarDset("grrTxLinha5").Value) Then
+		If IsDBNull(mvarDset("grrTxLinha5").Value) Then
 			mgrrTxLinha5 = ""
 		Else
 			mgrrTxLinha5 = mvarDset("grrTxLinha5").Value
 		End If
 
-		If IsDbNull(mvarDset("grrTxLinha6").Value) Then
+		If IsDBNull(mvarDset("grrTxLinha6").Value) Then
 			mgrrTxLinha6 = ""
 		Else
 			mgrrTxLinha6 = mvarDset("grrTxLinha6").Value
@@ -285,10 +285,10 @@ Trata_Erro:
 		
 Trata_Erro: 
 		
-		' A return of 5 from CR_TrataErros resumes at the next field copy. Any other result stops
+		' Ignore in CR_TrataErros resumes at the next field copy. Any other result stops
 		' here and sets Retorno to 2, which can leave some fields from the new row and some from
 		' the old one.
-		If CR77Lib.oErr.CR_TrataErros(Err.Number, Err.Description, 0, "Método: MoveDados") = 5 Then
+		If CR77Lib.oErr.CR_TrataErros(Err.Number, Err.Description, 0, "Método: MoveDados") = vbIgnore Then
 			Resume Next
 		End If
 		
@@ -303,14 +303,14 @@ Trata_Erro:
 		Dim SQL As String
 		
 		If mvarCn Is Nothing Then
-			Call CR77Lib.oErr.CR_ExibeErros(1002, "", 16, "Método: MontaSet", 1)
+			Call CR77Lib.oErr.CR_ExibeErros(1002, "", vbCritical, "Método: MontaSet", 1)
 			mvarRetorno = 2
 			Exit Sub
 		End If
 		
 		' Only MontaSet rejects a TipoBanco of -1. Salva and Exclui do not check it.
 		If mvarTipoBanco = -1 Then
-			Call CR77Lib.oErr.CR_ExibeErros(1020, "", 16, "Método: MontaSet", 1)
+			Call CR77Lib.oErr.CR_ExibeErros(1020, "", vbCritical, "Método: MontaSet", 1)
 			mvarRetorno = 2
 			Exit Sub
 		End If
@@ -333,7 +333,7 @@ Trata_Erro:
 			If .CR_Traduz(SQL, False) Then
 				mvarDset = mvarCn.Execute(.CR_SQLGerado, , 0)
 			Else
-				Call CR77Lib.oErr.CR_ExibeErros(1019, .CR_MsgErro & vbNewLine & .CR_SQLGerado, 16, "Método: MontaSet", 0)
+				Call CR77Lib.oErr.CR_ExibeErros(1019, .CR_MsgErro & vbNewLine & .CR_SQLGerado, vbCritical, "Método: MontaSet", 0)
 				mvarRetorno = 2
 				Exit Sub
 			End If
@@ -352,7 +352,7 @@ Trata_Erro:
 		
 		
 Trata_Erro: 
-		Call CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Método: MontaSet", 0)
+		Call CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Método: MontaSet", 0)
 		mvarRetorno = 2
 		
 	End Sub

@@ -1,6 +1,6 @@
-' Own class missing from the first commit: one row of GRL_INFOR_ALVO_N (an "Informação Alvo", a
-' ready-made view whose FROM/WHERE/ORDER a report copies as its fixed clauses), keyed by
-' griCodInfAlvo + griTipoBanco, plus the dictionary lists (DCN_TABELA, DCN_CAMPO) its screens show.
+' One row of GRL_INFOR_ALVO_N (an "Informação Alvo", a ready-made view whose FROM/WHERE/ORDER a
+' report copies as its fixed clauses), keyed by griCodInfAlvo + griTipoBanco, plus the
+' dictionary lists (DCN_TABELA, DCN_CAMPO) its screens show.
 Friend Class o76InformacaoAlvo
 
   'Banco de Dados de Trabalho
@@ -328,9 +328,9 @@ Exclui_Err:
   ''' <summary>
   ''' Fills pLst with the dictionary tables, showing the description (the name when it is blank)
   ''' when opDenom is 1 and the name otherwise, ordered by the text shown. pvt(1..n) gets the
-  ''' names, parallel to the list. p1 is not used (the callers pass "").
+  ''' names, parallel to the list. pNaoUsado is not used (the callers pass "").
   ''' </summary>
-  Public Sub sCarregaTabelas(ByVal p1 As String, ByVal pLst As VBLibrary.VB6ListBox, ByRef pvt() As String)
+  Public Sub sCarregaTabelas(ByVal pNaoUsado As String, ByVal pLst As VBLibrary.VB6ListBox, ByRef pvt() As String)
     Dim wRs As ADODB.Recordset
     Dim i As Short
 
