@@ -55,18 +55,14 @@ Partial Friend Class f77EstruturaRelatorio
 
         On Error GoTo ErrTrat
 
-        '...........................  1  ...........................
         If Not CR_f76ChecaUsrPriv(lsUsrPrivInd, CRSegMgr80.crEnumPrivilegios.crEPPriExcluir, 0) Then
             Exit Sub
         End If
 
-        '...........................  2  ...........................
-        If oErr.CR_Msg(12, 292, "Exclusão") <> 6 Then GoTo ErrExc
+        If oErr.CR_Msg(12, 292, "Exclusão") <> MsgBoxResult.Yes Then GoTo ErrExc
 
-        '...........................  3  ...........................
         Me.MousePointer = VBRUN.MousePointerConstants.vbHourglass
 
-        '...........................  7  ...........................
         If HSIS.BDClasse <> 2 Then
             ' A transaction is opened only when BDClasse is not 2. With class 2 the two deletes
             ' are not grouped, and ErrTrat skips the rollback.
@@ -76,7 +72,6 @@ Partial Friend Class f77EstruturaRelatorio
         ' be open. Failures in the privilege check or confirmation never reach a rollback.
         ErrTransacao = -1
 
-        '...........................  4  ...........................
         With Me.oEstRDt
             ' Detail rows are deleted before the header. Both use P_grhCodRelat, which the last
             ' grid click set.
@@ -85,14 +80,12 @@ Partial Friend Class f77EstruturaRelatorio
             If .Retorno <> 0 Then GoTo Desfaz
         End With
 
-        '...........................  5  ...........................
         With Me.oEstRHd
             .CodRelat = P_grhCodRelat
             .Exclui()
             If .Retorno <> 0 Then GoTo Desfaz
         End With
 
-        '...........................  6  ...........................
         If HSIS.BDClasse <> 2 Then
             HSIS.BDConexao.CommitTrans()
         End If
@@ -148,8 +141,6 @@ Desfaz:
 
                 P_ModoOperacao = 0
 
-                Dim iRet As Short
-
                 f77EstruturaRelatorioEdita.Show(1, Nothing)
 
                 VB6Methods.DoEvents6()
@@ -157,9 +148,7 @@ Desfaz:
 
                 ' P_CodRetorno is read after the modal editor closes. A value of 0 leaves the
                 ' toolbar unchanged.
-                iRet = P_CodRetorno
-
-                If iRet = 0 Then GoTo ErrExc
+                If P_CodRetorno = 0 Then GoTo ErrExc
 
                 Call CRTBAR1.CR_ClicaBotao(CRToolBar80.crEnumTBBotoes.crTBInicializa)
             Case "EXCLUI"
@@ -186,8 +175,7 @@ ErrExc:
         Me.MousePointer = VBRUN.MousePointerConstants.vbDefault
         Exit Sub
 ErrTrat:
-        Dim ret As Short
-        ret = oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Operação", 0)
+        oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Operação", 0)
         Resume ErrExc
     End Sub
 
@@ -204,7 +192,6 @@ ErrTrat:
 
         P_grhOpDenom = 1
 
-        '...........................  1  ...........................
         With Me.oEstRHd
             ' Both objects get HSIS.BDConexao, the connection on which sExclui opens its
             ' transaction.
@@ -217,7 +204,6 @@ ErrTrat:
             .TipoBanco = HSIS.BDClasse
         End With
 
-        '...........................  1  ...........................
         With grCot
             .Cols = 3
             .Rows = CInt(grCot.Height / 230)
@@ -324,19 +310,16 @@ ErrTrat:
 
         On Error GoTo ErrTrat
 
-        '...........................  1  ...........................
         Me.MousePointer = VBRUN.MousePointerConstants.vbHourglass
 
 
         ' a)  Faz as carga dos Peifs do Usuário Logado
 
-        '...........................  2  ...........................
         With grCot
             .Redraw = False
             ' Clear empties cell text but keeps the row count, so rows left from a longer list
             ' stay blank.
             .Clear()
-            '...........................  3  ...........................
             sCodPerf = ""
 
             With oUsr
@@ -382,7 +365,6 @@ ErrTrat:
                 .OrdemSet = 1
             End If
 
-            '...........................  4  ...........................
             Call .MontaSet(1)
 
             ' No matching header: the grid stays cleared and the toolbar gets state "1220202".
@@ -396,7 +378,6 @@ ErrTrat:
             End If
 
 
-            '...........................  5  ...........................
             iCount = 1
             Do While .Retorno = 0
 
@@ -433,15 +414,13 @@ ErrTrat:
         End With
 
 
-        '...........................  6  ...........................
 ErrExc:
         grCot.Redraw = True
         Me.MousePointer = VBRUN.MousePointerConstants.vbDefault
         Exit Sub
 ErrTrat:
         grCot.Redraw = True
-        Dim ret As Short
-        ret = oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Exibição da Tela", 0)
+        oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Exibição da Tela", 0)
         Resume ErrExc
     End Sub
 

@@ -7,8 +7,6 @@ Imports VisualBasic6_Support
 Partial Friend Class f77EstruturaRelatorioEdita
     Inherits VBLibrary.VB6Form
 
-    ' 2 = Alteração
-
     ''' <summary>
     ''' P_ModoOperacao 0 opens report P_grhCodRelat for editing, with the code locked, the
     ''' fields loaded and old-version conversion attempted. Any other value starts a blank
@@ -256,30 +254,28 @@ Partial Friend Class f77EstruturaRelatorioEdita
                     vtDefRel(iReg).OrdemCampo = CShort(iReg * 5)
                     ' Only section 9 is kept; every other section number loads as 1.
                     vtDefRel(iReg).Secao = CShort(If(.NroSecao = 9, 9, 1))
-                    vtDefRel(iReg).TabOrigem.Value = CStr(Trim(.TabOrigem))
-                    vtDefRel(iReg).DenomCampo.Value = CStr(Trim(.DenomCampo))
-                    vtDefRel(iReg).DenomCampoExpr.Value = CStr(Trim(.DenomCampoExpr))
+                    vtDefRel(iReg).TabOrigem.Value = Trim(.TabOrigem)
+                    vtDefRel(iReg).DenomCampo.Value = Trim(.DenomCampo)
+                    vtDefRel(iReg).DenomCampoExpr.Value = Trim(.DenomCampoExpr)
                     ' Per-field conversion continues only while iResp is 0. After the first
                     ' failure the remaining fields load with their stored names. Each result
                     ' is written back before iResp is checked.
                     If lrResp = True Then
                         If iResp = 0 Then
-                            iResp = GR_fTrocaNomes745(CStr(Trim(vtDefRel(iReg).TabOrigem.Value)), s77Cmd)
-                            vtDefRel(iReg).TabOrigem.Value = CStr(Trim(s77Cmd))
+                            iResp = GR_fTrocaNomes745(Trim(vtDefRel(iReg).TabOrigem.Value), s77Cmd)
+                            vtDefRel(iReg).TabOrigem.Value = Trim(s77Cmd)
                             If iResp = 0 Then
-                                iResp = GR_fTrocaNomes745(CStr(Trim(vtDefRel(iReg).DenomCampo.Value)), s77Cmd)
-                                vtDefRel(iReg).DenomCampo.Value = CStr(Trim(s77Cmd))
+                                iResp = GR_fTrocaNomes745(Trim(vtDefRel(iReg).DenomCampo.Value), s77Cmd)
+                                vtDefRel(iReg).DenomCampo.Value = Trim(s77Cmd)
                                 If iResp = 0 Then
-                                    iResp = GR_fTrocaNomes745(CStr(Trim(vtDefRel(iReg).DenomCampoExpr.Value)), s77Cmd)
-                                    vtDefRel(iReg).DenomCampoExpr.Value = CStr(Trim(s77Cmd))
+                                    iResp = GR_fTrocaNomes745(Trim(vtDefRel(iReg).DenomCampoExpr.Value), s77Cmd)
+                                    vtDefRel(iReg).DenomCampoExpr.Value = Trim(s77Cmd)
                                 End If
                             End If
                         End If
                     End If
-                    vtDefRel(iReg).TituloCampo.Value = CStr(Trim(.TituloCampo))
-                    ' A non-numeric TamanhoCampo makes CShort throw, which goes to
-                    ' Form_Load_Error.
-                    vtDefRel(iReg).TamanhoCampo = CShort(Trim(CStr(.TamanhoCampo)))
+                    vtDefRel(iReg).TituloCampo.Value = Trim(.TituloCampo)
+                    vtDefRel(iReg).TamanhoCampo = .TamanhoCampo
                     vtDefRel(iReg).TpCampo = .TpCampo
                     vtDefRel(iReg).NatCampo = .NatCampo
                     vtDefRel(iReg).NroFuncao = .NroFuncao
@@ -294,7 +290,7 @@ Partial Friend Class f77EstruturaRelatorioEdita
                     ' NatCampo 1 is a table column, described from the data dictionary. Any
                     ' other nature uses its expression as its description.
                     If .NatCampo = 1 Then
-                        vtDefRel(iReg).DescrCampo.Value = CR77Lib.oModObj.CR_f76GetDescrCampoTabelaDic(CStr(Trim(vtDefRel(iReg).TabOrigem.Value)), CStr(Trim(vtDefRel(iReg).DenomCampoExpr.Value)))
+                        vtDefRel(iReg).DescrCampo.Value = CR77Lib.oModObj.CR_f76GetDescrCampoTabelaDic(Trim(vtDefRel(iReg).TabOrigem.Value), Trim(vtDefRel(iReg).DenomCampoExpr.Value))
                     Else
                         vtDefRel(iReg).DescrCampo.Value = vtDefRel(iReg).DenomCampoExpr.Value
                     End If
@@ -390,14 +386,14 @@ Partial Friend Class f77EstruturaRelatorioEdita
 
         Exit Sub
 
-' Result 5 resumes at the statement after the failing one. Result 4 and any other result end the
+' Ignore resumes at the statement after the failing one. Retry and any other reply end the
 ' load, leaving the form partly filled.
 Form_Load_Error:
 
-        iRet = CR77Lib.oErr.CR_TrataErros(Err.Number, ErrorToString(), CShort(0), "Abertura")
+        iRet = CR77Lib.oErr.CR_TrataErros(Err.Number, ErrorToString(), 0, "Abertura")
         Select Case iRet
-            Case 4
-            Case 5
+            Case vbRetry
+            Case vbIgnore
                 Resume Next
             Case Else
                 Exit Sub
@@ -639,9 +635,9 @@ Form_Load_Error:
         Next i
 
         ' The editor is cleared because the removed field may be the one loaded into it.
-        ckTotaliza.Value = 0
-        ckControleQuebra.Value = 0
-        ckPagNova.Value = 0
+        ckTotaliza.Value = VBLibrary.VBRUN.CheckBoxConstants.vbUnchecked
+        ckControleQuebra.Value = VBLibrary.VBRUN.CheckBoxConstants.vbUnchecked
+        ckPagNova.Value = VBLibrary.VBRUN.CheckBoxConstants.vbUnchecked
 
         txTitCampo.Text = ""
         txTamCampo.Text = ""
@@ -679,28 +675,19 @@ Form_Load_Error:
     ''' and focused, and the action stops. sPickList(0) runs only when all three are filled.
     ''' </summary>
     Private Sub mnuArqIAlvo_Click() Handles mnuArqIAlvo.Click
-        Dim iResp As Short
-        Dim iCR77ERRCOD As Short
-        Dim sCR77MSG As String
 
         On Error GoTo mnuArqIAlvo_Click_Error
 
         '   Critica - code
         If Trim(txCodRelat.Text) = "" Then
-            iCR77ERRCOD = 13
-            iResp = 64
-            sCR77MSG = "Crítica"
-            Call CR77Lib.oErr.CR_Msg((iCR77ERRCOD), (iResp), (sCR77MSG))
+            Call CR77Lib.oErr.CR_Msg(13, MsgBoxStyle.OkOnly + MsgBoxStyle.Information, "Crítica")
             txCodRelat.SetFocus()
             Exit Sub
         End If
 
         '   Critica - Denominação
         If Trim(txDenominacao.Text) = "" Then
-            iCR77ERRCOD = 14
-            iResp = 64
-            sCR77MSG = "Crítica"
-            Call CR77Lib.oErr.CR_Msg((iCR77ERRCOD), (iResp), (sCR77MSG))
+            Call CR77Lib.oErr.CR_Msg(14, MsgBoxStyle.OkOnly + MsgBoxStyle.Information, "Crítica")
             txDenominacao.SetFocus()
             Exit Sub
         End If
@@ -708,10 +695,7 @@ Form_Load_Error:
         '   Critica - Título
         If Trim(txTitRelat.Text) = "" Then
             ' Denominação and the title share error code 14.
-            iCR77ERRCOD = 14
-            iResp = 64
-            sCR77MSG = "Crítica"
-            Call CR77Lib.oErr.CR_Msg((iCR77ERRCOD), (iResp), (sCR77MSG))
+            Call CR77Lib.oErr.CR_Msg(14, MsgBoxStyle.OkOnly + MsgBoxStyle.Information, "Crítica")
             txTitRelat.SetFocus()
             Exit Sub
         End If
@@ -723,7 +707,7 @@ Form_Load_Error:
 mnuArqIAlvo_Click_Error:
 
         ' The handler reports the error and ends; its result is not used.
-        iResp = CR77Lib.oErr.CR_TrataErros(Err.Number, ErrorToString(), CShort(0), "Abertura")
+        CR77Lib.oErr.CR_TrataErros(Err.Number, ErrorToString(), 0, "Abertura")
 
     End Sub
 

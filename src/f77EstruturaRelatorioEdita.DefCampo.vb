@@ -12,8 +12,6 @@ Partial Friend Class f77EstruturaRelatorioEdita
 	''' </summary>
 	Private Sub sPickList(ByVal pTipo As Short)
 
-		Dim SqlPick As String = ""
-
 		Me.MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbHourglass
 		PL1.DBClasse = HSIS.BDClasse
 		PL1.DBConexao = HSIS.BDConexao
@@ -26,10 +24,9 @@ Partial Friend Class f77EstruturaRelatorioEdita
 			PL1.Campo1 = "griCodInfAlvo"
 			PL1.Campo2 = "griDenominacao"
 
-			SqlPick = "GRL_INFOR_ALVO_N"
 			' Sql holds only the table name and filter. Sorting comes from SqlOrdCod or
 			' SqlOrdAlfa.
-			PL1.Sql = SqlPick & " WHERE griTipoBanco = " & HSIS.BDClasse
+			PL1.Sql = "GRL_INFOR_ALVO_N WHERE griTipoBanco = " & HSIS.BDClasse
 			PL1.SqlOrdCod = "ORDER BY griCodInfAlvo ASC"
 			PL1.SqlOrdAlfa = "ORDER BY griDenominacao ASC"
 
@@ -40,8 +37,7 @@ Partial Friend Class f77EstruturaRelatorioEdita
 			PL1.Campo1 = "griCodInfAlvo"
 			PL1.Campo2 = "griDenominacao"
 
-			SqlPick = "GRL_INFOR_ALVO_N"
-			PL1.Sql = SqlPick & " WHERE griTipoBanco = 9"
+			PL1.Sql = "GRL_INFOR_ALVO_N WHERE griTipoBanco = 9"
 			PL1.SqlOrdCod = "ORDER BY griCodInfAlvo ASC"
 			PL1.SqlOrdAlfa = "ORDER BY griDenominacao ASC"
 
@@ -124,7 +120,7 @@ Partial Friend Class f77EstruturaRelatorioEdita
 		Dim j As Short
 		Dim k As Short
 		Dim nrComp As Short
-		Dim cancela As Short
+		Dim iMaiorOrdem As Short
 
 		' With no field selected the button does nothing.
 		If lstCmpRelat.ListIndex <> -1 Then
@@ -135,7 +131,7 @@ Partial Friend Class f77EstruturaRelatorioEdita
 				' or opTpCampo(0) is chosen or the total box is ticked.
 				If ((opTpRel(0).Value = True) Or (opTpCampo(0).Value = True) Or (ckTotaliza.Value = VBLibrary.VBRUN.CheckBoxConstants.vbChecked)) And Trim(txTitCampo.Text) = "" Then
 
-					oErr.CR_Msg(24, 64, "Crítica")
+					oErr.CR_Msg(24, MsgBoxStyle.OkOnly + MsgBoxStyle.Information, "Crítica")
 					txTitCampo.SetFocus()
 					Exit Sub
 
@@ -145,7 +141,7 @@ Partial Friend Class f77EstruturaRelatorioEdita
 			' Blank, non-numeric and zero widths are refused.
 			If Not VBLibrary.VB6Methods.IsNumeric6(Trim(txTamCampo.Text)) Or Val(Trim(txTamCampo.Text)) = 0 Then
 
-				oErr.CR_Msg(24, 64, "Crítica")
+				oErr.CR_Msg(24, MsgBoxStyle.OkOnly + MsgBoxStyle.Information, "Crítica")
 				txTamCampo.SetFocus()
 				Exit Sub
 
@@ -154,7 +150,7 @@ Partial Friend Class f77EstruturaRelatorioEdita
 			' The title must fit within the width, so a 6-character title with width 5 is refused.
 			If VBLibrary.VB6Methods.Len6(Trim(txTitCampo.Text)) > Val(Trim(txTamCampo.Text)) Then
 
-				oErr.CR_Msg(397, 64, "Crítica")
+				oErr.CR_Msg(397, MsgBoxStyle.OkOnly + MsgBoxStyle.Information, "Crítica")
 				txTitCampo.SetFocus()
 				Exit Sub
 
@@ -164,7 +160,7 @@ Partial Friend Class f77EstruturaRelatorioEdita
 			' the rebuild loop that starts at 1.
 			If Not VBLibrary.VB6Methods.IsNumeric6(Trim(txOrdemCampo.Text)) Or Val(Trim(txOrdemCampo.Text)) = 0 Then
 
-				oErr.CR_Msg(24, 64, "Crítica")
+				oErr.CR_Msg(24, MsgBoxStyle.OkOnly + MsgBoxStyle.Information, "Crítica")
 				txOrdemCampo.SetFocus()
 				Exit Sub
 
@@ -194,7 +190,7 @@ Partial Friend Class f77EstruturaRelatorioEdita
 			'UPGRADE_WARNING: Lower bound of array vtDefRel was changed from 1 to 0. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="0F1C9BE1-9ADE-476D-A8A8-F7E748354B7C"'
 			If opTpCampo(1).Value = True And ckTotaliza.Value = VBLibrary.VBRUN.CheckBoxConstants.vbChecked And vtDefRel(i).TpCampo > 7 And vtDefRel(i).TpCampo <> 10 Then
 
-				oErr.CR_Msg(385, 64, "Crítica")
+				oErr.CR_Msg(385, MsgBoxStyle.OkOnly + MsgBoxStyle.Information, "Crítica")
 				txTamCampo.SetFocus()
 				Exit Sub
 
@@ -237,9 +233,9 @@ Partial Friend Class f77EstruturaRelatorioEdita
 			' Set once the selected row is written, before the re-sort.
 			P_EstrAlterou = True
 
-			' cancela collects the highest order number in the loop below and bounds the rebuild
+			' iMaiorOrdem collects the highest order number in the loop below and bounds the rebuild
 			' loop.
-			cancela = 0
+			iMaiorOrdem = 0
 			' Redim without preserve is enough because every row from 1 to nrComp is copied in
 			' below. Row 0 stays unused.
 			VBLibrary.VB6ArrayMethods.Redim6(vtDefRelAux, 0, lstCmpRelat.ListCount)
@@ -281,20 +277,20 @@ Partial Friend Class f77EstruturaRelatorioEdita
 				'UPGRADE_WARNING: Lower bound of array vtDefRelAux was changed from 1 to 0. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="0F1C9BE1-9ADE-476D-A8A8-F7E748354B7C"'
 				vtDefRelAux(i).DescrTabela.Value = vtDefRel(i).DescrTabela.Value
 				'UPGRADE_WARNING: Lower bound of array vtDefRelAux was changed from 1 to 0. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="0F1C9BE1-9ADE-476D-A8A8-F7E748354B7C"'
-				If vtDefRelAux(i).OrdemCampo > cancela Then
+				If vtDefRelAux(i).OrdemCampo > iMaiorOrdem Then
 					'UPGRADE_WARNING: Lower bound of array vtDefRelAux was changed from 1 to 0. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="0F1C9BE1-9ADE-476D-A8A8-F7E748354B7C"'
-					cancela = vtDefRelAux(i).OrdemCampo
+					iMaiorOrdem = vtDefRelAux(i).OrdemCampo
 				End If
 			Next i
 			' Taken before Clear, which empties the list and resets ListCount to 0.
 			nroCmpRelat = lstCmpRelat.ListCount
 			lstCmpRelat.Clear()
 			j = 0
-			' Rebuilds vtDefRel and the list in ascending OrdemCampo, where cancela holds the
-			' highest order number. With orders 3, 1 and 5, cancela is 5. k=1 puts the order-1
+			' Rebuilds vtDefRel and the list in ascending OrdemCampo, where iMaiorOrdem holds the
+			' highest order number. With orders 3, 1 and 5, iMaiorOrdem is 5. k=1 puts the order-1
 			' field at j=1, k=3 puts its field at j=2, k=5 puts its field at j=3, and k=2 and k=4
 			' place nothing.
-			For k = 1 To cancela
+			For k = 1 To iMaiorOrdem
 				For i = 1 To nroCmpRelat
 					'UPGRADE_WARNING: Lower bound of array vtDefRelAux was changed from 1 to 0. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="0F1C9BE1-9ADE-476D-A8A8-F7E748354B7C"'
 					If vtDefRelAux(i).OrdemCampo = k Then

@@ -1,22 +1,19 @@
 Partial Class f77EstruturaRelatorioEdita
     Inherits VBLibrary.VB6Form
 
+    'P/ manipular obj da estrutura de rel
     Dim oEstRHd As New o76EstrRelHeader
     Dim oInfAlv As New o76InformacaoAlvo
     Dim oEstRDt As New o76EstrRelDetalhe
 
     Dim Sql As String = ""
 
-    'Required by the Windows Form Designer
-
     Private Sub PL1_Change(ByVal Indice As Short, ByVal Status As Boolean) Handles PL1.Change
-
-        Dim sCodigo As String = ""
 
         ' When the pick list reports no selection, nothing is loaded and only the pointer is
         ' reset.
         If Not Status Then
-            MousePointer = 0
+            MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbDefault
             Exit Sub
         End If
         On Error GoTo TrataErro
@@ -29,8 +26,7 @@ Partial Class f77EstruturaRelatorioEdita
 
 BuscaInfAlvo:
 
-        sCodigo = PL1.Retorno1
-        oInfAlv.CodInfAlvo = sCodigo
+        oInfAlv.CodInfAlvo = PL1.Retorno1
         oInfAlv.TpAcesso = 1
         ' List 0 takes the database class of the logged-in session, and list 2 fixes it at 9.
         If Indice = 0 Then
@@ -63,7 +59,7 @@ BuscaInfAlvo:
         lstCmpDeriv.Clear()
         lstCmpRelat.Clear()
 
-        ckTotaliza.Value = 0 : ckPagNova.Value = 0 : ckControleQuebra.Value = 0
+        ckTotaliza.Value = VBLibrary.VBRUN.CheckBoxConstants.vbUnchecked : ckPagNova.Value = VBLibrary.VBRUN.CheckBoxConstants.vbUnchecked : ckControleQuebra.Value = VBLibrary.VBRUN.CheckBoxConstants.vbUnchecked
         txTitCampo.Text = "" : txTamCampo.Text = ""
 
         nroCmpDeriv = 0
@@ -79,15 +75,15 @@ BuscaRelatorio:
 
         GoTo Saida
 TrataErro:
-        ' A return of 5 resumes at the statement after the failing one. Any other result falls
+        ' Ignore resumes at the statement after the failing one. Any other result falls
         ' through to Saida, which restores the pointer.
-        If CR77Lib.oErr.CR_TrataErros(Err.Number, ErrorToString(), 0, "Busca Inf. Alvo") = 5 Then Resume Next
+        If CR77Lib.oErr.CR_TrataErros(Err.Number, ErrorToString(), 0, "Busca Inf. Alvo") = vbIgnore Then Resume Next
 Saida:
-        MousePointer = 0
+        MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbDefault
     End Sub
     Private Sub PL1_TrapError(ByVal Tipo As Short, ByVal CodErro As Integer, ByVal Descricao As String, ByVal OndeOcorreu As String) Handles PL1.TrapError
         CR77Lib.oErr.CR_TrataErros(CodErro, Descricao, 16, "Picklist")
-        MousePointer = 0
+        MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbDefault
     End Sub
     Private Sub Toolbar1_ButtonClick(ByVal Button As VBLibrary.VB6Button)
     End Sub
@@ -128,10 +124,10 @@ Gravar:
         GoTo Saida
 ' Resume Saida clears the error and still resets the pointer.
 TrataErro:
-        CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Operação", 0)
+        CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Operação", 0)
         Resume Saida
 Saida:
-        MousePointer = 0
+        MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbDefault
     End Sub
 
     <System.Diagnostics.DebuggerNonUserCode()> _

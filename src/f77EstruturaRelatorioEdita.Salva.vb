@@ -28,7 +28,7 @@ Partial Friend Class f77EstruturaRelatorioEdita
 
   End Sub
   Private Sub mnuArqSalvar_click() Handles mnuArqSalvar.Click
-    Dim iMsgRet, iCntLoop, iNSecao, iPRELCursor, iNCamposQuebra As Short
+    Dim iMsgRet, iCntLoop, iNSecao, bErroCritica, iLargDetalhe As Short
     Dim bTransacaoEmAberto, iPosEspaco, iPRELNCamp, iPRELQuebraNovaPag, iLarguraMaxima As Short
     Dim iNCampoDet, iNBloco As Short
     Dim lBoPossuiCampoNA_NB As Boolean
@@ -92,9 +92,9 @@ Partial Friend Class f77EstruturaRelatorioEdita
       PRELLarguraMaxima = 135
     End If
 
-    iPRELCursor = 0
+    bErroCritica = 0
     iNSecao = 0
-    iNCamposQuebra = 0
+    iLargDetalhe = 0
     iPRELNCamp = 0
     iPRELQuebraNovaPag = 0
     iLarguraMaxima = 0
@@ -112,7 +112,7 @@ Partial Friend Class f77EstruturaRelatorioEdita
       'Verificar a ordem de seções
       If vtDefRel(iCntLoop).Secao < iNSecao Then
         iMsgRet = oErr.CR_Msg(388, MsgBoxStyle.OkOnly + MsgBoxStyle.Information, "Crítica")
-        iPRELCursor = True
+        bErroCritica = True
         Exit For
       End If
       iNSecao = vtDefRel(iCntLoop).Secao
@@ -126,7 +126,7 @@ Partial Friend Class f77EstruturaRelatorioEdita
           iPRELNCamp = iPRELNCamp + 1
           If vtDefRel(iCntLoop).ControleQuebra = 0 Then
             iMsgRet = oErr.CR_Msg(398, MsgBoxStyle.OkOnly + MsgBoxStyle.Information, "Crítica")
-            iPRELCursor = True
+            bErroCritica = True
             Exit For
           End If
           If vtDefRel(iCntLoop).PagNova = 1 Then
@@ -143,7 +143,7 @@ Partial Friend Class f77EstruturaRelatorioEdita
               'Campo dependente que define quebra de pág não possui o status de
               'quebra de controle estabelecido
               iMsgRet = oErr.CR_Msg(396, MsgBoxStyle.OkOnly + MsgBoxStyle.Information, "Crítica")
-              iPRELCursor = True
+              bErroCritica = True
               Exit For
             End If
             iPRELQuebraNovaPag = vtDefRel(iCntLoop).PagNova
@@ -159,7 +159,7 @@ Partial Friend Class f77EstruturaRelatorioEdita
            vtDefRel(iCntLoop).Totaliza = 1 Then
           If Trim(vtDefRel(iCntLoop).TituloCampo.Value) = "" Then
             iMsgRet = oErr.CR_Msg(383, MsgBoxStyle.OkOnly + MsgBoxStyle.Information, "Crítica")
-            iPRELCursor = True
+            bErroCritica = True
             Exit For
           End If
         End If
@@ -168,7 +168,7 @@ Partial Friend Class f77EstruturaRelatorioEdita
       'Verificar Tamanho de Campo
       If vtDefRel(iCntLoop).TamanhoCampo = 0 Then
         iMsgRet = oErr.CR_Msg(384, MsgBoxStyle.OkOnly + MsgBoxStyle.Information, "Crítica")
-        iPRELCursor = True
+        bErroCritica = True
         Exit For
       End If
 
@@ -183,7 +183,7 @@ Partial Friend Class f77EstruturaRelatorioEdita
             iLarguraMaxima = iLarguraMaxima + (VBLibrary.VB6Methods.Len6(Trim(vtDefRel(iCntLoop).TituloCampo.Value)) + vtDefRel(iCntLoop).TamanhoCampo)
             If iLarguraMaxima > PRELLarguraMaxima Then
               iMsgRet = oErr.CR_Msg(399, MsgBoxStyle.OkOnly + MsgBoxStyle.Information, "Crítica")
-              iPRELCursor = True
+              bErroCritica = True
               Exit For
             End If
           End If
@@ -193,18 +193,18 @@ Partial Friend Class f77EstruturaRelatorioEdita
       'Contabilizar Somat da Largura dos Campos Detalhe para fins de verificação de tamanho do
       'relatório, evitando o estouro da largura do papel
       If vtDefRel(iCntLoop).Secao = 9 Then
-        iNCamposQuebra = iNCamposQuebra + vtDefRel(iCntLoop).TamanhoCampo
+        iLargDetalhe = iLargDetalhe + vtDefRel(iCntLoop).TamanhoCampo
       End If
 
       'Toda coluna do somatório deve ser numérica
       If vtDefRel(iCntLoop).TpCampo > 7 And vtDefRel(iCntLoop).TpCampo <> 10 And vtDefRel(iCntLoop).Totaliza = 1 Then
         iMsgRet = oErr.CR_Msg(386, MsgBoxStyle.OkOnly + MsgBoxStyle.Information, "Crítica")
-        iPRELCursor = True
+        bErroCritica = True
         Exit For
       End If
     Next iCntLoop
 
-    If iPRELCursor = True Then
+    If bErroCritica = True Then
       Exit Sub
     End If
 
@@ -213,13 +213,13 @@ Partial Friend Class f77EstruturaRelatorioEdita
       Exit Sub
     End If
 
-    If iNCamposQuebra = 0 Then
+    If iLargDetalhe = 0 Then
       iMsgRet = oErr.CR_Msg(370, MsgBoxStyle.OkOnly + MsgBoxStyle.Information, "Crítica")
       Exit Sub
     End If
 
     ' Over the limit is only a warning. Answering anything but Yes cancels the save.
-    If iNCamposQuebra > PRELLarguraMaxima Then
+    If iLargDetalhe > PRELLarguraMaxima Then
       lStMsg = "O somatório dos campos detalhe excede a largura do formulário, "
       lStMsg = lStMsg & "a não ser que o relatório seja destinado à geração de um "
       lStMsg = lStMsg & "arquivo texto, é recomendado o ajuste do relatório. "
@@ -322,7 +322,7 @@ Partial Friend Class f77EstruturaRelatorioEdita
       ' A return above 2 is itself the message number that is shown. A return of 1 or 2 rolls back
       ' without a message.
       If .Retorno > 2 Then
-        iMsgRet = oErr.CR_Msg(.Retorno, 16, "Salva")
+        iMsgRet = oErr.CR_Msg(.Retorno, MsgBoxStyle.Critical, "Salva")
         GoTo Desfaz_Transacao
       ElseIf .Retorno <> 0 Then
         GoTo Desfaz_Transacao
@@ -397,7 +397,7 @@ Partial Friend Class f77EstruturaRelatorioEdita
         .Totaliza = vtDefRel(iCntLoop).Totaliza
         .ControleQuebra = vtDefRel(iCntLoop).ControleQuebra
         .PagNova = vtDefRel(iCntLoop).PagNova
-        .Salva(1)
+        .Salva(CR_MODULE_C.eModo.Inclusao)
         If .Retorno <> 0 Then
           GoTo Desfaz_Transacao
         End If
@@ -416,11 +416,11 @@ Partial Friend Class f77EstruturaRelatorioEdita
 
     Exit Sub
 
-' A reply of 5 resumes at the statement after the failing one, with the transaction still open.
+' Ignore resumes at the statement after the failing one, with the transaction still open.
 ' Any other reply falls through into Desfaz_Transacao and rolls back.
 Trata_Erro:
     iMsgRet = oErr.CR_TrataErros(Err.Number, ErrorToString(), 0, "Atualizção")
-    If iMsgRet = 5 Then
+    If iMsgRet = vbIgnore Then
       Resume Next
     End If
 
@@ -557,7 +557,7 @@ Desfaz_Transacao:
     Dim iPosAux As Short
     Dim lStNomeTabela As String = ""
     Dim iNVetDim As Short
-    Dim lStSQL As String = ""
+    Dim lStDescrTabela As String = ""
 
     On Error GoTo Trata_Erro
 
@@ -577,8 +577,8 @@ Desfaz_Transacao:
       ' The list may show a description, but vtTabelas always keeps the raw name, so both stay
       ' aligned by position.
       If P_grhOpDenom = 1 Then  'SELECT
-        lStSQL = oModObj.CR_f76GetDescrTabelaDic(lStNomeTabela)
-        Call lstTabelas.AddItem(lStSQL, -1)
+        lStDescrTabela = oModObj.CR_f76GetDescrTabelaDic(lStNomeTabela)
+        Call lstTabelas.AddItem(lStDescrTabela, -1)
       Else  'FROM ou WHERE
         Call lstTabelas.AddItem(lStNomeTabela, -1)
       End If
@@ -598,10 +598,10 @@ Sai_Carga:
 
 Trata_Erro:
     iMsgRet = oErr.CR_TrataErros(Err.Number, ErrorToString(), 0, "Carga das Tabelas")
-    ' A reply of 5 resumes after the failing statement. Any other reply leaves the procedure.
+    ' Ignore resumes after the failing statement. Any other reply leaves the procedure.
     Select Case iMsgRet
-      Case 4
-      Case 5
+      Case vbRetry
+      Case vbIgnore
         Resume Next
     End Select
     Resume Sai_Carga

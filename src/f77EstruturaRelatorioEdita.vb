@@ -1,7 +1,6 @@
 <Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
 Partial Friend Class f77EstruturaRelatorioEdita
     Inherits VBLibrary.VB6Form
-    'P/ manipular obj da estrutura de rel
 
     Private lfCancela As Short
 
@@ -28,6 +27,7 @@ Partial Friend Class f77EstruturaRelatorioEdita
     ''' </summary>
     Private iCargaTela As Short
     'Determina o modo de entrada na estrutura
+    ' 2 = Alteração
     Private lfModoEdicao As Short
 
     'Tabelas que fazem parte da consulta do relatorio
@@ -83,10 +83,10 @@ Partial Friend Class f77EstruturaRelatorioEdita
     Private Sub sImportaDef()
         On Error GoTo Tratar_Erro
 
-        Dim b As Short
-        Dim ntmp, iImprimeW As Short
+        Dim iReg As Short
+        Dim bTransacaoEmAberto, iMsgRet As Short
 
-        ntmp = 0
+        bTransacaoEmAberto = 0
         oEstRHd.TpAcesso = 1
         oEstRHd.CodRelat = txCodRelat.Text
         oEstRHd.MontaSet(0)
@@ -94,9 +94,9 @@ Partial Friend Class f77EstruturaRelatorioEdita
         ' Retorno = 0 means a header already exists under the new code, so the copy is refused and
         ' nothing is written.
         If oEstRHd.Retorno = 0 Then
-            b = oErr.CR_Msg(15, 16, "Crítica")
+            Call oErr.CR_Msg(15, MsgBoxStyle.Critical, "Crítica")
         Else
-            MousePointer = 11
+            MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbHourglass
 
             ' Reloads header and detail from the source report P_grhCodRelat; the values are then
             ' saved again under the code typed in txCodRelat.
@@ -112,10 +112,10 @@ Partial Friend Class f77EstruturaRelatorioEdita
             If HSIS.BDClasse <> 2 Then
                 HSIS.BDConexao.BeginTrans()
             End If
-            ' ntmp marks an open transaction so Tratar_Erro rolls back only between BeginTrans and
+            ' bTransacaoEmAberto marks an open transaction so Tratar_Erro rolls back only between BeginTrans and
             ' CommitTrans. It is set back to 0 right after the commit, so a later error does not
             ' roll back work that is already committed.
-            ntmp = -1
+            bTransacaoEmAberto = -1
             ' The plain types 1 and 2 are saved in the copy as 11 and 21, which the option mapping
             ' below reads the same way.
             If oEstRHd.TipoRelat = 1 Then
@@ -144,7 +144,7 @@ Partial Friend Class f77EstruturaRelatorioEdita
             If HSIS.BDClasse <> 2 Then
                 HSIS.BDConexao.CommitTrans()
             End If
-            ntmp = 0
+            bTransacaoEmAberto = 0
             oEstRHd.TpAcesso = 1
             oEstRHd.CodRelat = txCodRelat.Text
             oEstRHd.MontaSet(0)
@@ -273,47 +273,47 @@ Partial Friend Class f77EstruturaRelatorioEdita
             oEstRDt.CodRelat = P_grhCodRelat
             oEstRDt.MontaSet()
 
-            ' vtDefRel is filled from index 1, counted by b; index 0 stays unused.
+            ' vtDefRel is filled from index 1, counted by iReg; index 0 stays unused.
             VBLibrary.VB6ArrayMethods.Redim6(vtDefRel, 0, oEstRDt.NroRegs)
             lstCmpRelat.Clear()
 
-            b = 0
+            iReg = 0
             With oEstRDt
                 Do While .Retorno = 0
-                    b = b + 1
+                    iReg = iReg + 1
                     ' Only section 9 is kept as it is; every other section number is loaded as 1.
                     If .NroSecao = 9 Then
-                        vtDefRel(b).Secao = 9
+                        vtDefRel(iReg).Secao = 9
                     Else
-                        vtDefRel(b).Secao = 1
+                        vtDefRel(iReg).Secao = 1
                     End If
-                    vtDefRel(b).TabOrigem.Value = .TabOrigem
-                    vtDefRel(b).DenomCampo.Value = .DenomCampo
-                    vtDefRel(b).DenomCampoExpr.Value = .DenomCampoExpr
+                    vtDefRel(iReg).TabOrigem.Value = .TabOrigem
+                    vtDefRel(iReg).DenomCampo.Value = .DenomCampo
+                    vtDefRel(iReg).DenomCampoExpr.Value = .DenomCampoExpr
                     lstCmpRelat.AddItem(.DenomCampoExpr)
-                    vtDefRel(b).TituloCampo.Value = .TituloCampo
-                    vtDefRel(b).TamanhoCampo = .TamanhoCampo
-                    vtDefRel(b).TpCampo = .TpCampo
-                    vtDefRel(b).NatCampo = .NatCampo
-                    vtDefRel(b).NroFuncao = .NroFuncao
-                    vtDefRel(b).Mascara = .Mascara
-                    vtDefRel(b).MascFormat = .MascFormat
-                    vtDefRel(b).Totaliza = .Totaliza
-                    vtDefRel(b).ControleQuebra = .ControleQuebra
-                    vtDefRel(b).PagNova = .PagNova
-                    vtDefRel(b).CmpAtivo = 1
+                    vtDefRel(iReg).TituloCampo.Value = .TituloCampo
+                    vtDefRel(iReg).TamanhoCampo = .TamanhoCampo
+                    vtDefRel(iReg).TpCampo = .TpCampo
+                    vtDefRel(iReg).NatCampo = .NatCampo
+                    vtDefRel(iReg).NroFuncao = .NroFuncao
+                    vtDefRel(iReg).Mascara = .Mascara
+                    vtDefRel(iReg).MascFormat = .MascFormat
+                    vtDefRel(iReg).Totaliza = .Totaliza
+                    vtDefRel(iReg).ControleQuebra = .ControleQuebra
+                    vtDefRel(iReg).PagNova = .PagNova
+                    vtDefRel(iReg).CmpAtivo = 1
                     ' Orders 5, 10, 15 and the listed name, as Form_Load gives them, for Salva Campo.
-                    vtDefRel(b).OrdemCampo = b * 5
-                    vtDefRel(b).DescrCampo.Value = .DenomCampoExpr
+                    vtDefRel(iReg).OrdemCampo = iReg * 5
+                    vtDefRel(iReg).DescrCampo.Value = .DenomCampoExpr
                     .LeProximo()
                 Loop
             End With
 
-            ' With no detail records b stays 0, sCarregaDef is skipped and nroCmpRelat becomes 0.
-            If b Then
+            ' With no detail records iReg stays 0, sCarregaDef is skipped and nroCmpRelat becomes 0.
+            If iReg Then
                 Call sCarregaDef(1)
             End If
-            nroCmpRelat = b
+            nroCmpRelat = iReg
 
             ' After a copy the screen edits the new report: the import menus are disabled, the
             ' changed flag is cleared and lfModoEdicao and P_ModoOperacao are set to 0 for the
@@ -327,26 +327,26 @@ Partial Friend Class f77EstruturaRelatorioEdita
             P_ModoOperacao = 0
         End If
 
-' Both the normal path and the error path leave through here, so the mouse pointer set to 11 above
-' is always set back to 0.
+' Both the normal path and the error path leave through here, so the hourglass set above is
+' always set back to the default pointer.
 Tratar_Saida:
-        MousePointer = 0
+        MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbDefault
         Exit Sub
 
 Tratar_Erro:
-        ' A result of 5 from CR_TrataErros resumes at the statement after the one that failed,
+        ' Ignore in CR_TrataErros resumes at the statement after the one that failed,
         ' with the transaction still open. Any other result rolls back if a transaction is open
         ' and leaves.
-        iImprimeW = oErr.CR_TrataErros(Err.Number, ErrorToString, 0, "Importação")
-        If iImprimeW = 5 Then
+        iMsgRet = oErr.CR_TrataErros(Err.Number, ErrorToString, 0, "Importação")
+        If iMsgRet = vbIgnore Then
             Resume Next
         Else
-            If ntmp Then
+            If bTransacaoEmAberto Then
                 If HSIS.BDClasse <> 2 Then
                     HSIS.BDConexao.RollbackTrans()
                 End If
             End If
-            ntmp = 0
+            bTransacaoEmAberto = 0
             GoTo Tratar_Saida
         End If
     End Sub
@@ -381,19 +381,19 @@ Tratar_Erro:
         ' Code, description and title are checked in this order and focus goes to the first empty
         ' one. Description and title share message 14.
         If Trim(txCodRelat.Text) = "" Then
-            oErr.CR_Msg(13, 64, "Crítica")
+            oErr.CR_Msg(13, MsgBoxStyle.OkOnly + MsgBoxStyle.Information, "Crítica")
             txCodRelat.SetFocus()
             Exit Sub
         End If
 
         If Trim(txDenominacao.Text) = "" Then
-            oErr.CR_Msg(14, 64, "Crítica")
+            oErr.CR_Msg(14, MsgBoxStyle.OkOnly + MsgBoxStyle.Information, "Crítica")
             txDenominacao.SetFocus()
             Exit Sub
         End If
 
         If Trim(txTitRelat.Text) = "" Then
-            oErr.CR_Msg(14, 64, "Crítica")
+            oErr.CR_Msg(14, MsgBoxStyle.OkOnly + MsgBoxStyle.Information, "Crítica")
             txTitRelat.SetFocus()
             Exit Sub
         End If
