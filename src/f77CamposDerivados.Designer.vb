@@ -100,7 +100,7 @@ Partial Class f77CamposDerivados
         'Picture1
         '
         Me.Picture1.BackColor = System.Drawing.SystemColors.Window
-        Me.Picture1.BorderStyle = CType(1, VBLibrary.VB6BorderStyleConstants)
+        Me.Picture1.BorderStyle = VBLibrary.VB6BorderStyleConstants.FixedSingle
         CType(Me.Picture1, System.Windows.Forms.Control).Controls.Add(Me.Label6)
         CType(Me.Picture1, System.Windows.Forms.Control).Controls.Add(Me.Label16)
         CType(Me.Picture1, System.Windows.Forms.Control).Dock = System.Windows.Forms.DockStyle.Top
@@ -115,7 +115,7 @@ Partial Class f77CamposDerivados
         '
         Me.Label6.AutoSize = True
         Me.Label6.BackColor = System.Drawing.SystemColors.Control
-        Me.Label6.BackStyle = CType(0, VBLibrary.VB6BackStyleConstants)
+        Me.Label6.BackStyle = VBLibrary.VB6BackStyleConstants.Transparent
         CType(Me.Label6, System.Windows.Forms.Control).Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         CType(Me.Label6, System.Windows.Forms.Control).ForeColor = System.Drawing.SystemColors.ControlText
         CType(Me.Label6, System.Windows.Forms.Control).Location = New System.Drawing.Point(12, 4)
@@ -128,7 +128,7 @@ Partial Class f77CamposDerivados
         '
         Me.Label16.AutoSize = True
         Me.Label16.BackColor = System.Drawing.SystemColors.Control
-        Me.Label16.BackStyle = CType(0, VBLibrary.VB6BackStyleConstants)
+        Me.Label16.BackStyle = VBLibrary.VB6BackStyleConstants.Transparent
         CType(Me.Label16, System.Windows.Forms.Control).Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         CType(Me.Label16, System.Windows.Forms.Control).ForeColor = System.Drawing.SystemColors.ControlText
         CType(Me.Label16, System.Windows.Forms.Control).Location = New System.Drawing.Point(24, 24)
@@ -244,7 +244,7 @@ Partial Class f77CamposDerivados
         '
         Me.Label2.AutoSize = True
         Me.Label2.BackColor = System.Drawing.SystemColors.Control
-        Me.Label2.BackStyle = CType(0, VBLibrary.VB6BackStyleConstants)
+        Me.Label2.BackStyle = VBLibrary.VB6BackStyleConstants.Transparent
         CType(Me.Label2, System.Windows.Forms.Control).Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         CType(Me.Label2, System.Windows.Forms.Control).ForeColor = System.Drawing.SystemColors.ControlText
         CType(Me.Label2, System.Windows.Forms.Control).Location = New System.Drawing.Point(9, 16)
@@ -257,7 +257,7 @@ Partial Class f77CamposDerivados
         '
         Me.Label1.AutoSize = True
         Me.Label1.BackColor = System.Drawing.SystemColors.Control
-        Me.Label1.BackStyle = CType(0, VBLibrary.VB6BackStyleConstants)
+        Me.Label1.BackStyle = VBLibrary.VB6BackStyleConstants.Transparent
         CType(Me.Label1, System.Windows.Forms.Control).Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         CType(Me.Label1, System.Windows.Forms.Control).ForeColor = System.Drawing.SystemColors.ControlText
         CType(Me.Label1, System.Windows.Forms.Control).Location = New System.Drawing.Point(9, 54)
@@ -293,7 +293,7 @@ Partial Class f77CamposDerivados
         '
         Me.Label5.AutoSize = True
         Me.Label5.BackColor = System.Drawing.SystemColors.Control
-        Me.Label5.BackStyle = CType(0, VBLibrary.VB6BackStyleConstants)
+        Me.Label5.BackStyle = VBLibrary.VB6BackStyleConstants.Transparent
         CType(Me.Label5, System.Windows.Forms.Control).Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         CType(Me.Label5, System.Windows.Forms.Control).ForeColor = System.Drawing.SystemColors.ControlText
         CType(Me.Label5, System.Windows.Forms.Control).Location = New System.Drawing.Point(12, 36)
@@ -424,7 +424,7 @@ Partial Class f77CamposDerivados
         '
         'CRTBAR1
         '
-        CType(Me.CRTBAR1, VBLibrary.VB6UserControl).Align = CType(1, VBLibrary.VBRUN.AlignConstants)
+        CType(Me.CRTBAR1, VBLibrary.VB6UserControl).Align = VBLibrary.VBRUN.AlignConstants.vbAlignTop
         CType(Me.CRTBAR1, VBLibrary.VB6UserControl).AutoRedraw = True
         CType(Me.CRTBAR1, VBLibrary.VB6UserControl).BackColor = System.Drawing.SystemColors.Control
         CType(Me.CRTBAR1, System.Windows.Forms.Control).Dock = System.Windows.Forms.DockStyle.Top
@@ -450,7 +450,7 @@ Partial Class f77CamposDerivados
         '
         Me.Label4.AutoSize = True
         Me.Label4.BackColor = System.Drawing.SystemColors.Control
-        Me.Label4.BackStyle = CType(0, VBLibrary.VB6BackStyleConstants)
+        Me.Label4.BackStyle = VBLibrary.VB6BackStyleConstants.Transparent
         CType(Me.Label4, System.Windows.Forms.Control).Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         CType(Me.Label4, System.Windows.Forms.Control).ForeColor = System.Drawing.SystemColors.ControlText
         CType(Me.Label4, System.Windows.Forms.Control).Location = New System.Drawing.Point(254, 88)
@@ -463,7 +463,7 @@ Partial Class f77CamposDerivados
         '
         Me.Label3.AutoSize = True
         Me.Label3.BackColor = System.Drawing.SystemColors.Control
-        Me.Label3.BackStyle = CType(0, VBLibrary.VB6BackStyleConstants)
+        Me.Label3.BackStyle = VBLibrary.VB6BackStyleConstants.Transparent
         CType(Me.Label3, System.Windows.Forms.Control).Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         CType(Me.Label3, System.Windows.Forms.Control).ForeColor = System.Drawing.SystemColors.ControlText
         CType(Me.Label3, System.Windows.Forms.Control).Location = New System.Drawing.Point(6, 88)
@@ -477,7 +477,7 @@ Partial Class f77CamposDerivados
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         CType(Me, System.Windows.Forms.Form).AutoSize = True
         Me.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
-        Me.BorderStyle = CType(1, VBLibrary.VBRUN.FormBorderStyleConstants)
+        Me.BorderStyle = VBLibrary.VBRUN.FormBorderStyleConstants.vbFixedSingle
         Me.ClientSize = New System.Drawing.Size(504, 450)
         Me.Controls.Add(Me.CRTBAR1)
         Me.Controls.Add(Me.Picture1)

@@ -1,6 +1,6 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class f77ClausulasFixas
-    Inherits VBLibrary.vb6form
+    Inherits VBLibrary.VB6Form
 
     'Descartar substituições de formulário para limpar a lista de componentes.
     <System.Diagnostics.DebuggerNonUserCode()> _
@@ -24,16 +24,16 @@ Partial Class f77ClausulasFixas
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(f77ClausulasFixas))
-        Me.Picture1 = New VBLibrary.vb6picturebox()
-        Me.Label2 = New VBLibrary.vb6label()
-        Me.Label16 = New VBLibrary.vb6label()
-        Me.txRelacionamentosFx = New VBLibrary.vb6textbox()
-        Me.txCondicaoFx = New VBLibrary.vb6textbox()
-        Me.txClassificacaoFx = New VBLibrary.vb6textbox()
+        Me.Picture1 = New VBLibrary.VB6PictureBox()
+        Me.Label2 = New VBLibrary.VB6Label()
+        Me.Label16 = New VBLibrary.VB6Label()
+        Me.txRelacionamentosFx = New VBLibrary.VB6TextBox()
+        Me.txCondicaoFx = New VBLibrary.VB6TextBox()
+        Me.txClassificacaoFx = New VBLibrary.VB6TextBox()
         Me.CRTBAR1 = New CRToolBar80.CRTBAR()
-        Me.Label3 = New VBLibrary.vb6label()
-        Me.Label4 = New VBLibrary.vb6label()
-        Me.Label8 = New VBLibrary.vb6label()
+        Me.Label3 = New VBLibrary.VB6Label()
+        Me.Label4 = New VBLibrary.VB6Label()
+        Me.Label8 = New VBLibrary.VB6Label()
         CType(Me.Picture1, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.Picture1.SuspendLayout()
         CType(Me.CRTBAR1, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -42,7 +42,7 @@ Partial Class f77ClausulasFixas
         'Picture1
         '
         Me.Picture1.BackColor = System.Drawing.SystemColors.Window
-        Me.Picture1.BorderStyle = VBLibrary.vb6borderstyleconstants.VB6_FIXED_SINGLE
+        Me.Picture1.BorderStyle = VBLibrary.VB6BorderStyleConstants.FixedSingle
         Me.Picture1.Controls.Add(Me.Label2)
         Me.Picture1.Controls.Add(Me.Label16)
         Me.Picture1.Dock = System.Windows.Forms.DockStyle.Top
@@ -57,7 +57,7 @@ Partial Class f77ClausulasFixas
         '
         Me.Label2.AutoSize = True
         Me.Label2.BackColor = System.Drawing.SystemColors.Control
-        Me.Label2.BackStyle = VBLibrary.vb6backstyleconstants.VB6_Transparent
+        Me.Label2.BackStyle = VBLibrary.VB6BackStyleConstants.Transparent
         Me.Label2.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Label2.ForeColor = System.Drawing.SystemColors.ControlText
         Me.Label2.Location = New System.Drawing.Point(12, 4)
@@ -70,7 +70,7 @@ Partial Class f77ClausulasFixas
         '
         Me.Label16.AutoSize = True
         Me.Label16.BackColor = System.Drawing.SystemColors.Control
-        Me.Label16.BackStyle = VBLibrary.vb6backstyleconstants.VB6_Transparent
+        Me.Label16.BackStyle = VBLibrary.VB6BackStyleConstants.Transparent
         Me.Label16.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Label16.ForeColor = System.Drawing.SystemColors.ControlText
         Me.Label16.Location = New System.Drawing.Point(24, 24)
@@ -86,7 +86,7 @@ Partial Class f77ClausulasFixas
         Me.txRelacionamentosFx.Location = New System.Drawing.Point(8, 112)
         Me.txRelacionamentosFx.Multiline = True
         Me.txRelacionamentosFx.Name = "txRelacionamentosFx"
-        Me.txRelacionamentosFx.ScrollBars = VBLibrary.VBRUN.ScrollBarConstants.VB6_Vertical
+        Me.txRelacionamentosFx.ScrollBars = VBLibrary.VBRUN.ScrollBarConstants.vbVertical
         Me.txRelacionamentosFx.Size = New System.Drawing.Size(497, 177)
         Me.txRelacionamentosFx.TabIndex = 5
         '
@@ -96,7 +96,7 @@ Partial Class f77ClausulasFixas
         Me.txCondicaoFx.Location = New System.Drawing.Point(8, 312)
         Me.txCondicaoFx.Multiline = True
         Me.txCondicaoFx.Name = "txCondicaoFx"
-        Me.txCondicaoFx.ScrollBars = VBLibrary.VBRUN.ScrollBarConstants.VB6_Vertical
+        Me.txCondicaoFx.ScrollBars = VBLibrary.VBRUN.ScrollBarConstants.vbVertical
         Me.txCondicaoFx.Size = New System.Drawing.Size(497, 113)
         Me.txCondicaoFx.TabIndex = 4
         '
@@ -106,13 +106,13 @@ Partial Class f77ClausulasFixas
         Me.txClassificacaoFx.Location = New System.Drawing.Point(8, 448)
         Me.txClassificacaoFx.Multiline = True
         Me.txClassificacaoFx.Name = "txClassificacaoFx"
-        Me.txClassificacaoFx.ScrollBars = VBLibrary.VBRUN.ScrollBarConstants.VB6_Vertical
+        Me.txClassificacaoFx.ScrollBars = VBLibrary.VBRUN.ScrollBarConstants.vbVertical
         Me.txClassificacaoFx.Size = New System.Drawing.Size(497, 69)
         Me.txClassificacaoFx.TabIndex = 3
         '
         'CRTBAR1
         '
-        Me.CRTBAR1.Align = VBLibrary.VBRUN.AlignConstants.VB6_Align_Top
+        Me.CRTBAR1.Align = VBLibrary.VBRUN.AlignConstants.vbAlignTop
         Me.CRTBAR1.BackColor = System.Drawing.SystemColors.Control
         Me.CRTBAR1.Dock = System.Windows.Forms.DockStyle.Top
         Me.CRTBAR1.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -125,7 +125,7 @@ Partial Class f77ClausulasFixas
         '
         Me.Label3.AutoSize = True
         Me.Label3.BackColor = System.Drawing.SystemColors.Control
-        Me.Label3.BackStyle = VBLibrary.vb6backstyleconstants.VB6_Transparent
+        Me.Label3.BackStyle = VBLibrary.VB6BackStyleConstants.Transparent
         Me.Label3.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Label3.ForeColor = System.Drawing.SystemColors.ControlText
         Me.Label3.Location = New System.Drawing.Point(5, 96)
@@ -138,7 +138,7 @@ Partial Class f77ClausulasFixas
         '
         Me.Label4.AutoSize = True
         Me.Label4.BackColor = System.Drawing.SystemColors.Control
-        Me.Label4.BackStyle = VBLibrary.vb6backstyleconstants.VB6_Transparent
+        Me.Label4.BackStyle = VBLibrary.VB6BackStyleConstants.Transparent
         Me.Label4.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Label4.ForeColor = System.Drawing.SystemColors.ControlText
         Me.Label4.Location = New System.Drawing.Point(6, 299)
@@ -151,7 +151,7 @@ Partial Class f77ClausulasFixas
         '
         Me.Label8.AutoSize = True
         Me.Label8.BackColor = System.Drawing.SystemColors.Control
-        Me.Label8.BackStyle = VBLibrary.vb6backstyleconstants.VB6_Transparent
+        Me.Label8.BackStyle = VBLibrary.VB6BackStyleConstants.Transparent
         Me.Label8.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Label8.ForeColor = System.Drawing.SystemColors.ControlText
         Me.Label8.Location = New System.Drawing.Point(5, 432)
@@ -165,7 +165,7 @@ Partial Class f77ClausulasFixas
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         Me.AutoSize = True
         Me.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
-        Me.BorderStyle = VBLibrary.VBRUN.FormBorderStyleConstants.FixedSingle
+        Me.BorderStyle = VBLibrary.VBRUN.FormBorderStyleConstants.vbFixedSingle
         Me.ClientSize = New System.Drawing.Size(515, 529)
         Me.Controls.Add(Me.CRTBAR1)
         Me.Controls.Add(Me.Picture1)
@@ -192,14 +192,14 @@ Partial Class f77ClausulasFixas
         Me.PerformLayout()
 
     End Sub
-    Public WithEvents Picture1 As VBLibrary.vb6picturebox
-    Public WithEvents Label16 As VBLibrary.vb6label
-    Public WithEvents Label2 As VBLibrary.vb6label
-    Public WithEvents txRelacionamentosFx As VBLibrary.vb6textbox
-    Public WithEvents txCondicaoFx As VBLibrary.vb6textbox
-    Public WithEvents txClassificacaoFx As VBLibrary.vb6textbox
+    Public WithEvents Picture1 As VBLibrary.VB6PictureBox
+    Public WithEvents Label16 As VBLibrary.VB6Label
+    Public WithEvents Label2 As VBLibrary.VB6Label
+    Public WithEvents txRelacionamentosFx As VBLibrary.VB6TextBox
+    Public WithEvents txCondicaoFx As VBLibrary.VB6TextBox
+    Public WithEvents txClassificacaoFx As VBLibrary.VB6TextBox
     Public WithEvents CRTBAR1 As CRToolBar80.CRTBAR
-    Public WithEvents Label3 As VBLibrary.vb6label
-    Public WithEvents Label4 As VBLibrary.vb6label
-    Public WithEvents Label8 As VBLibrary.vb6label
+    Public WithEvents Label3 As VBLibrary.VB6Label
+    Public WithEvents Label4 As VBLibrary.VB6Label
+    Public WithEvents Label8 As VBLibrary.VB6Label
 End Class

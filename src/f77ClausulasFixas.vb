@@ -4,7 +4,7 @@ Option Explicit On
 Imports VB = Microsoft.VisualBasic
 
 Partial Friend Class f77ClausulasFixas
-	Inherits VBLibrary.vb6form
+	Inherits VBLibrary.VB6Form
 	
 	<System.Diagnostics.DebuggerNonUserCode()> _
 	Public Sub New()
@@ -18,7 +18,7 @@ Partial Friend Class f77ClausulasFixas
 		MyBase.ObjectIsInitializing = False
 	End Sub
 	
-	Private Sub CRTBAR1_Clicado(ByVal button As VBLibrary.vb6Button) Handles CRTBAR1.Clicado
+	Private Sub CRTBAR1_Clicado(ByVal button As VBLibrary.VB6Button) Handles CRTBAR1.Clicado
 		On Error GoTo TrataErro
 		
 		' Only CANCELA closes without saving; SAI, SALVA and any other key fall through to the
@@ -43,7 +43,7 @@ Partial Friend Class f77ClausulasFixas
 		
 		Exit Sub
 TrataErro: 
-		MousePointer = VBLibrary.VBRUN.MousePointerConstants.VB6_Default
+		MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbDefault
 		CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, CR_CRITICAL, "Operação", 0)
 		
 		Exit Sub

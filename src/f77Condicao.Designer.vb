@@ -58,7 +58,7 @@ Partial Class f77Condicao
         'Picture1
         '
         Me.Picture1.BackColor = System.Drawing.SystemColors.Window
-        Me.Picture1.BorderStyle = VBLibrary.VB6BorderStyleConstants.vbFixedSingle
+        Me.Picture1.BorderStyle = VBLibrary.VB6BorderStyleConstants.FixedSingle
         Me.Picture1.Controls.Add(Me.Label2)
         Me.Picture1.Controls.Add(Me.Label16)
         Me.Picture1.Dock = System.Windows.Forms.DockStyle.Top
@@ -73,7 +73,7 @@ Partial Class f77Condicao
         '
         Me.Label2.AutoSize = True
         Me.Label2.BackColor = System.Drawing.SystemColors.Control
-        Me.Label2.BackStyle = VBLibrary.VB6BackStyleConstants.vbTransparent
+        Me.Label2.BackStyle = VBLibrary.VB6BackStyleConstants.Transparent
         Me.Label2.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Label2.ForeColor = System.Drawing.SystemColors.ControlText
         Me.Label2.Location = New System.Drawing.Point(12, 4)
@@ -86,7 +86,7 @@ Partial Class f77Condicao
         '
         Me.Label16.AutoSize = True
         Me.Label16.BackColor = System.Drawing.SystemColors.Control
-        Me.Label16.BackStyle = VBLibrary.VB6BackStyleConstants.vbTransparent
+        Me.Label16.BackStyle = VBLibrary.VB6BackStyleConstants.Transparent
         Me.Label16.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Label16.ForeColor = System.Drawing.SystemColors.ControlText
         Me.Label16.Location = New System.Drawing.Point(24, 24)
@@ -307,10 +307,10 @@ Partial Class f77Condicao
         '
         'Label1
         '
-        Me.Label1.Appearance = VBLibrary.VB6AppearanceConstants.vbFlat
+        Me.Label1.Appearance = VBLibrary.VB6AppearanceConstants.Flat
         Me.Label1.AutoSize = True
         Me.Label1.BackColor = System.Drawing.SystemColors.Window
-        Me.Label1.BackStyle = VBLibrary.VB6BackStyleConstants.vbTransparent
+        Me.Label1.BackStyle = VBLibrary.VB6BackStyleConstants.Transparent
         Me.Label1.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Label1.ForeColor = System.Drawing.SystemColors.WindowText
         Me.Label1.Location = New System.Drawing.Point(6, 252)
@@ -321,10 +321,10 @@ Partial Class f77Condicao
         '
         'Label4
         '
-        Me.Label4.Appearance = VBLibrary.VB6AppearanceConstants.vbFlat
+        Me.Label4.Appearance = VBLibrary.VB6AppearanceConstants.Flat
         Me.Label4.AutoSize = True
         Me.Label4.BackColor = System.Drawing.SystemColors.Window
-        Me.Label4.BackStyle = VBLibrary.VB6BackStyleConstants.vbTransparent
+        Me.Label4.BackStyle = VBLibrary.VB6BackStyleConstants.Transparent
         Me.Label4.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Label4.ForeColor = System.Drawing.SystemColors.WindowText
         Me.Label4.Location = New System.Drawing.Point(254, 96)
@@ -335,10 +335,10 @@ Partial Class f77Condicao
         '
         'Label3
         '
-        Me.Label3.Appearance = VBLibrary.VB6AppearanceConstants.vbFlat
+        Me.Label3.Appearance = VBLibrary.VB6AppearanceConstants.Flat
         Me.Label3.AutoSize = True
         Me.Label3.BackColor = System.Drawing.SystemColors.Window
-        Me.Label3.BackStyle = VBLibrary.VB6BackStyleConstants.vbTransparent
+        Me.Label3.BackStyle = VBLibrary.VB6BackStyleConstants.Transparent
         Me.Label3.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Label3.ForeColor = System.Drawing.SystemColors.WindowText
         Me.Label3.Location = New System.Drawing.Point(6, 96)

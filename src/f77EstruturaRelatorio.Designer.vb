@@ -48,7 +48,7 @@ Partial Class f77EstruturaRelatorio
         'Picture1
         '
         Me.Picture1.BackColor = System.Drawing.SystemColors.Window
-        Me.Picture1.BorderStyle = VBLibrary.VB6BorderStyleConstants.vb6BorderStyleSingle
+        Me.Picture1.BorderStyle = VBLibrary.VB6BorderStyleConstants.FixedSingle
         Me.Picture1.Controls.Add(Me.Label4)
         Me.Picture1.Controls.Add(Me.Label3)
         Me.Picture1.Dock = System.Windows.Forms.DockStyle.Top
@@ -63,7 +63,7 @@ Partial Class f77EstruturaRelatorio
         '
         Me.Label4.AutoSize = True
         Me.Label4.BackColor = System.Drawing.SystemColors.Control
-        Me.Label4.BackStyle = VBLibrary.VB6BackStyleConstants.vb6Transparent
+        Me.Label4.BackStyle = VBLibrary.VB6BackStyleConstants.Transparent
         Me.Label4.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Label4.ForeColor = System.Drawing.SystemColors.ControlText
         Me.Label4.Location = New System.Drawing.Point(16, 4)
@@ -76,7 +76,7 @@ Partial Class f77EstruturaRelatorio
         '
         Me.Label3.AutoSize = True
         Me.Label3.BackColor = System.Drawing.SystemColors.Control
-        Me.Label3.BackStyle = VBLibrary.VB6BackStyleConstants.vb6Transparent
+        Me.Label3.BackStyle = VBLibrary.VB6BackStyleConstants.Transparent
         Me.Label3.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Label3.ForeColor = System.Drawing.SystemColors.ControlText
         Me.Label3.Location = New System.Drawing.Point(28, 24)
@@ -174,7 +174,7 @@ Partial Class f77EstruturaRelatorio
         Me.cbModulo.Location = New System.Drawing.Point(8, 112)
         Me.cbModulo.Name = "cbModulo"
         Me.cbModulo.Size = New System.Drawing.Size(305, 21)
-        Me.cbModulo.Style = VBLibrary.VBRUN.ComboBoxConstants.vbComboDropdownList
+        Me.cbModulo.Style = VBLibrary.VBRUN.ComboBoxConstants.vbComboDropDownList
         Me.cbModulo.TabIndex = 2
         '
         'grCot

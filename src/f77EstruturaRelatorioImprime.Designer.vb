@@ -148,7 +148,7 @@ Partial Class f77EstruturaRelatorioImprime
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         Me.AutoSize = True
         Me.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
-        Me.BorderStyle = VBLibrary.VBRUN.FormBorderStyleConstants.FixedSingle
+        Me.BorderStyle = VBLibrary.VBRUN.FormBorderStyleConstants.vbFixedSingle
         Me.ClientSize = New System.Drawing.Size(281, 174)
         Me.Controls.Add(Me.CRTBAR1)
         Me.Controls.Add(Me.Picture1)

@@ -62,7 +62,7 @@ Partial Class f77MascaraCampo
         'Picture1
         '
         Me.Picture1.BackColor = System.Drawing.SystemColors.Window
-        Me.Picture1.BorderStyle = VBLibrary.VB6BorderStyleConstants.VB6_Fixed_Single
+        Me.Picture1.BorderStyle = VBLibrary.VB6BorderStyleConstants.FixedSingle
         Me.Picture1.Controls.Add(Me.Label3)
         Me.Picture1.Controls.Add(Me.Label16)
         Me.Picture1.Dock = System.Windows.Forms.DockStyle.Top
@@ -77,7 +77,7 @@ Partial Class f77MascaraCampo
         '
         Me.Label3.AutoSize = True
         Me.Label3.BackColor = System.Drawing.SystemColors.Control
-        Me.Label3.BackStyle = VBLibrary.VB6BackStyleConstants.VB6_Transparent
+        Me.Label3.BackStyle = VBLibrary.VB6BackStyleConstants.Transparent
         Me.Label3.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Label3.ForeColor = System.Drawing.SystemColors.ControlText
         Me.Label3.Location = New System.Drawing.Point(8, 4)
@@ -90,7 +90,7 @@ Partial Class f77MascaraCampo
         '
         Me.Label16.AutoSize = True
         Me.Label16.BackColor = System.Drawing.SystemColors.Control
-        Me.Label16.BackStyle = VBLibrary.VB6BackStyleConstants.VB6_Transparent
+        Me.Label16.BackStyle = VBLibrary.VB6BackStyleConstants.Transparent
         Me.Label16.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Label16.ForeColor = System.Drawing.SystemColors.ControlText
         Me.Label16.Location = New System.Drawing.Point(24, 24)
@@ -183,7 +183,7 @@ Partial Class f77MascaraCampo
         '
         Me.Label4.AutoSize = True
         Me.Label4.BackColor = System.Drawing.SystemColors.Control
-        Me.Label4.BackStyle = VBLibrary.VB6BackStyleConstants.VB6_Transparent
+        Me.Label4.BackStyle = VBLibrary.VB6BackStyleConstants.Transparent
         Me.Label4.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Label4.ForeColor = System.Drawing.SystemColors.ControlText
         Me.Label4.Location = New System.Drawing.Point(12, 156)
@@ -195,7 +195,7 @@ Partial Class f77MascaraCampo
         'Label2
         '
         Me.Label2.BackColor = System.Drawing.SystemColors.Control
-        Me.Label2.BackStyle = VBLibrary.VB6BackStyleConstants.VB6_Transparent
+        Me.Label2.BackStyle = VBLibrary.VB6BackStyleConstants.Transparent
         Me.Label2.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Label2.ForeColor = System.Drawing.SystemColors.ControlText
         Me.Label2.Location = New System.Drawing.Point(12, 64)
@@ -209,7 +209,7 @@ Partial Class f77MascaraCampo
         'Label1
         '
         Me.Label1.BackColor = System.Drawing.SystemColors.Control
-        Me.Label1.BackStyle = VBLibrary.VB6BackStyleConstants.VB6_Transparent
+        Me.Label1.BackStyle = VBLibrary.VB6BackStyleConstants.Transparent
         Me.Label1.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Label1.ForeColor = System.Drawing.SystemColors.ControlText
         Me.Label1.Location = New System.Drawing.Point(12, 20)
@@ -255,10 +255,10 @@ Partial Class f77MascaraCampo
         '
         'Label15
         '
-        Me.Label15.Appearance = VBLibrary.VB6AppearanceConstants.VB6_Flat
+        Me.Label15.Appearance = VBLibrary.VB6AppearanceConstants.Flat
         Me.Label15.AutoSize = True
         Me.Label15.BackColor = System.Drawing.SystemColors.Window
-        Me.Label15.BackStyle = VBLibrary.VB6BackStyleConstants.VB6_Transparent
+        Me.Label15.BackStyle = VBLibrary.VB6BackStyleConstants.Transparent
         Me.Label15.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Label15.ForeColor = System.Drawing.SystemColors.WindowText
         Me.Label15.Location = New System.Drawing.Point(24, 196)
@@ -269,10 +269,10 @@ Partial Class f77MascaraCampo
         '
         'Label14
         '
-        Me.Label14.Appearance = VBLibrary.VB6AppearanceConstants.VB6_Flat
+        Me.Label14.Appearance = VBLibrary.VB6AppearanceConstants.Flat
         Me.Label14.AutoSize = True
         Me.Label14.BackColor = System.Drawing.SystemColors.Window
-        Me.Label14.BackStyle = VBLibrary.VB6BackStyleConstants.VB6_Transparent
+        Me.Label14.BackStyle = VBLibrary.VB6BackStyleConstants.Transparent
         Me.Label14.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Label14.ForeColor = System.Drawing.SystemColors.WindowText
         Me.Label14.Location = New System.Drawing.Point(32, 172)
@@ -283,10 +283,10 @@ Partial Class f77MascaraCampo
         '
         'Label13
         '
-        Me.Label13.Appearance = VBLibrary.VB6AppearanceConstants.VB6_Flat
+        Me.Label13.Appearance = VBLibrary.VB6AppearanceConstants.Flat
         Me.Label13.AutoSize = True
         Me.Label13.BackColor = System.Drawing.SystemColors.Window
-        Me.Label13.BackStyle = VBLibrary.VB6BackStyleConstants.VB6_Transparent
+        Me.Label13.BackStyle = VBLibrary.VB6BackStyleConstants.Transparent
         Me.Label13.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Label13.ForeColor = System.Drawing.SystemColors.WindowText
         Me.Label13.Location = New System.Drawing.Point(16, 156)
@@ -297,10 +297,10 @@ Partial Class f77MascaraCampo
         '
         'Label12
         '
-        Me.Label12.Appearance = VBLibrary.VB6AppearanceConstants.VB6_Flat
+        Me.Label12.Appearance = VBLibrary.VB6AppearanceConstants.Flat
         Me.Label12.AutoSize = True
         Me.Label12.BackColor = System.Drawing.SystemColors.Window
-        Me.Label12.BackStyle = VBLibrary.VB6BackStyleConstants.VB6_Transparent
+        Me.Label12.BackStyle = VBLibrary.VB6BackStyleConstants.Transparent
         Me.Label12.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Label12.ForeColor = System.Drawing.SystemColors.WindowText
         Me.Label12.Location = New System.Drawing.Point(32, 140)
@@ -311,10 +311,10 @@ Partial Class f77MascaraCampo
         '
         'Label11
         '
-        Me.Label11.Appearance = VBLibrary.VB6AppearanceConstants.VB6_Flat
+        Me.Label11.Appearance = VBLibrary.VB6AppearanceConstants.Flat
         Me.Label11.AutoSize = True
         Me.Label11.BackColor = System.Drawing.SystemColors.Window
-        Me.Label11.BackStyle = VBLibrary.VB6BackStyleConstants.VB6_Transparent
+        Me.Label11.BackStyle = VBLibrary.VB6BackStyleConstants.Transparent
         Me.Label11.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Label11.ForeColor = System.Drawing.SystemColors.WindowText
         Me.Label11.Location = New System.Drawing.Point(32, 124)
@@ -325,10 +325,10 @@ Partial Class f77MascaraCampo
         '
         'Label10
         '
-        Me.Label10.Appearance = VBLibrary.VB6AppearanceConstants.VB6_Flat
+        Me.Label10.Appearance = VBLibrary.VB6AppearanceConstants.Flat
         Me.Label10.AutoSize = True
         Me.Label10.BackColor = System.Drawing.SystemColors.Window
-        Me.Label10.BackStyle = VBLibrary.VB6BackStyleConstants.VB6_Transparent
+        Me.Label10.BackStyle = VBLibrary.VB6BackStyleConstants.Transparent
         Me.Label10.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Label10.ForeColor = System.Drawing.SystemColors.WindowText
         Me.Label10.Location = New System.Drawing.Point(32, 108)
@@ -339,10 +339,10 @@ Partial Class f77MascaraCampo
         '
         'Label9
         '
-        Me.Label9.Appearance = VBLibrary.VB6AppearanceConstants.VB6_Flat
+        Me.Label9.Appearance = VBLibrary.VB6AppearanceConstants.Flat
         Me.Label9.AutoSize = True
         Me.Label9.BackColor = System.Drawing.SystemColors.Window
-        Me.Label9.BackStyle = VBLibrary.VB6BackStyleConstants.VB6_Transparent
+        Me.Label9.BackStyle = VBLibrary.VB6BackStyleConstants.Transparent
         Me.Label9.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Label9.ForeColor = System.Drawing.SystemColors.WindowText
         Me.Label9.Location = New System.Drawing.Point(16, 92)
@@ -353,10 +353,10 @@ Partial Class f77MascaraCampo
         '
         'Label8
         '
-        Me.Label8.Appearance = VBLibrary.VB6AppearanceConstants.VB6_Flat
+        Me.Label8.Appearance = VBLibrary.VB6AppearanceConstants.Flat
         Me.Label8.AutoSize = True
         Me.Label8.BackColor = System.Drawing.SystemColors.Window
-        Me.Label8.BackStyle = VBLibrary.VB6BackStyleConstants.VB6_Transparent
+        Me.Label8.BackStyle = VBLibrary.VB6BackStyleConstants.Transparent
         Me.Label8.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Label8.ForeColor = System.Drawing.SystemColors.WindowText
         Me.Label8.Location = New System.Drawing.Point(32, 68)
@@ -367,10 +367,10 @@ Partial Class f77MascaraCampo
         '
         'Label7
         '
-        Me.Label7.Appearance = VBLibrary.VB6AppearanceConstants.VB6_Flat
+        Me.Label7.Appearance = VBLibrary.VB6AppearanceConstants.Flat
         Me.Label7.AutoSize = True
         Me.Label7.BackColor = System.Drawing.SystemColors.Window
-        Me.Label7.BackStyle = VBLibrary.VB6BackStyleConstants.VB6_Transparent
+        Me.Label7.BackStyle = VBLibrary.VB6BackStyleConstants.Transparent
         Me.Label7.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Label7.ForeColor = System.Drawing.SystemColors.WindowText
         Me.Label7.Location = New System.Drawing.Point(32, 52)
@@ -381,10 +381,10 @@ Partial Class f77MascaraCampo
         '
         'Label6
         '
-        Me.Label6.Appearance = VBLibrary.VB6AppearanceConstants.VB6_Flat
+        Me.Label6.Appearance = VBLibrary.VB6AppearanceConstants.Flat
         Me.Label6.AutoSize = True
         Me.Label6.BackColor = System.Drawing.SystemColors.Window
-        Me.Label6.BackStyle = VBLibrary.VB6BackStyleConstants.VB6_Transparent
+        Me.Label6.BackStyle = VBLibrary.VB6BackStyleConstants.Transparent
         Me.Label6.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Label6.ForeColor = System.Drawing.SystemColors.WindowText
         Me.Label6.Location = New System.Drawing.Point(32, 36)
@@ -395,10 +395,10 @@ Partial Class f77MascaraCampo
         '
         'Label5
         '
-        Me.Label5.Appearance = VBLibrary.VB6AppearanceConstants.VB6_Flat
+        Me.Label5.Appearance = VBLibrary.VB6AppearanceConstants.Flat
         Me.Label5.AutoSize = True
         Me.Label5.BackColor = System.Drawing.SystemColors.Window
-        Me.Label5.BackStyle = VBLibrary.VB6BackStyleConstants.VB6_Transparent
+        Me.Label5.BackStyle = VBLibrary.VB6BackStyleConstants.Transparent
         Me.Label5.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Label5.ForeColor = System.Drawing.SystemColors.WindowText
         Me.Label5.Location = New System.Drawing.Point(16, 20)
@@ -443,7 +443,7 @@ Partial Class f77MascaraCampo
         '
         Me.LbMasc.AutoSize = True
         Me.LbMasc.BackColor = System.Drawing.SystemColors.Control
-        Me.LbMasc.BackStyle = VBLibrary.VB6BackStyleConstants.VB6_Transparent
+        Me.LbMasc.BackStyle = VBLibrary.VB6BackStyleConstants.Transparent
         Me.LbMasc.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.LbMasc.ForeColor = System.Drawing.SystemColors.ControlText
         Me.LbMasc.Location = New System.Drawing.Point(9, 371)

@@ -96,7 +96,7 @@ Partial Friend Class f77RelatUsuario
         'Picture1
         '
         Me.Picture1.BackColor = System.Drawing.SystemColors.Window
-        Me.Picture1.BorderStyle = VBLibrary.VB6BorderStyleConstants.vbFixedSingle
+        Me.Picture1.BorderStyle = VBLibrary.VB6BorderStyleConstants.FixedSingle
         Me.Picture1.Controls.Add(Me.Label9)
         Me.Picture1.Controls.Add(Me.Label8)
         Me.Picture1.Dock = System.Windows.Forms.DockStyle.Top
@@ -111,7 +111,7 @@ Partial Friend Class f77RelatUsuario
         '
         Me.Label9.AutoSize = True
         Me.Label9.BackColor = System.Drawing.SystemColors.Control
-        Me.Label9.BackStyle = VBLibrary.VB6BackStyleConstants.vbTransparent
+        Me.Label9.BackStyle = VBLibrary.VB6BackStyleConstants.Transparent
         Me.Label9.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Label9.ForeColor = System.Drawing.SystemColors.ControlText
         Me.Label9.Location = New System.Drawing.Point(8, 4)
@@ -124,7 +124,7 @@ Partial Friend Class f77RelatUsuario
         '
         Me.Label8.AutoSize = True
         Me.Label8.BackColor = System.Drawing.SystemColors.Control
-        Me.Label8.BackStyle = VBLibrary.VB6BackStyleConstants.vbTransparent
+        Me.Label8.BackStyle = VBLibrary.VB6BackStyleConstants.Transparent
         Me.Label8.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Label8.ForeColor = System.Drawing.SystemColors.ControlText
         Me.Label8.Location = New System.Drawing.Point(24, 24)
@@ -150,7 +150,7 @@ Partial Friend Class f77RelatUsuario
         Me.cbModulo.Location = New System.Drawing.Point(9, 112)
         Me.cbModulo.Name = "cbModulo"
         Me.cbModulo.Size = New System.Drawing.Size(358, 21)
-        Me.cbModulo.Style = VBLibrary.VBRUN.ComboBoxConstants.vbComboDropdownList
+        Me.cbModulo.Style = VBLibrary.VBRUN.ComboBoxConstants.vbComboDropDownList
         Me.cbModulo.TabIndex = 19
         '
         'PL1
@@ -401,10 +401,10 @@ Partial Friend Class f77RelatUsuario
         '
         'Label3
         '
-        Me.Label3.Appearance = VBLibrary.VB6AppearanceConstants.vbAppearFlat
+        Me.Label3.Appearance = VBLibrary.VB6AppearanceConstants.Flat
         Me.Label3.AutoSize = True
         Me.Label3.BackColor = System.Drawing.SystemColors.Window
-        Me.Label3.BackStyle = VBLibrary.VB6BackStyleConstants.vbTransparent
+        Me.Label3.BackStyle = VBLibrary.VB6BackStyleConstants.Transparent
         Me.Label3.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Label3.ForeColor = System.Drawing.SystemColors.WindowText
         Me.Label3.Location = New System.Drawing.Point(6, 184)
@@ -429,7 +429,7 @@ Partial Friend Class f77RelatUsuario
         '
         Me.Label1.AutoSize = True
         Me.Label1.BackColor = System.Drawing.SystemColors.Control
-        Me.Label1.BackStyle = VBLibrary.VB6BackStyleConstants.vbTransparent
+        Me.Label1.BackStyle = VBLibrary.VB6BackStyleConstants.Transparent
         Me.Label1.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Label1.ForeColor = System.Drawing.Color.Blue
         Me.Label1.Location = New System.Drawing.Point(157, 335)
@@ -440,10 +440,10 @@ Partial Friend Class f77RelatUsuario
         '
         'Label24
         '
-        Me.Label24.Appearance = VBLibrary.VB6AppearanceConstants.vbAppearFlat
+        Me.Label24.Appearance = VBLibrary.VB6AppearanceConstants.Flat
         Me.Label24.AutoSize = True
         Me.Label24.BackColor = System.Drawing.SystemColors.Window
-        Me.Label24.BackStyle = VBLibrary.VB6BackStyleConstants.vbTransparent
+        Me.Label24.BackStyle = VBLibrary.VB6BackStyleConstants.Transparent
         Me.Label24.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Label24.ForeColor = System.Drawing.SystemColors.WindowText
         Me.Label24.Location = New System.Drawing.Point(6, 141)

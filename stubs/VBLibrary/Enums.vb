@@ -3,29 +3,18 @@ Namespace VBLibrary
 
     Public Enum VB6BackStyleConstants
         Transparent = 0
-        VB6_Transparent = 0
-        vbTransparent = 0
-        vb6Transparent = 0
         Opaque = 1
     End Enum
 
     Public Enum VB6AppearanceConstants
         Flat = 0
-        VB6_Flat = 0
-        vbFlat = 0
-        vbAppearFlat = 0
-        vb2D = 0
         ThreeD = 1
     End Enum
 
     Public Enum VB6BorderStyleConstants
         None = 0
         FixedSingle = 1
-        vbFixedSingle = 1
-        VB6_Fixed_Single = 1
-        vb6BorderStyleSingle = 1
         Fixed3D = 2
-        vb3D = 2
     End Enum
 
 End Namespace
@@ -34,7 +23,6 @@ Namespace VBLibrary.VBRUN
 
     Public Enum MousePointerConstants
         vbDefault = 0
-        VB6_Default = 0
         vbHourglass = 11
     End Enum
 
@@ -46,7 +34,6 @@ Namespace VBLibrary.VBRUN
     Public Enum AlignConstants
         vbAlignNone = 0
         vbAlignTop = 1
-        VB6_Align_Top = 1
         vbAlignBottom = 2
         vbAlignLeft = 3
         vbAlignRight = 4
@@ -55,7 +42,6 @@ Namespace VBLibrary.VBRUN
     Public Enum FormBorderStyleConstants
         vbBSNone = 0
         vbFixedSingle = 1
-        FixedSingle = 1
         vbSizable = 2
         vbFixedDialog = 3
     End Enum
@@ -64,7 +50,6 @@ Namespace VBLibrary.VBRUN
         vbSBNone = 0
         vbHorizontal = 1
         vbVertical = 2
-        VB6_Vertical = 2
         vbBoth = 3
     End Enum
 
