@@ -25,22 +25,17 @@ Friend Class f77CamposDerivados
 
     Private Sub cmdConstOK_Click() Handles cmdConstOK.Click
 
-        Dim newErrorCode As Short, newSeverity As Short
 
         ' Acrescenta a constante à expressão composta.
         If Not VBLibrary.VB6Methods.IsNumeric6(Trim$(txConstante.Text)) Then
-            newErrorCode = 24
-            newSeverity = 16
-            CR77Lib.oErr.CR_Msg(newErrorCode, newSeverity, "Crítica")
+            CR77Lib.oErr.CR_Msg(24, MsgBoxStyle.Critical, "Crítica")
             txExprComp.Text = ""
             Exit Sub
         End If
         'Testa se o último caracter é um operador, valida a expressão digitada
         If Right$(Trim$(txExprComp.Text), 1) <> "*" And Right$(Trim$(txExprComp.Text), 1) <> "+" _
             And Right$(Trim$(txExprComp.Text), 1) <> "-" And Right$(Trim$(txExprComp.Text), 1) <> "/" Then
-            newErrorCode = 84
-            newSeverity = 16
-            CR77Lib.oErr.CR_Msg(newErrorCode, newSeverity, "Crítica")
+            CR77Lib.oErr.CR_Msg(84, MsgBoxStyle.Critical, "Crítica")
             txExprComp.Text = ""
             Exit Sub
         End If
@@ -73,7 +68,6 @@ Friend Class f77CamposDerivados
     '---------------------------------------------------------------------
     Private Sub sSalva()
         '  Carrega para CR714 as informações digitadas
-        Dim newErrorCode As Short
 
         ' This is reset first so that an earlier cancel does not carry over into a save.
         GR_GRREL.P_cpdCancela = 0
@@ -90,8 +84,7 @@ Friend Class f77CamposDerivados
         If GR_GRREL.P_cpdTpCmpDeriv = 1 Then
             ' Se selecionada a opção Função, carrega função escolhida para a string
             If Trim$(Me.txLinFuncao.Text) = "" Then
-                newErrorCode = 24
-                CR77Lib.oErr.CR_Msg(newErrorCode, 64, "Crítica")
+                CR77Lib.oErr.CR_Msg(24, MsgBoxStyle.OkOnly + MsgBoxStyle.Information, "Crítica")
                 GR_GRREL.P_cpdCancela = True
                 Exit Sub
             End If
@@ -107,8 +100,7 @@ Friend Class f77CamposDerivados
         ElseIf GR_GRREL.P_cpdTpCmpDeriv = 2 Then
             'Se a Expressão Composta estiver em branco
             If Trim$(txExprComp.Text) = "" Then
-                newErrorCode = 24
-                CR77Lib.oErr.CR_Msg(newErrorCode, 64, "Crítica")
+                CR77Lib.oErr.CR_Msg(24, MsgBoxStyle.OkOnly + MsgBoxStyle.Information, "Crítica")
                 GR_GRREL.P_cpdCancela = True
                 Exit Sub
             End If
@@ -122,8 +114,7 @@ Friend Class f77CamposDerivados
             ' Unlike the other branches, this text is not trimmed, so text made only of spaces is
             ' accepted.
             If txTextoFixo.Text = "" Then
-                newErrorCode = 24
-                CR77Lib.oErr.CR_Msg(newErrorCode, 64, "Crítica")
+                CR77Lib.oErr.CR_Msg(24, MsgBoxStyle.OkOnly + MsgBoxStyle.Information, "Crítica")
                 GR_GRREL.P_cpdCancela = True
                 Exit Sub
 
@@ -147,7 +138,6 @@ Friend Class f77CamposDerivados
 
     Private Sub CRTBAR1_Clicado(ByVal button As VBLibrary.VB6Button) Handles CRTBAR1.Clicado
 
-        Dim ErrMess As Short
         On Error GoTo TrataErro
 
         Select Case button.Key
@@ -170,12 +160,12 @@ Friend Class f77CamposDerivados
         End Select
 
 Sai:
-        Me.MousePointer = 0
+        Me.MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbDefault
         Exit Sub
 
 ' The error is shown, then Sai restores the mouse pointer.
 TrataErro:
-        ErrMess = CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Operação", 0)
+        CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Operação", 0)
         Resume Sai
 
     End Sub
@@ -238,15 +228,12 @@ TrataErro:
     End Sub
 
     Private Sub lstCampos_DblClick() Handles lstCampos.DblClick
-        Dim newErrorCode As Short, newSeverity As Short
 
         ' Se a opção Expressão composta for escolhida, adiciona o
         ' Campo a lista de expressão composta.
 
         If Trim$(vtTabelas(lstTabelas.ListIndex + 1)) = "" Then          'Verifica se selecionou uma tabela
-            newErrorCode = 581
-            newSeverity = 64
-            CR77Lib.oErr.CR_Msg(newErrorCode, newSeverity, "Crítica")
+            CR77Lib.oErr.CR_Msg(581, MsgBoxStyle.OkOnly + MsgBoxStyle.Information, "Crítica")
             Exit Sub
         End If
 
@@ -258,8 +245,7 @@ TrataErro:
 
             ' Only fields of type 7 or below may enter a composite expression.
             If vtTpCampo(lstCampos.ListIndex + 1) > 7 Then
-                newErrorCode = 390
-                CR77Lib.oErr.CR_Msg(newErrorCode, 64, "Crítica")
+                CR77Lib.oErr.CR_Msg(390, MsgBoxStyle.OkOnly + MsgBoxStyle.Information, "Crítica")
                 Exit Sub
             End If
 
@@ -277,33 +263,28 @@ TrataErro:
 
     Private Sub lstFuncao_DblClick() Handles lstFuncao.DblClick
 
-        Dim newErrorCode As Short, newSeverity As Short
 
         lbDescr.Visible = False
         ' Carrega o nome da função selecionada.
 
         If Trim$(txLinFuncao.Text) = "" Then
-            newErrorCode = 380
-            newSeverity = 64
-            CR77Lib.oErr.CR_Msg(newErrorCode, newSeverity, "Crítica")
+            CR77Lib.oErr.CR_Msg(380, MsgBoxStyle.OkOnly + MsgBoxStyle.Information, "Crítica")
             Exit Sub
         End If
 
-        Dim count As Short
-        ' If no row is selected, count ends at ListCount and no Case matches, so nothing changes.
-        For count = 0 To lstFuncao.ListCount - 1
-            If lstFuncao.Selected(count) Then Exit For
-        Next count
+        Dim iIndFuncao As Short
+        ' If no row is selected, iIndFuncao ends at ListCount and no Case matches, so nothing changes.
+        For iIndFuncao = 0 To lstFuncao.ListCount - 1
+            If lstFuncao.Selected(iIndFuncao) Then Exit For
+        Next iIndFuncao
 
-        Select Case count
+        Select Case iIndFuncao
             Case 0
                 ' The type is taken from the current lstCampos row, so that row must still be the
                 ' field placed in txLinFuncao. Day, Month and Year require type 8, and Extrai
                 ' requires type 10.
                 If vtTpCampo(lstCampos.ListIndex + 1) <> 8 Then
-                    newErrorCode = 389
-                    newSeverity = 64
-                    CR77Lib.oErr.CR_Msg(newErrorCode, newSeverity, "Crítica")
+                    CR77Lib.oErr.CR_Msg(389, MsgBoxStyle.OkOnly + MsgBoxStyle.Information, "Crítica")
                     txLinFuncao.Text = ""
                     Exit Sub
                 End If
@@ -312,9 +293,7 @@ TrataErro:
 
             Case 1
                 If vtTpCampo(lstCampos.ListIndex + 1) <> 8 Then
-                    newErrorCode = 389
-                    newSeverity = 64
-                    CR77Lib.oErr.CR_Msg(newErrorCode, newSeverity, "Crítica")
+                    CR77Lib.oErr.CR_Msg(389, MsgBoxStyle.OkOnly + MsgBoxStyle.Information, "Crítica")
                     txLinFuncao.Text = ""
                     Exit Sub
                 End If
@@ -323,9 +302,7 @@ TrataErro:
 
             Case 2
                 If vtTpCampo(lstCampos.ListIndex + 1) <> 8 Then
-                    newErrorCode = 389
-                    newSeverity = 64
-                    CR77Lib.oErr.CR_Msg(newErrorCode, newSeverity, "Crítica")
+                    CR77Lib.oErr.CR_Msg(389, MsgBoxStyle.OkOnly + MsgBoxStyle.Information, "Crítica")
                     txLinFuncao.Text = ""
                     Exit Sub
                 End If
@@ -334,9 +311,7 @@ TrataErro:
 
             Case 3
                 If vtTpCampo(lstCampos.ListIndex + 1) <> 10 Then
-                    newErrorCode = 389
-                    newSeverity = 64
-                    CR77Lib.oErr.CR_Msg(newErrorCode, newSeverity, "Crítica")
+                    CR77Lib.oErr.CR_Msg(389, MsgBoxStyle.OkOnly + MsgBoxStyle.Information, "Crítica")
                     txLinFuncao.Text = ""
                     Exit Sub
                 End If
@@ -442,10 +417,10 @@ TrataErro:
 
         Select Case nAux3
 
-            Case 4
+            Case vbRetry
                 Resume Sai
             ' Code 5 skips the failing statement and continues.
-            Case 5 'Despreza o erro.
+            Case vbIgnore 'Despreza o erro.
                 Resume Next
 
             Case Else

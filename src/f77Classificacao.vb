@@ -69,8 +69,7 @@ TrataErro:
 
         ' Problemas no clique da opção do toolbar
 
-        Dim sErro As Short
-        sErro = CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Operação", 0)
+        CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Operação", 0)
 
         Resume Restaura
 
@@ -108,7 +107,7 @@ TrataErro:
         ' empty.
         If Trim(vtTabelas(lstTabelas.ListIndex + 1)) = "" Then
 
-            CR77Lib.oErr.CR_Msg(581, 64, "Crítica") ' Não existe tabela selecionada.
+            CR77Lib.oErr.CR_Msg(581, MsgBoxStyle.OkOnly + MsgBoxStyle.Information, "Crítica") ' Não existe tabela selecionada.
 
             Exit Sub
         End If
@@ -200,11 +199,11 @@ TrataErro:
         iErro = CR77Lib.oErr.CR_TrataErros(Err.Number, ErrorToString, 0, "Carga das Tabelas")
 
         Select Case iErro
-            Case 4      'Sair da função
+            Case vbRetry      'Sair da função
 
                 Resume Fim
 
-            Case 5      'Continua ou Resume Next
+            Case vbIgnore      'Continua ou Resume Next
 
                 Resume Next
 

@@ -64,7 +64,7 @@ Partial Friend Class f77Condicao
 		Select Case iTpCampo
 			Case 1, 2, 3, 4, 5, 6, 7
 				If Not VBLibrary.VB6Methods.IsNumeric6(txVarComp.Text) Then
-					CR77Lib.oErr.CR_Msg(24, 64, "Crítica")
+					CR77Lib.oErr.CR_Msg(24, MsgBoxStyle.OkOnly + MsgBoxStyle.Information, "Crítica")
 					GoTo Sai
 				End If
 				' When P_grhTipoSql is "9", constants carry a type marker (% integer, #
@@ -83,7 +83,7 @@ Partial Friend Class f77Condicao
 				End If
 			Case 8
 				If Not VBLibrary.VB6Methods.IsDate6(txVarComp.Text) Then
-					CR77Lib.oErr.CR_Msg(22, 64, "Crítica")
+					CR77Lib.oErr.CR_Msg(22, MsgBoxStyle.OkOnly + MsgBoxStyle.Information, "Crítica")
 					GoTo Sai
 				End If
 				' The date is normalised to dd/mm/yyyy before either syntax is applied.
@@ -109,7 +109,6 @@ Sai:
 	End Sub
 	
 	Private Sub CRTBAR1_Clicado(ByVal button As VBLibrary.VB6Button) Handles CRTBAR1.Clicado
-		Dim PREResult As Short
 		On Error GoTo TrataErro
 		
 		Select Case button.Key
@@ -128,7 +127,7 @@ Sai:
 		Exit Sub
 TrataErro: 
 		
-		PREResult = CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Operação", 0)
+		CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Operação", 0)
 		Resume Sai
 		
 	End Sub
@@ -155,7 +154,7 @@ TrataErro:
 	
 	Private Sub lstCampos_DblClick() Handles lstCampos.DblClick
 		If Trim(vtTabelas(lstTabelas.ListIndex + 1)) = "" Then
-			CR77Lib.oErr.CR_Msg(581, 64, "Crítica")
+			CR77Lib.oErr.CR_Msg(581, MsgBoxStyle.OkOnly + MsgBoxStyle.Information, "Crítica")
 			Exit Sub
 		End If
 		txCondicao.Text = Trim(txCondicao.Text) & " " & vtTabelas(lstTabelas.ListIndex + 1) & "." & vtCampos(lstCampos.ListIndex + 1)
@@ -177,8 +176,8 @@ TrataErro:
 	End Sub
 	
 	Private Sub sCarregaTabelas(ByRef pLstTabelas As VBLibrary.VB6ListBox)
-		Dim iLenTabF, iIndTab, iPosVir, iQtdTabelas2 As Short
-		Dim PREResult As Short
+		Dim iLenTabF, iIndTab, iPosVir, iQtdTabelas As Short
+		Dim iRet As Short
 		Dim sNomTabela, sDescrTabela As String
 		
 		On Error GoTo TrataErro
@@ -188,7 +187,7 @@ TrataErro:
 		'
 		iLenTabF = VBLibrary.VB6Methods.Len6(Trim(GR_GRREL.P_grhRelTabelas))
 		iIndTab = 1
-		iQtdTabelas2 = 0
+		iQtdTabelas = 0
 		Do While iIndTab <= iLenTabF
 			' Each table name is followed by a comma, e.g. "A,B," yields A and B; a last name
 			' without one ends at the comma appended to the search.
@@ -204,10 +203,10 @@ TrataErro:
 			End If
 			iIndTab = iPosVir + 1
 			
-			iQtdTabelas2 = iQtdTabelas2 + 1
+			iQtdTabelas = iQtdTabelas + 1
 			' Slot 0 stays unused so that list position + 1 addresses the name.
-			ReDim Preserve vtTabelas(iQtdTabelas2)
-			vtTabelas(iQtdTabelas2) = sNomTabela
+			ReDim Preserve vtTabelas(iQtdTabelas)
+			vtTabelas(iQtdTabelas) = sNomTabela
 			
 		Loop 
 		sNomTabela = vtTabelas(1)
@@ -219,11 +218,11 @@ Sai:
 		Exit Sub
 TrataErro: 
 		
-		PREResult = CR77Lib.oErr.CR_TrataErros(Err.Number, ErrorToString(), 0, "Carga das Tabelas")
-		Select Case PREResult
-			Case 4
+		iRet = CR77Lib.oErr.CR_TrataErros(Err.Number, ErrorToString(), 0, "Carga das Tabelas")
+		Select Case iRet
+			Case vbRetry
 				Resume Sai
-			Case 5
+			Case vbIgnore
 				' A result of 5 continues after the failing statement; any other result leaves.
 				Resume Next
 			Case Else

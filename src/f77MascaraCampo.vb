@@ -28,11 +28,11 @@ Partial Class f77MascaraCampo
 	''' message 24, returns focus to the box and keeps the values GR_GRREL held.
 	''' </summary>
 	Private Sub sSalva()
-		Dim b As String = Trim(txmascara.Text)
-		Dim c As Short
-		Dim d As Short = CShort(VBLibrary.VB6Methods.Len6(b))
-		Dim e As String = ""
-		Dim f As Short
+		Dim sMasc As String = Trim(txmascara.Text)
+		Dim iPos As Short
+		Dim iTam As Short = CShort(VBLibrary.VB6Methods.Len6(sMasc))
+		Dim sPar As String = ""
+		Dim iPosHifen As Short
 		Dim sMascAnt As String = GR_GRREL.P_grdMascara
 		Dim sFormatAnt As String = GR_GRREL.P_grdMascFormat
 
@@ -42,12 +42,12 @@ Partial Class f77MascaraCampo
 			' N, D, L, E, A and F become "@". After a "\" they, a space or any other character are
 			' kept as written. A leading or doubled "\" is rejected. Example: "NNN\-DD" gives the
 			' format "@@@\-@@".
-			For c = 1 To d
-				Select Case Mid(b, c, 1)
+			For iPos = 1 To iTam
+				Select Case Mid(sMasc, iPos, 1)
 					Case "N", "D"
-						If c > 1 Then
-							If Mid(b, c - 1, 1) = "\" Then
-								GR_GRREL.P_grdMascFormat &= Mid(b, c, 1)
+						If iPos > 1 Then
+							If Mid(sMasc, iPos - 1, 1) = "\" Then
+								GR_GRREL.P_grdMascFormat &= Mid(sMasc, iPos, 1)
 							Else
 								GR_GRREL.P_grdMascFormat &= "@"
 							End If
@@ -55,9 +55,9 @@ Partial Class f77MascaraCampo
 							GR_GRREL.P_grdMascFormat &= "@"
 						End If
 					Case "L", "E"
-						If c > 1 Then
-							If Mid(b, c - 1, 1) = "\" Then
-								GR_GRREL.P_grdMascFormat &= Mid(b, c, 1)
+						If iPos > 1 Then
+							If Mid(sMasc, iPos - 1, 1) = "\" Then
+								GR_GRREL.P_grdMascFormat &= Mid(sMasc, iPos, 1)
 							Else
 								GR_GRREL.P_grdMascFormat &= "@"
 							End If
@@ -65,9 +65,9 @@ Partial Class f77MascaraCampo
 							GR_GRREL.P_grdMascFormat &= "@"
 						End If
 					Case "A", "F"
-						If c > 1 Then
-							If Mid(b, c - 1, 1) = "\" Then
-								GR_GRREL.P_grdMascFormat &= Mid(b, c, 1)
+						If iPos > 1 Then
+							If Mid(sMasc, iPos - 1, 1) = "\" Then
+								GR_GRREL.P_grdMascFormat &= Mid(sMasc, iPos, 1)
 							Else
 								GR_GRREL.P_grdMascFormat &= "@"
 							End If
@@ -75,45 +75,45 @@ Partial Class f77MascaraCampo
 							GR_GRREL.P_grdMascFormat &= "@"
 						End If
 					Case "\"
-						If c > 1 Then
-							If Mid(b, c - 1, 1) = "\" Then
-								CR77Lib.oErr.CR_Msg(24, 64, "Crítica")
+						If iPos > 1 Then
+							If Mid(sMasc, iPos - 1, 1) = "\" Then
+								CR77Lib.oErr.CR_Msg(24, MsgBoxStyle.OkOnly + MsgBoxStyle.Information, "Crítica")
 								txmascara.SetFocus()
 								GoTo Recusa
 							Else
 								GR_GRREL.P_grdMascFormat &= "\"
 							End If
 						Else
-							CR77Lib.oErr.CR_Msg(24, 64, "Crítica")
+							CR77Lib.oErr.CR_Msg(24, MsgBoxStyle.OkOnly + MsgBoxStyle.Information, "Crítica")
 							txmascara.SetFocus()
 							GoTo Recusa
 						End If
 					Case " "
-						If c > 1 Then
-							If Mid(b, c - 1, 1) = "\" Then
-								GR_GRREL.P_grdMascFormat &= Mid(b, c, 1)
+						If iPos > 1 Then
+							If Mid(sMasc, iPos - 1, 1) = "\" Then
+								GR_GRREL.P_grdMascFormat &= Mid(sMasc, iPos, 1)
 							Else
-								CR77Lib.oErr.CR_Msg(24, 64, "Crítica")
+								CR77Lib.oErr.CR_Msg(24, MsgBoxStyle.OkOnly + MsgBoxStyle.Information, "Crítica")
 								txmascara.SetFocus()
 								GoTo Recusa
 							End If
 						Else
-							CR77Lib.oErr.CR_Msg(24, 64, "Crítica")
+							CR77Lib.oErr.CR_Msg(24, MsgBoxStyle.OkOnly + MsgBoxStyle.Information, "Crítica")
 							txmascara.SetFocus()
 							GoTo Recusa
 						End If
 					' Only the first character may be an unescaped literal.
 					Case Else
-						If c > 1 Then
-							If Mid(b, c - 1, 1) = "\" Then
-								GR_GRREL.P_grdMascFormat &= Mid(b, c, 1)
+						If iPos > 1 Then
+							If Mid(sMasc, iPos - 1, 1) = "\" Then
+								GR_GRREL.P_grdMascFormat &= Mid(sMasc, iPos, 1)
 							Else
-								CR77Lib.oErr.CR_Msg(24, 64, "Crítica")
+								CR77Lib.oErr.CR_Msg(24, MsgBoxStyle.OkOnly + MsgBoxStyle.Information, "Crítica")
 								txmascara.SetFocus()
 								GoTo Recusa
 							End If
 						Else
-							GR_GRREL.P_grdMascFormat &= Mid(b, c, 1)
+							GR_GRREL.P_grdMascFormat &= Mid(sMasc, iPos, 1)
 						End If
 				End Select
 			Next
@@ -124,31 +124,31 @@ Partial Class f77MascaraCampo
 			' Each ";"-separated pair needs a "-" with text on both sides, as in "0-Fem;1-Masc".
 			' The last character is appended before its pair is checked. An empty entry skips the
 			' loop and passes unchecked.
-			For c = 1 To d
-				If Mid(b, c, 1) <> ";" And c < d Then
-					e &= Mid(b, c, 1)
+			For iPos = 1 To iTam
+				If Mid(sMasc, iPos, 1) <> ";" And iPos < iTam Then
+					sPar &= Mid(sMasc, iPos, 1)
 				Else
-					If c = d Then
-						e &= Mid(b, c, 1)
+					If iPos = iTam Then
+						sPar &= Mid(sMasc, iPos, 1)
 					End If
-					f = CShort(InStr(e, "-"))
-					If f = 0 Then
-						CR77Lib.oErr.CR_Msg(24, 64, "Crítica")
+					iPosHifen = CShort(InStr(sPar, "-"))
+					If iPosHifen = 0 Then
+						CR77Lib.oErr.CR_Msg(24, MsgBoxStyle.OkOnly + MsgBoxStyle.Information, "Crítica")
 						txmascara.SetFocus()
 						GoTo Recusa
 					End If
-					If Strings.Left(e, f - 1) = "" Or Mid(e, f + 1) = "" Then
-						CR77Lib.oErr.CR_Msg(24, 64, "Crítica")
+					If Strings.Left(sPar, iPosHifen - 1) = "" Or Mid(sPar, iPosHifen + 1) = "" Then
+						CR77Lib.oErr.CR_Msg(24, MsgBoxStyle.OkOnly + MsgBoxStyle.Information, "Crítica")
 						txmascara.SetFocus()
 						GoTo Recusa
 					End If
-					e = ""
+					sPar = ""
 				End If
 			Next
 		Else
 			' The leading "#" is required because Form_Load selects numeric mode by it.
-			If Mid(b, 1, 1) <> "#" Then
-				CR77Lib.oErr.CR_Msg(24, 64, "Crítica")
+			If Mid(sMasc, 1, 1) <> "#" Then
+				CR77Lib.oErr.CR_Msg(24, MsgBoxStyle.OkOnly + MsgBoxStyle.Information, "Crítica")
 				txmascara.SetFocus()
 				Exit Sub
 			End If
@@ -183,7 +183,7 @@ Sair:
 		MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbDefault
 		Exit Sub
 TrataErro:
-		CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Operação", 0)
+		CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Operação", 0)
 		Resume Sair
 	End Sub
 

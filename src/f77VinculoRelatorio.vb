@@ -130,15 +130,14 @@ VBTrataFim:
         Exit Sub
 
 VBTrataErro:
-        CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, CShort(16), "Operação", CShort(0))
+        CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Operação", 0)
         ' Resuming at VBTrataFim resets the mouse pointer after an error.
         Resume VBTrataFim
 
     End Sub
     Private Sub Form_Load() Handles MyBase.Load
 
-        Dim Me2 As VBLibrary.VB6Form = Me
-        Call CR77Lib.setaHelpContextID(Me2)
+        Call CR77Lib.setaHelpContextID(Me)
 
         'No centro da tela
         Me.Top = (MDIGerRelat.Height - Me.Height) / 2
@@ -216,14 +215,9 @@ VBTrataErro:
     Private Sub optEscopo_Click(ByRef Index As Short)
 
         Dim II As Short
-        Dim mV As Short
-        Dim fV As Short
-
-        mV = 0
-        fV = 2
 
         ' The first checked option sets the scope.
-        For II = mV To fV
+        For II = 0 To 2
             If optEscopo(II).Value Then
                 liEscopo = II
                 Exit For
