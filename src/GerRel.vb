@@ -91,7 +91,7 @@ Friend Class o76ParametroInicializacao : Implements IDisposable
 Error_Handler:
 
         Dim iRet As Short
-        iRet = oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Método: Salva", 0)
+        iRet = oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Método: Salva", 0)
         mvarRetorno = 2
         Exit Sub
     End Sub
@@ -347,13 +347,13 @@ Public P_EstrAlterou As Short ' variavel que indica que a estrutura foi alterada
 ' PATCH  745
 Public Function GR_fVerifSql745(ByVal pClausula As String) As Boolean
 
-Dim iCont As Short
-iCont = InStr(1, pClausula, "I_sCodEmp", CompareMethod.Text)
-If iCont = 0 Then
-iCont = InStr(1, pClausula, "i_scodemp", CompareMethod.Text)
-If iCont = 0 Then
-iCont = InStr(1, pClausula, "I_SCODEMP", CompareMethod.Text)
-If iCont = 0 Then
+Dim iPos As Short
+iPos = InStr(1, pClausula, "I_sCodEmp", CompareMethod.Text)
+If iPos = 0 Then
+iPos = InStr(1, pClausula, "i_scodemp", CompareMethod.Text)
+If iPos = 0 Then
+iPos = InStr(1, pClausula, "I_SCODEMP", CompareMethod.Text)
+If iPos = 0 Then
 	GR_fVerifSql745 = False
 Else
 	GR_fVerifSql745 = True
@@ -493,15 +493,13 @@ End Function
 Public Function GR_fTrocaNomes745(ByVal pClausula As String, ByRef pRetClausula As String) As Short
 
     Dim iLen1 As Short
-    Dim iContador As Short
-    Dim sComplemento As String
+    Dim iPos As Short
     Dim sClausula As String
     Dim iMudou As Short
     Dim iCont As Short
     Dim iPosIni As Short
 
     sClausula = pClausula
-    sComplemento = ""
     iMudou = 0
     iCont = 1
 
@@ -509,13 +507,13 @@ Public Function GR_fTrocaNomes745(ByVal pClausula As String, ByRef pRetClausula 
         iPosIni = 1
         Do
             iLen1 = VB6Methods.Len6(sClausula)
-            iContador = InStr(iPosIni, sClausula, vtNomeCampos(iCont, 1), CompareMethod.Binary)
-            If iContador = 0 Then
+            iPos = InStr(iPosIni, sClausula, vtNomeCampos(iCont, 1), CompareMethod.Binary)
+            If iPos = 0 Then
                 If CR77LibLogin.HSIS.BDClasse <> 1 Then
                     Exit Do
                 End If
-                iContador = InStr(iPosIni, sClausula, vtNomeCampos(iCont, 4), CompareMethod.Binary)
-                If iContador = 0 Then
+                iPos = InStr(iPosIni, sClausula, vtNomeCampos(iCont, 4), CompareMethod.Binary)
+                If iPos = 0 Then
                     Exit Do
                 End If
             End If
@@ -524,9 +522,8 @@ Public Function GR_fTrocaNomes745(ByVal pClausula As String, ByRef pRetClausula 
                 iCont = 19
                 Exit Do
             End If
-            sComplemento = vtNomeCampos(iCont, 2)
-            sClausula = Left(sClausula, iContador - 1) & sComplemento & Right(sClausula, CInt(iLen1 - (iContador - 1 + Val(vtNomeCampos(iCont, 3)))))
-            iPosIni = iContador + VB6Methods.Len6(vtNomeCampos(iCont, 2))
+            sClausula = Left(sClausula, iPos - 1) & vtNomeCampos(iCont, 2) & Right(sClausula, CInt(iLen1 - (iPos - 1 + Val(vtNomeCampos(iCont, 3)))))
+            iPosIni = iPos + VB6Methods.Len6(vtNomeCampos(iCont, 2))
         Loop
         iCont = iCont + 1
         If iCont > 18 Then
@@ -686,7 +683,7 @@ VB6ArrayMethods.Erase6(P_Rec)
 Exit Function
 
 Err_Recovery: 
-    iCont = oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Verificação de Acesso", 0)
+    iCont = oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Verificação de Acesso", 0)
 GR_fVerificaAcesso = False
 Resume Fim_Verificacao
 

@@ -21,7 +21,7 @@ Private Sql As String = ""
 Dim dset As ADODB.Recordset
 Private sCodRelat As String = ""
 Private sTitRelat As String = ""
-Private sTipoRelat As Int16
+Private iTipoRelat As Int16
 Private sFROMFx As String = ""
 Private sWHEREFx As String = ""
 Private sORDERFx As String = ""
@@ -67,12 +67,12 @@ Private iNCF As Int16
 
         Dim sCampo_Orig As String = ""
 
-        Dim iPosPtVg1 As Int16 = InStr(1, pDenomCampoExpr, " ", CompareMethod.Binary)
+        Dim iPosEsp As Int16 = InStr(1, pDenomCampoExpr, " ", CompareMethod.Binary)
 
-        If iPosPtVg1 = 0 Then
+        If iPosEsp = 0 Then
             sCampo_Orig = pDenomCampoExpr
         Else
-            sCampo_Orig = Strings.Left(pDenomCampoExpr, iPosPtVg1 - 1)
+            sCampo_Orig = Strings.Left(pDenomCampoExpr, iPosEsp - 1)
         End If
 
 Sair:
@@ -85,9 +85,9 @@ Trata_Erro:
         Dim iRet As Int16 = CR77Lib.oErr.CR_TrataErros(Err.Number, ErrorToString, 0, "Extração Campo Original")
 
         Select Case iRet
-            Case 4:
+            Case vbRetry:
                 Resume
-            Case 5:
+            Case vbIgnore:
                 Resume Next
         End Select
 
@@ -105,12 +105,12 @@ Trata_Erro:
         Dim iPosPtVg1 As Int16 = InStr(1, pDenomCampoExpr, ",", CompareMethod.Binary)
         Dim iPosPtVg2 As Int16 = InStr(iPosPtVg1 + 1, pDenomCampoExpr, ",", CompareMethod.Binary)
 
-        Dim iTamPrim As Int16 = Val(Mid(pDenomCampoExpr, iPosPtVg1 + 1, iPosPtVg2 - 1))
+        Dim iInicio As Int16 = Val(Mid(pDenomCampoExpr, iPosPtVg1 + 1, iPosPtVg2 - 1))
 
         Dim iPosPar As Int16 = InStr(iPosPtVg2 + 1, pDenomCampoExpr, ")", CompareMethod.Binary)
         Dim iTamSegund As Int16 = Val(Mid(pDenomCampoExpr, iPosPtVg2 + 1, iPosPar - 1))
 
-        sCmpParcial = Mid(pCampo, iTamPrim, iTamSegund)
+        sCmpParcial = Mid(pCampo, iInicio, iTamSegund)
 
 Sair:
 
@@ -122,9 +122,9 @@ Trata_Erro:
         Dim iRet As Int16 = CR77Lib.oErr.CR_TrataErros(Err.Number, ErrorToString, 0, "Extração Campo Parcial")
 
         Select Case iRet
-            Case 4:
+            Case vbRetry:
                 Resume
-            Case 5:
+            Case vbIgnore:
                 Resume Next
         End Select
 
@@ -213,13 +213,12 @@ Private Sub sImprime()
     Dim sRet As String = ""
     Dim sCampo As String = ""
     Dim sTipoWd As String = ""
-    Dim iValor As Int32
+    Dim iRegProc As Int32
     Dim dVlrOpc As Decimal
     Dim iCampo, iCampo1, iQtdeCampo As Int16
     Dim sTpCp As String = ""
     Dim sWhereEmpresa As String = ""
     Dim sArquivo As String = ""
-    Dim linha7 As String = ""
     Dim objImagem As o76ImagemRelatorio
     Dim linha_txt As New VBLibrary.VB6FixedString(150)
     Dim linha1 As New VBLibrary.VB6FixedString(250)
@@ -232,13 +231,13 @@ Private Sub sImprime()
     txRegProc.Text = ""
 
     If Trim$(txNmRel.Text) = "" Then
-        CR77Lib.oErr.CR_Msg(394, 64, "Crítica")
+        CR77Lib.oErr.CR_Msg(394, MsgBoxStyle.OkOnly + MsgBoxStyle.Information, "Crítica")
         Exit Sub
     End If
 
 Trata_Exportar:
 
-    If Me.chkDestExp.Value = 1 Then 'Destinado à Exportação
+    If Me.chkDestExp.Value = VBLibrary.VBRUN.CheckBoxConstants.vbChecked Then 'Destinado à Exportação
 
         iGravaTXT = 0
 
@@ -372,7 +371,7 @@ Trata_Exportar:
                 ElseIf vtRelat(iCampo).TpCampo = 8 Then
 
                     If Not VBLibrary.VB6Methods.IsDate6(Trim(txOpc(iCont).Text)) Then
-                        CR77Lib.oErr.CR_Msg(22, 64, "Crítica")
+                        CR77Lib.oErr.CR_Msg(22, MsgBoxStyle.OkOnly + MsgBoxStyle.Information, "Crítica")
                         Me.MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbDefault
                         GoTo Trata_Sair
                     End If
@@ -454,7 +453,7 @@ Trata_Exportar:
     End If
 
     If dset.EOF Then
-        CR77Lib.oErr.CR_Msg(395, 64, "Crítica")
+        CR77Lib.oErr.CR_Msg(395, MsgBoxStyle.OkOnly + MsgBoxStyle.Information, "Crítica")
         Me.MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbDefault
         GoTo Trata_Sair
     End If
@@ -469,7 +468,7 @@ Trata_Exportar:
         Next iCampo
     Next iCont
 
-    iValor = 0
+    iRegProc = 0
 
     While Not dset.EOF
 
@@ -620,8 +619,8 @@ Trata_Exportar:
             End If
         End If
 
-        iValor = iValor + 1
-        txRegProc.Text = iValor
+        iRegProc = iRegProc + 1
+        txRegProc.Text = iRegProc
 
         dset.MoveNext()
 
@@ -677,7 +676,7 @@ Trata_Saida:
     Next iCont
 
     'Carrega arquivo para impressão ou exportação
-    If Me.chkDestExp.Value = 1 Then 'Destinado à Exportação
+    If Me.chkDestExp.Value = VBLibrary.VBRUN.CheckBoxConstants.vbChecked Then 'Destinado à Exportação
 
         objImagem = oImgRel
         objImagem.CodEmpresa = CR77LibLogin.HSIS.CodEmpresa
@@ -694,9 +693,8 @@ Trata_Saida:
             linha5.Value = objImagem.txLinha5
             linha6.Value = objImagem.txLinha6
 
-            linha7 = linha_txt.Value & linha1.Value & linha2.Value & linha3.Value & linha4.Value & linha5.Value & linha6.Value
 
-            VBLibrary.VB6FileMethods.FilePrintLine6(inum, RTrim(linha7))
+            VBLibrary.VB6FileMethods.FilePrintLine6(inum, RTrim(linha_txt.Value & linha1.Value & linha2.Value & linha3.Value & linha4.Value & linha5.Value & linha6.Value))
 
             objImagem.LeProximo()
 
@@ -734,7 +732,7 @@ Trata_Saida:
         End Select
 
         If Not Report1.Action(1) Then
-            CR77Lib.oErr.CR_ExibeErros(Report1.CodErro, Report1.MsgErro, 16, "Impressão", 0)
+            CR77Lib.oErr.CR_ExibeErros(Report1.CodErro, Report1.MsgErro, vbCritical, "Impressão", 0)
         End If
 
     End If
@@ -773,7 +771,7 @@ Trata_Erro:
             sRet = "Há alguma inconsistência na instrução de recuperação dos dados!"
             CR77Lib.oErr.CR_ExibeErros(Err.Number, sRet & "(" & Err.Description & ")", 16, "Impressão", 0)
         Else
-            CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Impressão", 0)
+            CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Impressão", 0)
         End If
 
         Resume Trata_Sair
@@ -815,7 +813,7 @@ Trata_Erro:
     iret = CR77Lib.oErr.CR_TrataErros(Err.Number, ErrorToString, 0, "Rotina de Varredura")
 
     Select Case iret
-        Case 5:
+        Case vbIgnore:
             Resume Next
     End Select
 
@@ -874,7 +872,7 @@ On Error GoTo Trata_Erro
 
 Dim iDif, iTamTit, iPosIni As Int16
 
-    If Me.chkDestExp.Value = 1 Then 'Destinado à Exportação
+    If Me.chkDestExp.Value = VBLibrary.VBRUN.CheckBoxConstants.vbChecked Then 'Destinado à Exportação
         If contLin = 0 Then
             contPag = contPag + 1
             contLin = 0
@@ -1029,7 +1027,7 @@ Cab:
         Exit Function
     End If
 
-    If Me.chkDestExp.Value = 1 Then 'Destinado à Exportação
+    If Me.chkDestExp.Value = VBLibrary.VBRUN.CheckBoxConstants.vbChecked Then 'Destinado à Exportação
         Exit Function
     End If
 
@@ -1061,9 +1059,9 @@ Trata_Erro:
     iErr = CR77Lib.oErr.CR_TrataErros(Err.Number, ErrorToString, 0, "Geração Cabeçalho de Página")
 
     Select Case iErr
-        Case 4:
+        Case vbRetry:
             Resume
-        Case 5:
+        Case vbIgnore:
             Resume Next
     End Select
 
@@ -1146,7 +1144,7 @@ On Error GoTo Trata_Erro
 
     Next IdxVt
 
-    If Me.chkDestExp.Value = 1 Then 'Destinado à Exportação
+    If Me.chkDestExp.Value = VBLibrary.VBRUN.CheckBoxConstants.vbChecked Then 'Destinado à Exportação
         fCabecQbr = 0
         Exit Function
     End If
@@ -1168,9 +1166,9 @@ Trata_Erro:
     iErr = CR77Lib.oErr.CR_TrataErros(Err.Number, ErrorToString, 0, "Geração Cabeçalho de Página")
 
     Select Case iErr
-        Case 4:
+        Case vbRetry:
             Resume
-        Case 5:
+        Case vbIgnore:
             Resume Next
     End Select
 
@@ -1214,7 +1212,7 @@ On Error GoTo Trata_Erro
         End If
     Next IdxVt
 
-    If sTipoRelat = 1 Then
+    If iTipoRelat = 1 Then
         iRet = fGravaRel("DE")
         If iRet = -1 Then
             fDetalhe = -1
@@ -1235,9 +1233,9 @@ Trata_Erro:
     iErr = CR77Lib.oErr.CR_TrataErros(Err.Number, ErrorToString, 0, "Geração Cabeçalho de Página")
 
     Select Case iErr
-        Case 4:
+        Case vbRetry:
             Resume
-        Case 5:
+        Case vbIgnore:
             Resume Next
     End Select
 
@@ -1260,7 +1258,7 @@ Private Function fGravaRel(ByVal pTpLinha As String) As Int16
     objImagem.NroPagina = contPag
     objImagem.NroLinha = contLin
     objImagem.txLinha = Strings.Left(lin, 150)
-    If Me.chkDestExp.Value = 1 Then
+    If Me.chkDestExp.Value = VBLibrary.VBRUN.CheckBoxConstants.vbChecked Then
         objImagem.txLinha1 = Mid$(lin, 151, 250)
         objImagem.txLinha2 = Mid$(lin, 401, 250)
         objImagem.txLinha3 = Mid$(lin, 651, 250)
@@ -1284,9 +1282,9 @@ Trata_Erro:
     iRet = CR77Lib.oErr.CR_TrataErros(Err.Number, ErrorToString, 0, "Geração Relatório")
 
     Select Case iRet
-        Case 4:
+        Case vbRetry:
             Resume
-        Case 5:
+        Case vbIgnore:
             Resume Next
     End Select
 
@@ -1418,7 +1416,7 @@ Private Function fImpCampo(ByVal pAjust As String, ByVal pOrig As String) As Int
 
         Case 10:
             If vtRelat(IdxVt).NroFuncao = 4 Then
-                sCampo = "" & CStr(fCmpParcial(dset.Fields(IdxVt - (1 + iNCF)).Value, vtRelat(IdxVt).DenomCampoExpr))
+                sCampo = "" & fCmpParcial(dset.Fields(IdxVt - (1 + iNCF)).Value, vtRelat(IdxVt).DenomCampoExpr)
             Else
                 If vtRelat(IdxVt).NatCampo <> 4 Then
                     sCampo = "" & dset.Fields(IdxVt - (1 + iNCF)).Value
@@ -1434,7 +1432,7 @@ Private Function fImpCampo(ByVal pAjust As String, ByVal pOrig As String) As Int
             Else
                 i = 0
                 Do While vtCodCmp(IdxVt, i) <> ">"
-                    If CStr(sCampo) = vtCodCmp(IdxVt, i) Then
+                    If sCampo = vtCodCmp(IdxVt, i) Then
                         sCampo = vtDescrCmp(IdxVt, i)
                         Exit Do
                     End If
@@ -1471,9 +1469,9 @@ Trata_Erro:
     iErr = CR77Lib.oErr.CR_TrataErros(Err.Number, ErrorToString, 0, "Geração Campo Texto")
 
     Select Case iErr
-        Case 4:
+        Case vbRetry:
             Resume
-        Case 5:
+        Case vbIgnore:
             Resume Next
     End Select
 
@@ -1485,30 +1483,27 @@ End Function
 Private Function fImpData(ByVal pCampo As String, ByVal pTam As Int16, ByVal pMask As String, ByVal pAjust As String, ByVal pNatCp As Int16, ByVal pNroFuncao As Int16) As Int16
 
     Dim iRet As Int16
-    Dim sCampoTxt As String = ""
     Dim sCampoRet As String = ""
     Dim iLargura As Int16
-    Dim sValor As String = ""
+    Dim sEspacos As String = ""
 
     On Error GoTo Trata_Erro
 
     posLin = posLin + pTam
     pTam = Strings.Left(VBLibrary.VB6Methods.Format6(pTam * FtPos, "00000.000", 0, 0), 5)
 
-    sCampoTxt = pCampo
-
-    sCampoRet = Strings.Left(VBLibrary.VB6Methods.Format6(sCampoTxt, pMask, 0, 0), pTam)
+    sCampoRet = Strings.Left(VBLibrary.VB6Methods.Format6(pCampo, pMask, 0, 0), pTam)
 
     If CShort(Strings.Left(VBLibrary.VB6Methods.Format6(posLin * FtPos, "00000.000", 0, 0), 5)) > VBLibrary.VB6Methods.Len6(lin) + pTam Then
-        sValor = Space$(CShort(Strings.Left(VBLibrary.VB6Methods.Format6(posLin * FtPos, "00000.000", 0, 0), 5)) - (VBLibrary.VB6Methods.Len6(lin) + pTam))
+        sEspacos = Space$(CShort(Strings.Left(VBLibrary.VB6Methods.Format6(posLin * FtPos, "00000.000", 0, 0), 5)) - (VBLibrary.VB6Methods.Len6(lin) + pTam))
     End If
 
     iLargura = pTam - VBLibrary.VB6Methods.Len6(sCampoRet)
 
     If pAjust = "D" Then
-        sCampoRet = Space$(iLargura) & sValor & sCampoRet
+        sCampoRet = Space$(iLargura) & sEspacos & sCampoRet
     Else
-        sCampoRet = sCampoRet & sValor & Space$(iLargura)
+        sCampoRet = sCampoRet & sEspacos & Space$(iLargura)
     End If
 
     lin = lin & sCampoRet
@@ -1524,9 +1519,9 @@ Trata_Erro:
     iRet = CR77Lib.oErr.CR_TrataErros(Err.Number, ErrorToString, 0, "Geração Campo Data")
 
     Select Case iRet
-        Case 4:
+        Case vbRetry:
             Resume
-        Case 5:
+        Case vbIgnore:
             Resume Next
     End Select
 
@@ -1564,9 +1559,9 @@ Trata_Erro:
     iRet = CR77Lib.oErr.CR_TrataErros(Err.Number, ErrorToString, 0, "Geração Espaços")
 
     Select Case iRet
-        Case 4:
+        Case vbRetry:
             Resume
-        Case 5:
+        Case vbIgnore:
             Resume Next
     End Select
 
@@ -1604,9 +1599,9 @@ Trata_Erro:
     iRet = CR77Lib.oErr.CR_TrataErros(Err.Number, ErrorToString, 0, "Geração Espaços")
 
     Select Case iRet
-        Case 4:
+        Case vbRetry:
             Resume
-        Case 5:
+        Case vbIgnore:
             Resume Next
     End Select
 
@@ -1665,9 +1660,9 @@ Trata_Erro:
     iRet = CR77Lib.oErr.CR_TrataErros(Err.Number, ErrorToString, 0, "Geração Campo Texto")
 
     Select Case iRet
-        Case 4:
+        Case vbRetry:
             Resume
-        Case 5:
+        Case vbIgnore:
             Resume Next
     End Select
 
@@ -1715,9 +1710,9 @@ Trata_Erro:
     iRet = CR77Lib.oErr.CR_TrataErros(Err.Number, ErrorToString, 0, "Geração Campo Valor")
 
     Select Case iRet
-        Case 4:
+        Case vbRetry:
             Resume
-        Case 5:
+        Case vbIgnore:
             Resume Next
     End Select
 
@@ -1730,7 +1725,7 @@ Private Function fLinBr() As Int16
 
     On Error GoTo Trata_Erro
 
-    If Me.chkDestExp.Value = 1 Then 'Destinado à Exportação
+    If Me.chkDestExp.Value = VBLibrary.VBRUN.CheckBoxConstants.vbChecked Then 'Destinado à Exportação
         Exit Function
     End If
 
@@ -1761,9 +1756,9 @@ Trata_Erro:
     iErr = CR77Lib.oErr.CR_TrataErros(Err.Number, ErrorToString, 0, "Geração Linha em Branco")
 
     Select Case iErr
-        Case 4:
+        Case vbRetry:
             Resume
-        Case 5:
+        Case vbIgnore:
             Resume Next
     End Select
 
@@ -1798,7 +1793,7 @@ Trata_Sair:
 Trata_Erro:
 
     'Trata Erro...
-    CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Operação", 0)
+    CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Operação", 0)
     Resume Trata_Sair
 
 End Sub
@@ -1883,7 +1878,7 @@ Trata_Saida:
     Exit Sub
 Trata_Erro:
 
-    CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, 16, "Carga da Tela", 0)
+    CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Carga da Tela", 0)
 Trata_Saida2:
     VBLibrary.VB6Methods.Unload6(Me)
     GoTo Trata_Saida
@@ -1952,7 +1947,7 @@ On Error GoTo Trata_Erro
             If vtRelat(IdxVt).Totaliza = 1 Then
 
                 If iTotPosAdic < iTotBase Then
-                    iErr = CR77Lib.oErr.CR_Msg(371, 64, "Crítica")
+                    iErr = CR77Lib.oErr.CR_Msg(371, MsgBoxStyle.OkOnly + MsgBoxStyle.Information, "Crítica")
                     fTotalGeral = -1
                     Exit Function
                 End If
@@ -2001,7 +1996,7 @@ On Error GoTo Trata_Erro
 
     lin = sBlk & Strings.Right(lin, VBLibrary.VB6Methods.Len6(lin) - VBLibrary.VB6Methods.Len6(sBlk))
 
-    If Me.chkDestExp.Value = 1 Then 'Destinado à Exportação
+    If Me.chkDestExp.Value = VBLibrary.VBRUN.CheckBoxConstants.vbChecked Then 'Destinado à Exportação
         fTotalGeral = 0
         Exit Function
     End If
@@ -2024,9 +2019,9 @@ Trata_Erro:
     iErr = CR77Lib.oErr.CR_TrataErros(Err.Number, ErrorToString, 0, "Total Geral")
 
     Select Case iErr
-        Case 4:
+        Case vbRetry:
             Resume
-        Case 5:
+        Case vbIgnore:
             Resume Next
     End Select
 
@@ -2087,7 +2082,7 @@ Private Function fTotalQbr(ByVal pQbr As Int16) As Int16
             If vtRelat(IdxVt).Totaliza = 1 Then
 
                 If iTotPosAdic < iTotBase Then
-                    iErr = CR77Lib.oErr.CR_Msg(371, 64, "Crítica")
+                    iErr = CR77Lib.oErr.CR_Msg(371, MsgBoxStyle.OkOnly + MsgBoxStyle.Information, "Crítica")
                     fTotalQbr = -1
                     Exit Function
                 End If
@@ -2136,7 +2131,7 @@ Private Function fTotalQbr(ByVal pQbr As Int16) As Int16
 
     lin = sBlk & Strings.Right(lin, VBLibrary.VB6Methods.Len6(lin) - VBLibrary.VB6Methods.Len6(sBlk))
 
-    If Me.chkDestExp.Value = 1 Then 'Destinado à Exportação
+    If Me.chkDestExp.Value = VBLibrary.VBRUN.CheckBoxConstants.vbChecked Then 'Destinado à Exportação
         fTotalQbr = 0
         Exit Function
     End If
@@ -2158,9 +2153,9 @@ Trata_Erro:
     iErr = CR77Lib.oErr.CR_TrataErros(Err.Number, ErrorToString, 0, "Total Quebra")
 
     Select Case iErr
-        Case 4:
+        Case vbRetry:
             Resume
-        Case 5:
+        Case vbIgnore:
             Resume Next
     End Select
 
@@ -2298,7 +2293,7 @@ Private Sub PL1_Change(ByVal Indice As Short, ByVal Status As Boolean) Handles P
 
 Dim iret As Short
 Dim iIdx As Int16
-Dim sDataValue As String = ""
+Dim sLstCodif As String = ""
 Dim sCodCmp As String = ""
 Dim j, iPtVg, iLen, iPos, iCont As Int16
 
@@ -2353,9 +2348,7 @@ Dim j, iPtVg, iLen, iPos, iCont As Int16
 
         If GR_GRREL.GR_fVerifSql745(.WHEREFx) Then
 
-            Dim smsg As String
-            smsg = "Este relatório deve ser convertido para a versão 76. Edite e salve o relatório!"
-            VBLibrary.VB6Methods.MsgBox6(smsg, MsgBoxStyle.Critical, "Critica")
+            VBLibrary.VB6Methods.MsgBox6("Este relatório deve ser convertido para a versão 76. Edite e salve o relatório!", MsgBoxStyle.Critical, "Critica")
             GoTo Trata_Sair
 
         Else
@@ -2366,75 +2359,75 @@ Dim j, iPtVg, iLen, iPos, iCont As Int16
 
             If .TipoRelat = 11 Or .TipoRelat = 1 Then
                 iCodRelat = 11
-                sTipoRelat = 1
+                iTipoRelat = 1
                 Me.limLin = 45
                 FtPos = 1
                 iLargForm = 96
 
             ElseIf .TipoRelat = 12 Then
-                sTipoRelat = 1
+                iTipoRelat = 1
                 Me.limLin = 45
                 FtPos = 1
                 iLargForm = 104
             ElseIf .TipoRelat = 13 Then
-                sTipoRelat = 1
+                iTipoRelat = 1
                 Me.limLin = 35
                 FtPos = 1
                 iLargForm = 130
             ElseIf .TipoRelat = 14 Then
-                sTipoRelat = 1
+                iTipoRelat = 1
                 Me.limLin = 35
                 FtPos = 1
                 iLargForm = 142
             ElseIf .TipoRelat = 15 Then
-                sTipoRelat = 1
+                iTipoRelat = 1
                 Me.limLin = 47
                 FtPos = 1
                 iLargForm = 135
             ElseIf .TipoRelat = 16 Then
-                sTipoRelat = 1
+                iTipoRelat = 1
                 Me.limLin = 45
                 FtPos = 1
                 iLargForm = 117
             ElseIf .TipoRelat = 17 Then
-                sTipoRelat = 1
+                iTipoRelat = 1
                 Me.limLin = 35
                 FtPos = 1
                 iLargForm = 150
 
             ElseIf .TipoRelat = 21 Or .TipoRelat = 2 Then
                 iCodRelat = 21
-                sTipoRelat = 2
+                iTipoRelat = 2
                 Me.limLin = 45
                 FtPos = 1
                 iLargForm = 96
             ElseIf .TipoRelat = 22 Then
-                sTipoRelat = 2
+                iTipoRelat = 2
                 Me.limLin = 45
                 FtPos = 1
                 iLargForm = 104
             ElseIf .TipoRelat = 23 Then
-                sTipoRelat = 2
+                iTipoRelat = 2
                 Me.limLin = 35
                 FtPos = 1
                 iLargForm = 130
             ElseIf .TipoRelat = 24 Then
-                sTipoRelat = 2
+                iTipoRelat = 2
                 Me.limLin = 35
                 FtPos = 1
                 iLargForm = 142
             ElseIf .TipoRelat = 25 Then
-                sTipoRelat = 2
+                iTipoRelat = 2
                 Me.limLin = 47
                 FtPos = 1
                 iLargForm = 135
             ElseIf .TipoRelat = 26 Then
-                sTipoRelat = 2
+                iTipoRelat = 2
                 Me.limLin = 45
                 FtPos = 1
                 iLargForm = 117
             ElseIf .TipoRelat = 27 Then
-                sTipoRelat = 2
+                iTipoRelat = 2
                 Me.limLin = 35
                 FtPos = 1
                 iLargForm = 150
@@ -2543,25 +2536,25 @@ Dim j, iPtVg, iLen, iPos, iCont As Int16
 
     For iCont = 1 To nroCampos
 
-        sDataValue = Strings.Left(vtRelat(iCont).MascFormat, 1)
+        sLstCodif = Strings.Left(vtRelat(iCont).MascFormat, 1)
 
-        If sDataValue = ">" Then
-            sDataValue = Trim$(Mid$(vtRelat(iCont).MascFormat, 2))
+        If sLstCodif = ">" Then
+            sLstCodif = Trim$(Mid$(vtRelat(iCont).MascFormat, 2))
 
             vtRelat(iCont).CodifCmp = 1
             vtRelat(iCont).MascFormat = ""
 
-            iLen = VBLibrary.VB6Methods.Len6(sDataValue)
+            iLen = VBLibrary.VB6Methods.Len6(sLstCodif)
             iPtVg = 1
             j = 0
             Do While iPtVg <= iLen
 
-                If Mid$(sDataValue, iPtVg, 1) <> ";" And iPtVg < iLen Then
-                    sCodCmp = sCodCmp & Mid$(sDataValue, iPtVg, 1)
+                If Mid$(sLstCodif, iPtVg, 1) <> ";" And iPtVg < iLen Then
+                    sCodCmp = sCodCmp & Mid$(sLstCodif, iPtVg, 1)
                 Else
                     If iPtVg = iLen Then
-                        If Mid$(sDataValue, iPtVg, 1) <> ";" Then
-                            sCodCmp = sCodCmp & Mid$(sDataValue, iPtVg, 1)
+                        If Mid$(sLstCodif, iPtVg, 1) <> ";" Then
+                            sCodCmp = sCodCmp & Mid$(sLstCodif, iPtVg, 1)
                         End If
                     End If
 
@@ -2614,7 +2607,7 @@ Trata_Erro:
     iret = CR77Lib.oErr.CR_TrataErros(Err.Number, ErrorToString, 0, "Busca Relatório")
 
     Select Case iret
-        Case 5:
+        Case vbIgnore:
             Resume Next
     End Select
 
