@@ -1,4 +1,4 @@
-' J11 the report editor's dialogs: each one driven from the editor opened with EDITA on a report
+' The report editor's dialogs: each one driven from the editor opened with EDITA on a report
 ' built on FUNCIONARIO, its result saved with the report (toolbar SALVA) and read back on reopening.
 Public Class DialogosTests
     ' Opens the main window and creates a report on FUNCIONARIO with the fields Nome (text) and Sexo

@@ -1,4 +1,4 @@
-' J13 Relatórios > Emissão (f77RelatUsuario): reports on the seeded FUNCIONARIO table run to the
+' Relatórios > Emissão (f77RelatUsuario): reports on the seeded FUNCIONARIO table run to the
 ' preview and to a file. Report codes TEMI_*.
 Public Class EmissaoTests
 

@@ -1,8 +1,8 @@
-' J9 report definitions list, J10 report editor, J12 print of the definitions.
+' The report definitions list, the report editor and the print of the definitions.
 Public Class EstruturaTests
     Private mEditor As IAsyncResult
 
-    ' ---------------------------------------------------------------- J9 the list
+    ' ---------------------------------------------------------------- the list
 
     <Fact>
     Public Sub Lista_SupervisorVeTodasEmOrdemDeCodigoOuDenominacao()
@@ -92,7 +92,7 @@ Public Class EstruturaTests
         Fim(f)
     End Sub
 
-    ' ---------------------------------------------------------------- J10 the editor
+    ' ---------------------------------------------------------------- the editor
 
     <Fact>
     Public Sub Editor_NovoRelatorioSobreVisaoGenericaSalvaReabreEAltera()
@@ -245,7 +245,7 @@ Public Class EstruturaTests
         Sessao.Fecha()
     End Sub
 
-    ' ---------------------------------------------------------------- J12 print
+    ' ---------------------------------------------------------------- print
 
     <Fact>
     Public Sub Imprime_TodasOuACorrente()

@@ -1,4 +1,4 @@
-' J6 Informações Alvo list, J7 its editor, J8 its print. Rows of this file have codes starting "TIA"
+' The Informações Alvo list, its editor and its print. Rows of this file have codes starting "TIA"
 ' (and "000TIA", which sorts first in the grid).
 Public Class InfAlvoTests
 

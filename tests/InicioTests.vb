@@ -1,4 +1,4 @@
-' J1 start and J2 main window.
+' The start and the main window.
 Public Class InicioTests
 
     <Fact>

@@ -1,5 +1,5 @@
-' J3 company, J4 toolbar captions, J5 leave, J14 help, J15 about, J16 calculator, J17 screen
-' recorder and J18 idle and time-of-day lock, driven from the main window.
+' Company, toolbar captions, leave, help, about, calculator, screen recorder and the idle and
+' time-of-day lock, driven from the main window.
 Public Class JanelaPrincipalTests
 
     ' The main window's toolbar (My.Forms is per thread: read on the UI thread).

@@ -3,8 +3,7 @@
 Namespace CRToolBar80
 
     ' Buttons that CR_ClicaBotao and CR_BotaoAtivo name. crTBInicializa and crTBEXC reset the list
-    ' screens (the CANCELA handler reloads the grid and restores the bar); the bare 4 passed by
-    ' f77InfAlvo.vb:212 on a double-click is the edit, as crTBEdita is in f77EstruturaRelatorio.
+    ' screens (the CANCELA handler reloads the grid and restores the bar).
     Public Enum crEnumTBBotoes
         crTBInicializa = 0
         crTBEXC = 1
