@@ -669,7 +669,7 @@ Case "DESENV"
             ' O recurso de Execucao de Relatorios bloqueia o menu Relatorios (Executar, etc...)
 Case "RELAT", "EXECUTE"
                 P_Priv.GRExec = P_Rec(iCont).Privilegio
-                If Not CR77Lib.CR_f76ChecaUsrPriv(P_Priv.GRExec, CRSegMgr80.crEnumPrivilegios.crPrivEscrita, 1) Then
+                If Not CR77Lib.CR_f76ChecaUsrPriv(P_Priv.GRExec, CRSegMgr80.crEnumPrivilegios.crPrivExec, 1) Then
                     CR77LibView.FMDI.mnuRelat.Enabled = False
                     CR77LibView.FMDI.mnuRelatOpc(0).Enabled = False
                 End If

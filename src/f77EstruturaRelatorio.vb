@@ -55,7 +55,7 @@ Partial Friend Class f77EstruturaRelatorio
 
         On Error GoTo ErrTrat
 
-        If Not CR_f76ChecaUsrPriv(lsUsrPrivInd, CRSegMgr80.crEnumPrivilegios.crEPPriExcluir, 0) Then
+        If Not CR_f76ChecaUsrPriv(lsUsrPrivInd, CRSegMgr80.crEnumPrivilegios.crPrivEXC, 0) Then
             Exit Sub
         End If
 
@@ -126,7 +126,7 @@ Desfaz:
                 Exit Sub
             Case "INCLUI"
 
-                If Not CR_f76ChecaUsrPriv(lsUsrPrivInd, CRSegMgr80.crEnumPrivilegios.crEPPriIncluir, 0) Then GoTo ErrExc
+                If Not CR_f76ChecaUsrPriv(lsUsrPrivInd, CRSegMgr80.crEnumPrivilegios.crPrivINC, 0) Then GoTo ErrExc
 
                 ' Set before the modal Show, so the editor form opens with this mode value.
                 P_ModoOperacao = 1
@@ -137,7 +137,7 @@ Desfaz:
                 Call CRTBAR1.CR_ClicaBotao(CRToolBar80.crEnumTBBotoes.crTBInicializa)
             Case "EDITA"
 
-                If Not CR_f76ChecaUsrPriv(lsUsrPrivInd, CRSegMgr80.crEnumPrivilegios.crEPPriIncluir, 0) Then GoTo ErrExc
+                If Not CR_f76ChecaUsrPriv(lsUsrPrivInd, CRSegMgr80.crEnumPrivilegios.crPrivINC, 0) Then GoTo ErrExc
 
                 P_ModoOperacao = 0
 
@@ -164,7 +164,7 @@ Desfaz:
                 Call CRTBAR1.CR_SetBarra("1220201")
             Case "IMPRIME"
 
-                If Not CR_f76ChecaUsrPriv(lsUsrPrivInd, CRSegMgr80.crEnumPrivilegios.crEPPriImprimir, 0) Then Exit Sub
+                If Not CR_f76ChecaUsrPriv(lsUsrPrivInd, CRSegMgr80.crEnumPrivilegios.crPrivIMP, 0) Then Exit Sub
 
                 Me.MousePointer = VBRUN.MousePointerConstants.vbHourglass
                 f77EstruturaRelatorioImprime.Show(0, Nothing)
@@ -208,13 +208,13 @@ ErrTrat:
             .Cols = 3
             .Rows = CInt(grCot.Height / 230)
 
-            .set_FixedAlignment(0, 2)
-            .set_FixedAlignment(1, 2)
-            .set_FixedAlignment(2, 2)
+            .FixedAlignment(0) = 2
+            .FixedAlignment(1) = 2
+            .FixedAlignment(2) = 2
 
-            .set_ColWidth(0, 1110)
-            .set_ColWidth(1, 5000)
-            .set_ColWidth(2, 1000)
+            .ColWidth(0) = 1110
+            .ColWidth(1) = 5000
+            .ColWidth(2) = 1000
 
             .Row = 0
             .Col = 0
@@ -383,15 +383,15 @@ ErrTrat:
 
                 grCot.Row = iCount
                 grCot.Col = 0
-                grCot.set_ColAlignment(0, 2)
+                grCot.ColAlignment(0) = 2
                 grCot.Text = .CodRelat
 
                 grCot.Col = 1
-                grCot.set_ColAlignment(1, 2)
+                grCot.ColAlignment(1) = 2
                 grCot.Text = .Denominacao
 
                 grCot.Col = 2
-                grCot.set_ColAlignment(2, 4)
+                grCot.ColAlignment(2) = 4
                 ' Escopo 0 is shown as Público, 1 as Perfil, and any other value as Privativo.
                 If .Escopo = 0 Then
                     grCot.Text = "Público"

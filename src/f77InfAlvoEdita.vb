@@ -168,7 +168,7 @@ Friend Class f77InfAlvoEdita
 					
 					If .Retorno = 0 Then
 						Me.MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbDefault
-						Call CRTBAR1.CR_ClicaBotao(CRToolBar80.crEnumTBBotoes.tbSALVA)
+						Call CRTBAR1.CR_ClicaBotao(CRToolBar80.crEnumTBBotoes.crTBSalva)
 						Exit Sub
 					End If
 				End With 

@@ -14,16 +14,12 @@ Namespace CRSegMgr80
     End Enum
 
     ' Position (1-based) of the privilege's digit in a mask: "1111" grants everything, "0001" only
-    ' the access to the resource. The two families of names share the positions.
+    ' the access to the resource.
     Public Enum crEnumPrivilegios
         crPrivINC = 1
-        crEPPriIncluir = 1
         crPrivEXC = 2
-        crEPPriExcluir = 2
         crPrivIMP = 3
-        crEPPriImprimir = 3
         crPrivExec = 4
-        crPrivEscrita = 4
     End Enum
 
     Public Class RecursoSistema
@@ -80,12 +76,12 @@ Namespace CRSegMgr80
 
         Public Codigo As String = ""
         Public CodPerfil As String = ""
-        Public Retorno As Short = 1
+        Public Retorno As Short = CR_MODULE_C.eRetorno.SemMais
 
         Private mRs As ADODB.Recordset
 
         Public Sub BuscaPerfil(ByVal bTodos As Boolean)
-            Retorno = 2
+            Retorno = CR_MODULE_C.eRetorno.Erro
             mRs = CR_fConsulta(CR77LibLogin.HSIS.BDConexao, "SELECT prfCodigo FROM SEG_USUARIO_PERFIL WHERE usrCodigo = ? ORDER BY prfCodigo", Codigo)
             sLe()
         End Sub
@@ -97,10 +93,10 @@ Namespace CRSegMgr80
 
         Private Sub sLe()
             If mRs.EOF Then
-                Retorno = 1
+                Retorno = CR_MODULE_C.eRetorno.SemMais
             Else
                 CodPerfil = mRs.Fields("prfCodigo").Value
-                Retorno = 0
+                Retorno = CR_MODULE_C.eRetorno.Normal
             End If
         End Sub
 
@@ -110,12 +106,12 @@ Namespace CRSegMgr80
     Public Class Perfil
 
         Public Codigo As String = ""
-        Public Retorno As Short = 1
+        Public Retorno As Short = CR_MODULE_C.eRetorno.SemMais
 
         Private mRs As ADODB.Recordset
 
         Public Sub Busca(ByVal bTodos As Boolean)
-            Retorno = 2
+            Retorno = CR_MODULE_C.eRetorno.Erro
             mRs = CR_fConsulta(CR77LibLogin.HSIS.BDConexao, "SELECT prfCodigo FROM SEG_PERFIL ORDER BY prfCodigo")
             sLe()
         End Sub
@@ -127,10 +123,10 @@ Namespace CRSegMgr80
 
         Private Sub sLe()
             If mRs.EOF Then
-                Retorno = 1
+                Retorno = CR_MODULE_C.eRetorno.SemMais
             Else
                 Codigo = mRs.Fields("prfCodigo").Value
-                Retorno = 0
+                Retorno = CR_MODULE_C.eRetorno.Normal
             End If
         End Sub
 

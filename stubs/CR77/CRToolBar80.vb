@@ -8,7 +8,6 @@ Namespace CRToolBar80
         crTBInicializa = 0
         crTBEXC = 1
         crTBSalva = 2
-        tbSALVA = 2
         crTBEdita = 4
     End Enum
 

@@ -258,31 +258,31 @@ Namespace VBLibrary
         ''' <summary>Twips.</summary>
         Public ReadOnly Property ColWidth As VB6GridColumnValues
             Get
-                Return New VB6GridColumnValues(Function(i) Columns(i).Width * 15, AddressOf set_ColWidth)
+                Return New VB6GridColumnValues(Function(i) Columns(i).Width * 15, AddressOf SetColWidth)
             End Get
         End Property
 
-        Public Sub set_ColWidth(ByVal Index As Integer, ByVal value As Integer)
+        Private Sub SetColWidth(ByVal Index As Integer, ByVal value As Integer)
             Columns(Index).Width = Math.Max(2, CInt(value / 15))
         End Sub
 
         Public ReadOnly Property ColAlignment As VB6GridColumnValues
             Get
-                Return New VB6GridColumnValues(Function(i) FlexAlignment(Columns(i).DefaultCellStyle.Alignment), AddressOf set_ColAlignment)
+                Return New VB6GridColumnValues(Function(i) FlexAlignment(Columns(i).DefaultCellStyle.Alignment), AddressOf SetColAlignment)
             End Get
         End Property
 
-        Public Sub set_ColAlignment(ByVal Index As Integer, ByVal value As Integer)
+        Private Sub SetColAlignment(ByVal Index As Integer, ByVal value As Integer)
             Columns(Index).DefaultCellStyle.Alignment = GridAlignment(value)
         End Sub
 
         Public ReadOnly Property FixedAlignment As VB6GridColumnValues
             Get
-                Return New VB6GridColumnValues(Function(i) FlexAlignment(Columns(i).HeaderCell.Style.Alignment), AddressOf set_FixedAlignment)
+                Return New VB6GridColumnValues(Function(i) FlexAlignment(Columns(i).HeaderCell.Style.Alignment), AddressOf SetFixedAlignment)
             End Get
         End Property
 
-        Public Sub set_FixedAlignment(ByVal Index As Integer, ByVal value As Integer)
+        Private Sub SetFixedAlignment(ByVal Index As Integer, ByVal value As Integer)
             Columns(Index).HeaderCell.Style.Alignment = GridAlignment(value)
         End Sub
 
