@@ -102,13 +102,13 @@ Trata_Erro:
 
         Dim sCmpParcial As String = ""
 
-        Dim iPosPtVg1 As Int16 = InStr(1, pDenomCampoExpr, ",", CompareMethod.Binary)
-        Dim iPosPtVg2 As Int16 = InStr(iPosPtVg1 + 1, pDenomCampoExpr, ",", CompareMethod.Binary)
+        Dim iPosVg1 As Int16 = InStr(1, pDenomCampoExpr, ",", CompareMethod.Binary)
+        Dim iPosVg2 As Int16 = InStr(iPosVg1 + 1, pDenomCampoExpr, ",", CompareMethod.Binary)
 
-        Dim iInicio As Int16 = Val(Mid(pDenomCampoExpr, iPosPtVg1 + 1, iPosPtVg2 - 1))
+        Dim iInicio As Int16 = Val(Mid(pDenomCampoExpr, iPosVg1 + 1, iPosVg2 - 1))
 
-        Dim iPosPar As Int16 = InStr(iPosPtVg2 + 1, pDenomCampoExpr, ")", CompareMethod.Binary)
-        Dim iTamSegund As Int16 = Val(Mid(pDenomCampoExpr, iPosPtVg2 + 1, iPosPar - 1))
+        Dim iPosPar As Int16 = InStr(iPosVg2 + 1, pDenomCampoExpr, ")", CompareMethod.Binary)
+        Dim iTamSegund As Int16 = Val(Mid(pDenomCampoExpr, iPosVg2 + 1, iPosPar - 1))
 
         sCmpParcial = Mid(pCampo, iInicio, iTamSegund)
 
@@ -769,7 +769,7 @@ Trata_Erro:
 
         If Err.Number >= 3000 And Err.Number <= 3300 Then
             sRet = "Há alguma inconsistência na instrução de recuperação dos dados!"
-            CR77Lib.oErr.CR_ExibeErros(Err.Number, sRet & "(" & Err.Description & ")", 16, "Impressão", 0)
+            CR77Lib.oErr.CR_ExibeErros(Err.Number, sRet & "(" & Err.Description & ")", vbCritical, "Impressão", 0)
         Else
             CR77Lib.oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Impressão", 0)
         End If

@@ -127,11 +127,11 @@ Public Module CR77LibLogin
 
     ' Module start: the module names, the version text and the help file.
     Public Function CR_f77BootUp() As Boolean
-        Dim i As Integer
+        Dim iModulo As Integer
         Dim rs As ADODB.Recordset
 
-        For i = 1 To UBound(CR_vModulo)
-            CR_vModulo(i).Nome = "Módulo " & i
+        For iModulo = 1 To UBound(CR_vModulo)
+            CR_vModulo(iModulo).Nome = "Módulo " & iModulo
         Next
         Try
             rs = CR_fConsulta(HSIS.BDConexao, "SELECT modNroModulo, modNome FROM SEG_MODULO")
@@ -140,8 +140,8 @@ Public Module CR77LibLogin
             Return False
         End Try
         Do While Not rs.EOF
-            i = rs.Fields("modNroModulo").Value
-            If i >= 1 And i <= UBound(CR_vModulo) Then CR_vModulo(i).Nome = rs.Fields("modNome").Value & ""
+            iModulo = rs.Fields("modNroModulo").Value
+            If iModulo >= 1 And iModulo <= UBound(CR_vModulo) Then CR_vModulo(iModulo).Nome = rs.Fields("modNome").Value & ""
             rs.MoveNext()
         Loop
         gVersaoLicenca = HSIS.VERSAO

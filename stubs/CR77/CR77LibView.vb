@@ -68,7 +68,7 @@ Public Module CR77LibView
                 rs.MoveNext()
             Loop
         Catch ex As Exception
-            oErr.CR_ExibeErros(Err.Number, ex.Message, 16, "Empresas do Usuário", 0)
+            oErr.CR_ExibeErros(Err.Number, ex.Message, MsgBoxStyle.Critical, "Empresas do Usuário", 0)
             Return False
         End Try
         Return True

@@ -20,12 +20,12 @@ Namespace CRRelMgr80
         Public MsgErro As String = ""
 
         Private mFormulas As New SortedDictionary(Of Integer, String)
-        Private Shared msUltima As String = ""
+        Private Shared msUltimaVisualizacao As String = ""
 
         ' The text of the last preview opened (for tests).
         Public Shared ReadOnly Property UltimaVisualizacao() As String
             Get
-                Return msUltima
+                Return msUltimaVisualizacao
             End Get
         End Property
 
@@ -134,7 +134,7 @@ Namespace CRRelMgr80
                 Return False
             End Try
 
-            msUltima = sb.ToString()
+            msUltimaVisualizacao = sb.ToString()
             Dim fVis As New Form
             Dim txVis As New TextBox
             fVis.Name = "Visualizacao"
@@ -148,7 +148,7 @@ Namespace CRRelMgr80
             txVis.ScrollBars = ScrollBars.Both
             txVis.Font = New Font(FontFamily.GenericMonospace, 9)
             txVis.Dock = DockStyle.Fill
-            txVis.Text = msUltima
+            txVis.Text = msUltimaVisualizacao
             fVis.Controls.Add(txVis)
             fVis.Show()
             Return True

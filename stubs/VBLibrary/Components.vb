@@ -12,10 +12,6 @@ Namespace VBLibrary
         Public Sub New()
         End Sub
 
-        Public Sub New(ByVal key As String)
-            Me.Key = key
-        End Sub
-
         Friend Sub New(ByVal item As ToolStripItem)
             m_item = item
             Key = VB6Toolbar.TagValue(item, "Key")
@@ -109,8 +105,7 @@ Namespace VBLibrary
 
         ''' <summary>Reads "Name" &amp; Chr(13) &amp; "value" &amp; Chr(10) pairs from an item's Tag.</summary>
         Friend Shared Function TagValue(ByVal item As ToolStripItem, ByVal name As String) As String
-            Dim tag As String = Convert.ToString(item.Tag)
-            For Each pair As String In tag.Split(ChrW(10))
+            For Each pair As String In Convert.ToString(item.Tag).Split(ChrW(10))
                 Dim p As Integer = pair.IndexOf(ChrW(13))
                 If p > 0 AndAlso String.Equals(pair.Substring(0, p), name, StringComparison.OrdinalIgnoreCase) Then Return pair.Substring(p + 1)
             Next

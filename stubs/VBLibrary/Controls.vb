@@ -15,11 +15,11 @@ Namespace VBLibrary
 
         Public Sub New(ByVal items() As T)
             For Each it As T In items
-                m_items(IndexOf(it)) = it
+                m_items(IndexFromName(it)) = it
             Next
         End Sub
 
-        Private Shared Function IndexOf(ByVal item As Object) As Integer
+        Private Shared Function IndexFromName(ByVal item As Object) As Integer
             Dim name As String = ""
             If TypeOf item Is Control Then
                 name = DirectCast(item, Control).Name
@@ -371,10 +371,10 @@ Namespace VBLibrary
         ''' <summary>0 = unchecked, 1 = checked.</summary>
         Public Property Value As Integer
             Get
-                Return If(Checked, 1, 0)
+                Return If(Checked, VBRUN.CheckBoxConstants.vbChecked, VBRUN.CheckBoxConstants.vbUnchecked)
             End Get
             Set(ByVal value As Integer)
-                Checked = (value <> 0)
+                Checked = (value <> VBRUN.CheckBoxConstants.vbUnchecked)
             End Set
         End Property
 

@@ -1,8 +1,6 @@
 ' Stand-in for the VB6 migration runtime (VBLibrary): VB6 forms, the MDI form, App and Forms.
 Public Module VisualBasic6_Support
 
-    Private s_initialized As Boolean
-
     ''' <summary>VB6 App object.</summary>
     Public ReadOnly App6 As New VBLibrary.VB6App
 
@@ -13,10 +11,8 @@ Public Module VisualBasic6_Support
         End Get
     End Property
 
-    ''' <summary>Idempotent set-up; it creates no window.</summary>
+    ''' <summary>Nothing to set up in this stand-in; Main calls it before any window exists.</summary>
     Public Sub EnsureVB6LibraryInitialization()
-        If s_initialized Then Exit Sub
-        s_initialized = True
     End Sub
 
 End Module
@@ -59,13 +55,13 @@ Namespace VBLibrary
             Get
                 Dim asm As System.Reflection.Assembly = System.Reflection.Assembly.GetEntryAssembly()
                 If asm Is Nothing Then Return False
-                Dim me_ As Integer = System.Diagnostics.Process.GetCurrentProcess().Id
+                Dim ownPid As Integer = System.Diagnostics.Process.GetCurrentProcess().Id
                 If IO.Directory.Exists("/proc") Then
                     ' Under Mono every program is "mono": compare the command lines instead.
                     Dim exe As String = IO.Path.GetFileName(asm.Location)
                     For Each d As String In IO.Directory.GetDirectories("/proc")
                         Dim pid As Integer
-                        If Not Integer.TryParse(IO.Path.GetFileName(d), pid) OrElse pid = me_ Then Continue For
+                        If Not Integer.TryParse(IO.Path.GetFileName(d), pid) OrElse pid = ownPid Then Continue For
                         Try
                             ' "mono [options] path/Program.exe ...": the first argument not starting with "-".
                             Dim args() As String = IO.File.ReadAllText(IO.Path.Combine(d, "cmdline")).Split(ChrW(0))
@@ -80,8 +76,7 @@ Namespace VBLibrary
                     Next
                     Return False
                 End If
-                Dim name As String = System.Diagnostics.Process.GetCurrentProcess().ProcessName
-                Return System.Diagnostics.Process.GetProcessesByName(name).Length > 1
+                Return System.Diagnostics.Process.GetProcessesByName(System.Diagnostics.Process.GetCurrentProcess().ProcessName).Length > 1
             End Get
         End Property
 
@@ -204,9 +199,9 @@ Namespace VBLibrary
             Set(ByVal value As VBRUN.FormBorderStyleConstants)
                 m_borderStyle = value
                 Select Case CInt(value)
-                    Case 0 : FormBorderStyle = FormBorderStyle.None
-                    Case 1 : FormBorderStyle = FormBorderStyle.FixedSingle
-                    Case 3 : FormBorderStyle = FormBorderStyle.FixedDialog
+                    Case VBRUN.FormBorderStyleConstants.vbBSNone : FormBorderStyle = FormBorderStyle.None
+                    Case VBRUN.FormBorderStyleConstants.vbFixedSingle : FormBorderStyle = FormBorderStyle.FixedSingle
+                    Case VBRUN.FormBorderStyleConstants.vbFixedDialog : FormBorderStyle = FormBorderStyle.FixedDialog
                     Case 4 : FormBorderStyle = FormBorderStyle.FixedToolWindow
                     Case 5 : FormBorderStyle = FormBorderStyle.SizableToolWindow
                     Case Else : FormBorderStyle = FormBorderStyle.Sizable
