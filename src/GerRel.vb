@@ -84,7 +84,7 @@ Friend Class o76ParametroInicializacao : Implements IDisposable
         oCmd.Parameters.Append(oCmd.CreateParameter("parInsConteudoParam", ADODB.DataTypeEnum.adVarChar, ADODB.ParameterDirectionEnum.adParamInput, Math.Max(1, Len(mvarParConteudo)), mvarParConteudo & ""))
         oCmd.Execute()
 
-        mvarRetorno = 0
+        mvarRetorno = CR_MODULE_C.eRetorno.Normal
 
         Exit Sub
 
@@ -92,7 +92,7 @@ Error_Handler:
 
         Dim iRet As Short
         iRet = oErr.CR_ExibeErros(Err.Number, Err.Description, vbCritical, "Método: Salva", 0)
-        mvarRetorno = 2
+        mvarRetorno = CR_MODULE_C.eRetorno.Erro
         Exit Sub
     End Sub
 
@@ -105,12 +105,12 @@ Error_Handler:
         mvarDset = CR77LibLogin.HSIS.BDConexao.Execute(sSql, , 0)
 
         If mvarDset.EOF Then
-            mvarRetorno = 1
+            mvarRetorno = CR_MODULE_C.eRetorno.SemMais
         Else
             mvarParNroSeq = CShort(mvarDset.Fields("parInsNroSequencial").Value)
             mvarNomeParam = "" & mvarDset.Fields("parInsNomeParametro").Value
             mvarParConteudo = Trim("" & mvarDset.Fields("parInsConteudoParam").Value)
-            mvarRetorno = 0
+            mvarRetorno = CR_MODULE_C.eRetorno.Normal
         End If
 
 
@@ -118,7 +118,7 @@ Error_Handler:
 
 Error_Handler:
 
-        mvarRetorno = 2
+        mvarRetorno = CR_MODULE_C.eRetorno.Erro
         Exit Sub
 
     End Sub
@@ -129,12 +129,12 @@ Error_Handler:
 
         mvarDset.MoveNext()
         If mvarDset.EOF Then
-            mvarRetorno = 1
+            mvarRetorno = CR_MODULE_C.eRetorno.SemMais
         Else
             mvarParNroSeq = CShort(mvarDset.Fields("parInsNroSequencial").Value)
             mvarNomeParam = "" & mvarDset.Fields("parInsNomeParametro").Value
             mvarParConteudo = Trim("" & mvarDset.Fields("parInsConteudoParam").Value)
-            mvarRetorno = 0
+            mvarRetorno = CR_MODULE_C.eRetorno.Normal
         End If
 
         Exit Sub
